@@ -1,0 +1,78 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class news_text
+
+    '''<summary>
+    '''Navigation1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Navigation1 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''Search3 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Search3 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''UserControlR5 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents UserControlR5 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''UserControlG7 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents UserControlG7 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''UserControlP9 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents UserControlP9 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''UserControlQ11 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents UserControlQ11 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''UserControlK13 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents UserControlK13 As Global.System.Web.UI.WebControls.PlaceHolder
+
+    '''<summary>
+    '''form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class

@@ -1,0 +1,236 @@
+Partial Public Class qiye_admin_admin_update_new
+
+    '''<summary>
+    '''up_new_lei 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_lei As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''up_new_tw 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_tw As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''up_new_image2 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_image2 As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''up_new_image 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_image As Global.System.Web.UI.WebControls.FileUpload
+
+    '''<summary>
+    '''up_new_ghost 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_ghost As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''new_diaocha 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents new_diaocha As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''update_new_catgory 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents update_new_catgory As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''update_new_bt 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents update_new_bt As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''update_new_bt_color 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents update_new_bt_color As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''update_new_url 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents update_new_url As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_paihang 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_paihang As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_keywords 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_keywords As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_description 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_description As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_top 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_top As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''up_new_js 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_js As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''up_new_jspage 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_jspage As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''loadwebfile 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents loadwebfile As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''up_new_pl 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_pl As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''news_annex_string 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents news_annex_string As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''up_new_annex_style 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_annex_style As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''update_new_nr 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents update_new_nr As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_browse 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_browse As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_browse_jifen 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_browse_jifen As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''up_new_browse_lei 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents up_new_browse_lei As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''update_new_ok 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents update_new_ok As Global.System.Web.UI.WebControls.Button
+
+    '''<summary>
+    '''form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class
