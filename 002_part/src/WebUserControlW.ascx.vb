@@ -2,7 +2,7 @@ Imports Microsoft.VisualBasic
 Imports System.Web.UI.WebControls
 Imports System.Web.UI
 
-Partial Class web_ascx_WebUserControlW
+Partial Public Class web_ascx_WebUserControlW
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb()
     Public shop_tb1 As DataTable

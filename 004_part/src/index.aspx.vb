@@ -1,6 +1,6 @@
 Imports Functions
 
-Partial Class user_index
+Partial Public Class user_index
     Inherits System.Web.UI.Page
     Public ubb As New functionubb()
     Public user_Spread_url As String

@@ -9,7 +9,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.WebControls.WebParts
 Imports System.Web.UI.HtmlControls
-Partial Class return_url
+Partial Public Class return_url
     Inherits System.Web.UI.Page
 
 

@@ -6,7 +6,7 @@ Imports System.Data
 Imports System.Data.OleDb
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Partial Class web_ascx_WebUserControlF
+Partial Public Class web_ascx_WebUserControlF
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb
     Public gg_ints As Integer = 0

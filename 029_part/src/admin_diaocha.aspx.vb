@@ -1,4 +1,4 @@
-Partial Class qiye_admin_admin_diaocha
+Partial Public Class qiye_admin_admin_diaocha
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
     Public dc_dt As New DataTable

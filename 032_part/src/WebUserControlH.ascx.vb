@@ -2,7 +2,7 @@ Imports Microsoft.VisualBasic
 Imports System.Web
 Imports System.Web.UI
 Imports System
-Partial Class web_ascx_WebUserControlH
+Partial Public Class web_ascx_WebUserControlH
     Inherits System.Web.UI.UserControl
 
     Public ubb As New functionubb

@@ -1,4 +1,4 @@
-Partial Class web_ascx_WebUserControl_Navigation
+Partial Public Class web_ascx_WebUserControl_Navigation
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb
     Public xml_tables As New DataSet

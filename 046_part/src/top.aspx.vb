@@ -1,4 +1,4 @@
-Partial Class parrot_tou
+Partial Public Class parrot_tou
     Inherits System.Web.UI.Page
     Public time_string As String
     Public ubb As New functionubb

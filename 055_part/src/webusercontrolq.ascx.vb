@@ -1,4 +1,4 @@
-Partial Class web_ascx_WebUserControlQ
+Partial Public Class web_ascx_WebUserControlQ
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb
     Public web_right_tb As DataTable

@@ -1,6 +1,6 @@
 Imports Com.Alipay
 
-Partial Class notify_url
+Partial Public Class notify_url
     Inherits System.Web.UI.Page
     Dim ubb As New functionubb
 

@@ -1,7 +1,7 @@
 Imports Microsoft.VisualBasic
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Partial Class user_user_dindan
+Partial Public Class user_user_dindan
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

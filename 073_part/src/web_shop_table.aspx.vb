@@ -10,7 +10,7 @@ Imports System.Text.Encoding
 Imports System
 Imports System.Math
 Imports functionubb
-Partial Class web_js_web_shop_table
+Partial Public Class web_js_web_shop_table
     Inherits System.Web.UI.Page
     Dim shop_js_tb As DataTable
     Public ubb As New functionubb

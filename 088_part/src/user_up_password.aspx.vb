@@ -1,6 +1,6 @@
 Imports System.Data
 
-Partial Class user_user_up_password
+Partial Public Class user_user_up_password
     Inherits System.Web.UI.Page
     Dim ubb As New functionubb
    Dim user_mima_dt As New DataTable

@@ -5,7 +5,7 @@ Imports Microsoft.VisualBasic
 Imports System.Web.Profile
 Imports System.Web.HttpApplication
 
-Class web_ascx_WebUserControlP
+Public Class web_ascx_WebUserControlP
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb
     Public web_right_tb As DataTable

@@ -1,4 +1,4 @@
-Partial Class parrot_admin_data_bak
+Partial Public Class parrot_admin_data_bak
     Inherits System.Web.UI.Page
     Public tmptb As New DataTable
     Public pds As New PagedDataSource

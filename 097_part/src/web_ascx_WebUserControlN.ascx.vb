@@ -2,7 +2,7 @@
 ''' Page block that lists the subcategories of the category given in the "new_lei" query value, and
 ''' fills class_sing with inline style text for the markup.
 ''' </summary>
-Class web_ascx_WebUserControlN
+Public Class web_ascx_WebUserControlN
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb
     Public news_tb As DataTable

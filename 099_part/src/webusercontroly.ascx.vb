@@ -1,4 +1,4 @@
-Class web_ascx_WebUserControlY
+Public Class web_ascx_WebUserControlY
     Inherits System.Web.UI.UserControl
 
     Protected WithEvents userxx8 As System.Web.UI.WebControls.TextBox

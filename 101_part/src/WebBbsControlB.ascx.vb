@@ -1,6 +1,6 @@
 Imports System.Data
 
-Partial Class web_ascx_WebBbsControlB
+Partial Public Class web_ascx_WebBbsControlB
     Inherits System.Web.UI.UserControl
     Protected WithEvents web_page As System.Web.UI.WebControls.Label
     Public ubb As New functionubb ' functionubb调用

@@ -5,7 +5,7 @@ Imports System.Web.UI.Page
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 
-Class qiye_admin_admin_add_changpin
+Public Class qiye_admin_admin_add_changpin
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
     Function form_replace_text(ByVal a As String, ByVal w As String, ByVal h As String, ByVal id As String, ByVal values As String) As String

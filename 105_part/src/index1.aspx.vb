@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Xml
 
-Partial Class parrot_admin_peizhi_css_index1_2
+Partial Public Class parrot_admin_peizhi_css_index1_2
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
 

@@ -2,7 +2,7 @@ Imports System.Data
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Imports System.Xml
-Class web_aspx_web_user_login
+Public Class web_aspx_web_user_login
     Inherits System.Web.UI.Page
 
     Protected WithEvents web_user_login_top_name As System.Web.UI.WebControls.TextBox

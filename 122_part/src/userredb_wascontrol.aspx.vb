@@ -1,4 +1,4 @@
-Partial Class parrot_admin_userredb_wascontrol
+Partial Public Class parrot_admin_userredb_wascontrol
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
 

@@ -3,7 +3,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
 
-Partial Class web_js_web_news_table
+Partial Public Class web_js_web_news_table
     Inherits System.Web.UI.Page
 
     Public ubb As New functionubb

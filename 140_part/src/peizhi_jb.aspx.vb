@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Partial Class b2b_parrot_admin_peizhi_jb
+Partial Public Class b2b_parrot_admin_peizhi_jb
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
     Protected Sub up_ok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles up_ok.Click

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Data.SqlClient
 
-Class web_ascx_WebUserControlD
+Public Class web_ascx_WebUserControlD
     Inherits System.Web.UI.UserControl
     Public ubb As functionubb = New functionubb()
     Public pl_tb As DataTable

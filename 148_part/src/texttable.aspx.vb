@@ -1,4 +1,4 @@
-Partial Class user_user_bbs_texttable
+Partial Public Class user_user_bbs_texttable
     Inherits System.Web.UI.Page
 
     Dim ubb As New functionubb

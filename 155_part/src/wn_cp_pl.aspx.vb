@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports System.Data
 
-Partial Class parrot_admin_cp_pl_text
+Partial Public Class parrot_admin_cp_pl_text
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
 

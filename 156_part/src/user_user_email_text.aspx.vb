@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Imports System.Web.SessionState
 Imports System.Web
 
-Partial Class user_user_email_text
+Partial Public Class user_user_email_text
     Inherits System.Web.UI.Page
     Implements IRequiresSessionState
 

@@ -18,7 +18,7 @@ Imports System.Web.Profile
 Imports Microsoft.VisualBasic
 
 
-Partial Class parrot_admin_StyleControl
+Partial Public Class parrot_admin_StyleControl
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
     Public ubb As New functionubb

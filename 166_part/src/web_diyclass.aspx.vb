@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-Partial Class web_js_web_diyclass
+Partial Public Class web_js_web_diyclass
     Inherits System.Web.UI.Page
     Dim ubb As New functionubb
     Dim diyclass_table, diyclass_mdb As DataTable

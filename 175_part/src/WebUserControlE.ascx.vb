@@ -1,5 +1,5 @@
 Imports System.Data
-Partial Class web_ascx_WebUserControlE
+Partial Public Class web_ascx_WebUserControlE
     Inherits System.Web.UI.UserControl
     Public ubb As New functionubb()
     Public web_wz_nav_tb As DataTable

@@ -2,7 +2,7 @@ Imports System.Web
 Imports System.Data.OleDb
 Imports System.Text.RegularExpressions
 
-Partial Class web_js_web_wz
+Partial Public Class web_js_web_wz
     Inherits System.Web.UI.Page
     Public ubb As New functionubb()
     Public wz_class_string As String

@@ -5,7 +5,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 
-Partial Class web_ascx_WebUserControlU
+Partial Public Class web_ascx_WebUserControlU
     Inherits System.Web.UI.UserControl
      Public ubb As New functionubb
      Public shop_nav_tb As DataTable

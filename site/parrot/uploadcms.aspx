@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="uploadcms.aspx.vb" Inherits="parrot_admin_uploadcms" EnableSessionState="True" %>
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="parrot_admin_uploadcms" EnableSessionState="True" %>
 
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 <html xmlns="http://www.w3.org/1999/xhtml">

@@ -1,0 +1,426 @@
+-- T-SQL schema and seed rows of the site's database (run once by the SQL Server stand-in)
+CREATE TABLE wn_admin (admin_id int IDENTITY(1,1) PRIMARY KEY,
+ admin_name nvarchar(50) NOT NULL DEFAULT '',
+ admin_mima nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE wn_pz (pz_bt int NOT NULL DEFAULT 20,
+ pz_cdk nvarchar(44) NOT NULL DEFAULT '',
+ pz_replace nvarchar(max) NOT NULL DEFAULT '',
+ pz_cn nvarchar(max) NOT NULL DEFAULT '',
+ pz_zhifu nvarchar(max) NOT NULL DEFAULT '',
+ pz_dc nvarchar(255) NOT NULL DEFAULT '',
+ pz_gatherreplace nvarchar(max) NOT NULL DEFAULT '',
+ pz_gatheraction nvarchar(50) NOT NULL DEFAULT '',
+ pz_news_lefttbimg nvarchar(10) NOT NULL DEFAULT 'True',
+ pz_qqappid nvarchar(50) NOT NULL DEFAULT '',
+ pz_qqappkey nvarchar(100) NOT NULL DEFAULT '',
+ pz_tb_id nvarchar(20) NOT NULL DEFAULT '',
+ pz_tb_mima nvarchar(64) NOT NULL DEFAULT '',
+ pz_tb_name nvarchar(100) NOT NULL DEFAULT '',
+ pz_user_gg nvarchar(max) NOT NULL DEFAULT '',
+ pz_userxy nvarchar(max) NOT NULL DEFAULT '',
+ pz_user_add_True nvarchar(max) NOT NULL DEFAULT '');
+CREATE TABLE wn_user (user_id int IDENTITY(1,1) PRIMARY KEY,
+ user_uid nvarchar(50) NOT NULL DEFAULT '',
+ user_mima nvarchar(50) NOT NULL DEFAULT '',
+ user_mimats nvarchar(50) NOT NULL DEFAULT '',
+ user_mimada nvarchar(50) NOT NULL DEFAULT '',
+ user_name nvarchar(50) NOT NULL DEFAULT '',
+ user_sec nvarchar(10) NOT NULL DEFAULT '',
+ user_mial nvarchar(100) NOT NULL DEFAULT '',
+ user_QQ nvarchar(50) NOT NULL DEFAULT '',
+ user_dh nvarchar(50) NOT NULL DEFAULT '',
+ user_yz nvarchar(50) NOT NULL DEFAULT '',
+ user_dz nvarchar(255) NOT NULL DEFAULT '',
+ user_lei int NOT NULL DEFAULT 1,
+ user_grade nvarchar(max) NOT NULL DEFAULT '',
+ user_admingrade nvarchar(max) NOT NULL DEFAULT '',
+ user_recommend_uid nvarchar(50) NOT NULL DEFAULT '',
+ user_jifen int NOT NULL DEFAULT 0,
+ user_redB float NOT NULL DEFAULT 0,
+ user_img nvarchar(255) NOT NULL DEFAULT 'img-28.gif',
+ user_qm nvarchar(250) NOT NULL DEFAULT '',
+ user_pl_admin bit NOT NULL DEFAULT 0,
+ user_qqsdk nvarchar(64) NOT NULL DEFAULT 'False',
+ user_sj datetime NOT NULL DEFAULT GETDATE(),
+ user_login_time datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_user_lei (user_lei_id int IDENTITY(1,1) PRIMARY KEY,
+ user_lei_name nvarchar(50) NOT NULL DEFAULT '',
+ user_lei_jiage float NOT NULL DEFAULT 1,
+ user_lei_grade int NOT NULL DEFAULT 0,
+ user_lei_grade_True bit NOT NULL DEFAULT 0);
+CREATE TABLE wn_user_spread (s_uid int NOT NULL DEFAULT 0,
+ s_ip nvarchar(50) NOT NULL DEFAULT '',
+ s_time nvarchar(10) NOT NULL DEFAULT '');
+CREATE TABLE wn_user_scoring (s_id int IDENTITY(1,1) PRIMARY KEY,
+ s_uid int NOT NULL DEFAULT 0,
+ s_control_scoring nvarchar(20) NOT NULL DEFAULT '',
+ s_explain nvarchar(255) NOT NULL DEFAULT '',
+ s_time datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_user_redblog (log_id int IDENTITY(1,1) PRIMARY KEY,
+ log_user_id int NOT NULL DEFAULT 0,
+ log_explain nvarchar(255) NOT NULL DEFAULT '',
+ log_time datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_user_notepad (user_notepad_id int IDENTITY(1,1) PRIMARY KEY,
+ user_notepad_uid int NOT NULL DEFAULT 0,
+ user_notepad_time nvarchar(20) NOT NULL DEFAULT '',
+ user_notepad_text nvarchar(max) NOT NULL DEFAULT '');
+CREATE TABLE wn_email (email_id int IDENTITY(1,1) PRIMARY KEY,
+ email_my_name nvarchar(50) NOT NULL DEFAULT '',
+ email_your_name nvarchar(50) NOT NULL DEFAULT '',
+ email_name bit NOT NULL DEFAULT 0,
+ email_bt nvarchar(255) NOT NULL DEFAULT '',
+ email_nr nvarchar(max) NOT NULL DEFAULT '',
+ email_verify nvarchar(10) NOT NULL DEFAULT '未读',
+ email_shijian datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_new (new_id int IDENTITY(1,1) PRIMARY KEY,
+ new_flei nvarchar(20) NOT NULL DEFAULT '',
+ new_zlei nvarchar(20) NOT NULL DEFAULT 'False',
+ new_bt nvarchar(255) NOT NULL DEFAULT '',
+ new_catgory nvarchar(50) NOT NULL DEFAULT '',
+ new_bt_color nvarchar(20) NOT NULL DEFAULT '#000000',
+ new_Author nvarchar(50) NOT NULL DEFAULT '',
+ new_url nvarchar(255) NOT NULL DEFAULT 'False',
+ new_image nvarchar(255) NOT NULL DEFAULT 'False',
+ new_nr nvarchar(max) NOT NULL DEFAULT '',
+ new_keywords nvarchar(255) NOT NULL DEFAULT '',
+ new_description nvarchar(255) NOT NULL DEFAULT '',
+ new_tw bit NOT NULL DEFAULT 0,
+ new_ghost bit NOT NULL DEFAULT 0,
+ new_top bit NOT NULL DEFAULT 0,
+ new_pl bit NOT NULL DEFAULT 0,
+ new_jsplay bit NOT NULL DEFAULT 0,
+ new_jspage bit NOT NULL DEFAULT 0,
+ new_verify nvarchar(20) NOT NULL DEFAULT '未审',
+ new_paihang int NOT NULL DEFAULT 0,
+ new_shijian datetime NOT NULL DEFAULT GETDATE(),
+ new_toptime nvarchar(30) NOT NULL DEFAULT '未购买',
+ new_colortime nvarchar(30) NOT NULL DEFAULT '未购买',
+ new_diaocha nvarchar(20) NOT NULL DEFAULT '',
+ new_browse_lei nvarchar(20) NOT NULL DEFAULT '',
+ new_browse nvarchar(max) NOT NULL DEFAULT '',
+ new_browse_jifen float NOT NULL DEFAULT 0,
+ new_annex nvarchar(max) NOT NULL DEFAULT '',
+ new_annex_style nvarchar(20) NOT NULL DEFAULT '');
+CREATE TABLE wn_new_lei (new_lei_id int IDENTITY(1,1) PRIMARY KEY,
+ new_lei_fid int NOT NULL DEFAULT 0,
+ new_lei_pag nvarchar(255) NOT NULL DEFAULT '/0',
+ new_lei_bt nvarchar(100) NOT NULL DEFAULT '',
+ new_lei_catgory nvarchar(255) NOT NULL DEFAULT '',
+ new_lei_px int NOT NULL DEFAULT 0,
+ new_lei_photo nvarchar(5) NOT NULL DEFAULT 'False',
+ new_lei_photo_width int NOT NULL DEFAULT 0,
+ new_lei_photo_height int NOT NULL DEFAULT 0,
+ new_lei_photo_itemcount int NOT NULL DEFAULT 0,
+ new_lei_photo_style int NOT NULL DEFAULT 0,
+ new_lei_tougao nvarchar(20) NOT NULL DEFAULT 'False',
+ new_lei_look nvarchar(20) NOT NULL DEFAULT 'True',
+ new_lei_tougao_sh nvarchar(10) NOT NULL DEFAULT '未审',
+ new_lei_wz nvarchar(20) NOT NULL DEFAULT '',
+ new_lei_jsnumber nvarchar(50) NOT NULL DEFAULT '',
+ new_lei_keywords nvarchar(255) NOT NULL DEFAULT '',
+ new_lei_description nvarchar(255) NOT NULL DEFAULT '',
+ new_lei_formwork nvarchar(max) NOT NULL DEFAULT '',
+ new_lei_diycode nvarchar(max) NOT NULL DEFAULT '',
+ new_lei_annex nvarchar(20) NOT NULL DEFAULT 'False',
+ new_lei_binding_table nvarchar(255) NOT NULL DEFAULT '',
+ new_lei_binding_text nvarchar(255) NOT NULL DEFAULT '',
+ new_lei_topmuch float NOT NULL DEFAULT 0,
+ new_lei_colormuch float NOT NULL DEFAULT 0);
+CREATE TABLE wn_new_pl (pl_id int IDENTITY(1,1) PRIMARY KEY,
+ pl_uid int NOT NULL DEFAULT 0,
+ pl_user_name nvarchar(50) NOT NULL DEFAULT '',
+ pl_nr nvarchar(max) NOT NULL DEFAULT '',
+ pl_hf nvarchar(max) NOT NULL DEFAULT '',
+ pl_shijian datetime NOT NULL DEFAULT GETDATE(),
+ pl_verify nvarchar(10) NOT NULL DEFAULT '未审');
+CREATE TABLE wn_new_dc (wn_dc_id int IDENTITY(1,1) PRIMARY KEY,
+ wn_dc_fid int NOT NULL DEFAULT 0,
+ wn_dc_bt nvarchar(100) NOT NULL DEFAULT '',
+ wn_dc_int int NOT NULL DEFAULT 0);
+CREATE TABLE wn_new_dc_spread (s_uid nvarchar(20) NOT NULL DEFAULT '',
+ s_user nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE wn_new_mood (mood_news_id int NOT NULL DEFAULT 0,
+ mood_user_ip nvarchar(50) NOT NULL DEFAULT '',
+ mood_select_item nvarchar(20) NOT NULL DEFAULT '');
+CREATE TABLE wn_new_caiji (new_caiji_id int IDENTITY(1,1) PRIMARY KEY,
+ new_caiji_name nvarchar(100) NOT NULL DEFAULT '',
+ new_caiji_flei nvarchar(20) NOT NULL DEFAULT '',
+ new_caiji_zlei nvarchar(20) NOT NULL DEFAULT '',
+ new_caiji_paihang nvarchar(10) NOT NULL DEFAULT '0',
+ new_caiji_Author nvarchar(50) NOT NULL DEFAULT '',
+ new_caiji_verify nvarchar(10) NOT NULL DEFAULT '',
+ new_caiji_pl nvarchar(5) NOT NULL DEFAULT 'False',
+ new_caiji_charset nvarchar(20) NOT NULL DEFAULT '',
+ new_caiji_com nvarchar(255) NOT NULL DEFAULT '',
+ new_caiji_newtablesurl nvarchar(255) NOT NULL DEFAULT '',
+ new_caiji_newtablestop nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newtablesfoot nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newtexturl nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newbttop nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newbtfoot nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newnrtop nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newnrfoot nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newnrold nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newnrnew nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newnrdelete nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_addstringtop nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_addstringfoot nvarchar(max) NOT NULL DEFAULT '',
+ new_caiji_newscreate nvarchar(10) NOT NULL DEFAULT 'False',
+ new_caiji_shijian datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_wz (wz_id int IDENTITY(1,1) PRIMARY KEY,
+ wz_bt nvarchar(255) NOT NULL DEFAULT '',
+ wz_url nvarchar(255) NOT NULL DEFAULT 'False',
+ wz_image nvarchar(255) NOT NULL DEFAULT '',
+ wz_nr nvarchar(max) NOT NULL DEFAULT '',
+ wz_index bit NOT NULL DEFAULT 0,
+ wz_category nvarchar(50) NOT NULL DEFAULT '0',
+ wz_dmhtml bit NOT NULL DEFAULT 0,
+ wz_keywords nvarchar(255) NOT NULL DEFAULT '',
+ wz_description nvarchar(255) NOT NULL DEFAULT '',
+ wz_orderby int NOT NULL DEFAULT 0,
+ wz_page bit NOT NULL DEFAULT 0,
+ wz_jsnumber nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE wn_nav (n_id int IDENTITY(1,1) PRIMARY KEY,
+ n_bt nvarchar(100) NOT NULL DEFAULT '',
+ n_url nvarchar(255) NOT NULL DEFAULT '',
+ n_open nvarchar(20) NOT NULL DEFAULT '_self',
+ n_sm nvarchar(255) NOT NULL DEFAULT '',
+ n_fid int NOT NULL DEFAULT 0,
+ n_px int NOT NULL DEFAULT 0);
+CREATE TABLE wn_gg (gg_id int IDENTITY(1,1) PRIMARY KEY,
+ gg_wz nvarchar(50) NOT NULL DEFAULT '',
+ gg_px int NOT NULL DEFAULT 0,
+ gg_fs nvarchar(10) NOT NULL DEFAULT 'photo',
+ gg_url nvarchar(255) NOT NULL DEFAULT '',
+ gg_page nvarchar(255) NOT NULL DEFAULT '',
+ gg_html nvarchar(max) NOT NULL DEFAULT '',
+ gg_sm nvarchar(255) NOT NULL DEFAULT '',
+ gg_jsnumber nvarchar(50) NOT NULL DEFAULT '',
+ gg_look nvarchar(10) NOT NULL DEFAULT '隐藏');
+CREATE TABLE wn_dc (dc_id int IDENTITY(1,1) PRIMARY KEY,
+ dc_bt nvarchar(50) NOT NULL DEFAULT '',
+ dc_jg int NOT NULL DEFAULT 0);
+CREATE TABLE wn_diyclass (class_id int IDENTITY(1,1) PRIMARY KEY,
+ class_name nvarchar(100) NOT NULL DEFAULT '',
+ class_code nvarchar(max) NOT NULL DEFAULT '',
+ class_item nvarchar(50) NOT NULL DEFAULT '',
+ class_category nvarchar(50) NOT NULL DEFAULT '',
+ class_count int NOT NULL DEFAULT 10,
+ class_sqlsing nvarchar(255) NOT NULL DEFAULT '',
+ class_LoseHtml bit NOT NULL DEFAULT 0,
+ class_config nvarchar(10) NOT NULL DEFAULT '',
+ class_timesing nvarchar(50) NOT NULL DEFAULT '',
+ class_time datetime NOT NULL DEFAULT GETDATE(),
+ class_jsnumber nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE wn_form (form_id int IDENTITY(1,1) PRIMARY KEY,
+ form_name nvarchar(100) NOT NULL DEFAULT '',
+ form_from nvarchar(max) NOT NULL DEFAULT '');
+CREATE TABLE wn_form_text (form_text_id int IDENTITY(1,1) PRIMARY KEY,
+ form_text_uid int NOT NULL DEFAULT 0,
+ form_text_text nvarchar(max) NOT NULL DEFAULT '',
+ form_tex_shijian datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_ly (ly_id int IDENTITY(1,1) PRIMARY KEY,
+ ly_lei nvarchar(50) NOT NULL DEFAULT '',
+ ly_bt nvarchar(100) NOT NULL DEFAULT '',
+ ly_name nvarchar(50) NOT NULL DEFAULT '',
+ ly_mail nvarchar(100) NOT NULL DEFAULT '',
+ ly_dh nvarchar(50) NOT NULL DEFAULT '',
+ ly_qq nvarchar(50) NOT NULL DEFAULT '',
+ ly_dz nvarchar(255) NOT NULL DEFAULT '',
+ ly_nr nvarchar(max) NOT NULL DEFAULT '',
+ ly_reply nvarchar(max) NOT NULL DEFAULT '',
+ ly_sj datetime NOT NULL DEFAULT GETDATE(),
+ ly_verify nvarchar(10) NOT NULL DEFAULT '未审');
+CREATE TABLE wn_yq (yq_id int IDENTITY(1,1) PRIMARY KEY,
+ yq_name nvarchar(100) NOT NULL DEFAULT '',
+ yq_dz nvarchar(255) NOT NULL DEFAULT '',
+ yq_lei nvarchar(50) NOT NULL DEFAULT '1',
+ yq_verify nvarchar(10) NOT NULL DEFAULT '未审');
+CREATE TABLE wn_yq_lei (yq_lei_id int IDENTITY(1,1) PRIMARY KEY,
+ yq_lei_name nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE wn_bbs_lei (bbs_lei_id int IDENTITY(1,1) PRIMARY KEY,
+ bbs_lei_name nvarchar(50) NOT NULL DEFAULT '',
+ bbs_lei_color nvarchar(20) NOT NULL DEFAULT '#000000',
+ bbs_lei_img nvarchar(255) NOT NULL DEFAULT '',
+ bbs_lei_catgory nvarchar(255) NOT NULL DEFAULT '',
+ bbs_lei_manage nvarchar(255) NOT NULL DEFAULT '',
+ bbs_lei_px int NOT NULL DEFAULT 0,
+ bbs_lei_time int NOT NULL DEFAULT 0);
+CREATE TABLE wn_bbs_text (bbs_text_id int IDENTITY(1,1) PRIMARY KEY,
+ bbs_text_lei_uid int NOT NULL DEFAULT 0,
+ bbs_text_user_uid nvarchar(50) NOT NULL DEFAULT '',
+ bbs_text_title nvarchar(255) NOT NULL DEFAULT '',
+ bbs_text_catgory nvarchar(50) NOT NULL DEFAULT '',
+ bbs_text_color nvarchar(20) NOT NULL DEFAULT '#000000',
+ bbs_text_nr nvarchar(max) NOT NULL DEFAULT '',
+ bbs_text_ip nvarchar(50) NOT NULL DEFAULT '',
+ bbs_text_top bit NOT NULL DEFAULT 0,
+ bbs_text_essence bit NOT NULL DEFAULT 0,
+ bbs_text_click int NOT NULL DEFAULT 0,
+ bbs_text_time datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_bbs_reply (bbs_reply_id int IDENTITY(1,1) PRIMARY KEY,
+ bbs_reply_lei_id int NOT NULL DEFAULT 0,
+ bbs_reply_text_id int NOT NULL DEFAULT 0,
+ bbs_reply_user_uid nvarchar(50) NOT NULL DEFAULT '',
+ bbs_reply_text nvarchar(max) NOT NULL DEFAULT '',
+ bbs_reply_time datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_cp (cp_id int IDENTITY(1,1) PRIMARY KEY,
+ cp_name nvarchar(255) NOT NULL DEFAULT '',
+ cp_hh nvarchar(50) NOT NULL DEFAULT '',
+ cp_flei nvarchar(20) NOT NULL DEFAULT '',
+ cp_zlei nvarchar(20) NOT NULL DEFAULT '',
+ cp_pp_flei nvarchar(20) NOT NULL DEFAULT 'False',
+ cp_pp_zlei nvarchar(20) NOT NULL DEFAULT 'False',
+ cp_jg float NOT NULL DEFAULT 0,
+ cp_tjjg float NOT NULL DEFAULT 0,
+ cp_yf float NOT NULL DEFAULT 0,
+ cp_tj bit NOT NULL DEFAULT 0,
+ cp_zt bit NOT NULL DEFAULT 0,
+ cp_newzt bit NOT NULL DEFAULT 0,
+ cp_goodzt bit NOT NULL DEFAULT 0,
+ cp_hotzt bit NOT NULL DEFAULT 0,
+ cp_vipdz bit NOT NULL DEFAULT 0,
+ cp_ss nvarchar(50) NOT NULL DEFAULT '',
+ cp_bz nvarchar(255) NOT NULL DEFAULT '',
+ cp_cs nvarchar(50) NOT NULL DEFAULT '',
+ cp_nr nvarchar(max) NOT NULL DEFAULT '',
+ cp_image nvarchar(255) NOT NULL DEFAULT 'noimage.jpg',
+ cp_shop_url nvarchar(255) NOT NULL DEFAULT 'False',
+ cp_keywords nvarchar(255) NOT NULL DEFAULT '',
+ cp_description nvarchar(255) NOT NULL DEFAULT '',
+ cp_annex nvarchar(max) NOT NULL DEFAULT '',
+ cp_verify nvarchar(10) NOT NULL DEFAULT '上架',
+ cp_sj datetime NOT NULL DEFAULT GETDATE(),
+ cp_zt_px datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_cp_lei (cp_lei_id int IDENTITY(1,1) PRIMARY KEY,
+ cp_lei_bt nvarchar(100) NOT NULL DEFAULT '',
+ cp_lei_fid int NOT NULL DEFAULT 0,
+ cp_lei_px int NOT NULL DEFAULT 0,
+ cp_lei_photo nvarchar(255) NOT NULL DEFAULT '',
+ cp_lei_guanggao nvarchar(255) NOT NULL DEFAULT '',
+ cp_lei_guanggao_text nvarchar(max) NOT NULL DEFAULT '',
+ cp_lei_gg_img_showmap nvarchar(20) NOT NULL DEFAULT '',
+ cp_lei_jsnumber nvarchar(50) NOT NULL DEFAULT '',
+ cp_lei_category nvarchar(50) NOT NULL DEFAULT '',
+ cp_lei_annex nvarchar(20) NOT NULL DEFAULT 'False',
+ cp_lei_index bit NOT NULL DEFAULT 0,
+ cp_lei_verify nvarchar(10) NOT NULL DEFAULT '显示');
+CREATE TABLE wn_cp_pp_lei (cp_pp_lei_id int IDENTITY(1,1) PRIMARY KEY,
+ cp_pp_lei_bt nvarchar(100) NOT NULL DEFAULT '',
+ cp_pp_lei_photo nvarchar(255) NOT NULL DEFAULT '',
+ cp_pp_lei_px int NOT NULL DEFAULT 0,
+ cp_pp_lei_fid int NOT NULL DEFAULT 0);
+CREATE TABLE wn_cp_pl (pl_id int IDENTITY(1,1) PRIMARY KEY,
+ pl_uid int NOT NULL DEFAULT 0,
+ pl_user_name nvarchar(50) NOT NULL DEFAULT '',
+ pl_nr nvarchar(max) NOT NULL DEFAULT '',
+ pl_hf nvarchar(max) NOT NULL DEFAULT '',
+ pl_shijian datetime NOT NULL DEFAULT GETDATE(),
+ pl_verify nvarchar(10) NOT NULL DEFAULT '未审');
+CREATE TABLE wn_cp_dd (dd_id int IDENTITY(1,1) PRIMARY KEY,
+ dd_uid nvarchar(64) NOT NULL DEFAULT '',
+ dd_Platform_uid nvarchar(64) NOT NULL DEFAULT '',
+ dd_name nvarchar(255) NOT NULL DEFAULT '',
+ dd_hh nvarchar(max) NOT NULL DEFAULT '',
+ dd_sl int NOT NULL DEFAULT 1,
+ dd_dh nvarchar(50) NOT NULL DEFAULT '',
+ dd_qq nvarchar(50) NOT NULL DEFAULT '',
+ dd_yp nvarchar(50) NOT NULL DEFAULT '',
+ dd_email nvarchar(100) NOT NULL DEFAULT '',
+ dd_dz nvarchar(255) NOT NULL DEFAULT '',
+ dd_xm nvarchar(50) NOT NULL DEFAULT '',
+ dd_sgname nvarchar(50) NOT NULL DEFAULT '',
+ dd_nr nvarchar(max) NOT NULL DEFAULT '',
+ dd_cp_id nvarchar(20) NOT NULL DEFAULT '',
+ dd_cp_jg float NOT NULL DEFAULT 0,
+ dd_cp_yf float NOT NULL DEFAULT 0,
+ dd_cp_hj float NOT NULL DEFAULT 0,
+ dd_fkfs nvarchar(20) NOT NULL DEFAULT '',
+ dd_fkfs_select nvarchar(50) NOT NULL DEFAULT '',
+ dd_zhifu nvarchar(10) NOT NULL DEFAULT '0',
+ dd_goods nvarchar(255) NOT NULL DEFAULT 'False',
+ dd_goods_quantity nvarchar(255) NOT NULL DEFAULT '(dd_cp_jg*dd_sl+dd_cp_yf)',
+ dd_sj datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_goods (g_id int IDENTITY(1,1) PRIMARY KEY,
+ g_name nvarchar(100) NOT NULL DEFAULT '',
+ g_img_url nvarchar(255) NOT NULL DEFAULT '',
+ g_site nvarchar(20) NOT NULL DEFAULT '',
+ g_manner nvarchar(20) NOT NULL DEFAULT '',
+ g_equation nvarchar(20) NOT NULL DEFAULT '',
+ g_quantity float NOT NULL DEFAULT 0,
+ g_effective_time datetime NOT NULL DEFAULT GETDATE(),
+ g_user_id nvarchar(20) NOT NULL DEFAULT '未发放',
+ g_outuser_time nvarchar(30) NOT NULL DEFAULT '未发放',
+ g_effective nvarchar(10) NOT NULL DEFAULT '有效',
+ g_use_time nvarchar(30) NOT NULL DEFAULT '',
+ g_use_fw float NOT NULL DEFAULT 0);
+CREATE TABLE wn_Customer_online (cust_ip nvarchar(50) NOT NULL DEFAULT '',
+ cust_online bit NOT NULL DEFAULT 0,
+ cust_lastpublishtime datetime NOT NULL DEFAULT GETDATE(),
+ cust_information_form bit NOT NULL DEFAULT 0);
+CREATE TABLE wn_Customer_text (info_id int IDENTITY(1,1) PRIMARY KEY,
+ info_name nvarchar(255) NOT NULL DEFAULT '',
+ info_ip nvarchar(50) NOT NULL DEFAULT '',
+ info_text nvarchar(max) NOT NULL DEFAULT '',
+ info_time datetime NOT NULL DEFAULT GETDATE());
+CREATE TABLE wn_Customer_auto (auto_id int IDENTITY(1,1) PRIMARY KEY,
+ auto_key nvarchar(255) NOT NULL DEFAULT '',
+ auto_txt nvarchar(max) NOT NULL DEFAULT '',
+ auto_time datetime NOT NULL DEFAULT GETDATE());
+INSERT INTO wn_admin (admin_name,admin_mima) VALUES ('admin','admin');
+INSERT INTO wn_pz (pz_bt,pz_cdk,pz_replace,pz_cn,pz_zhifu,pz_dc,pz_gatherreplace,pz_gatheraction,pz_news_lefttbimg,pz_qqappid,pz_qqappkey,pz_tb_id,pz_tb_mima,pz_tb_name,pz_user_gg,pz_userxy,pz_user_add_True) VALUES (20,'','',N'<p>客服电话：010-00000000</p>',N'<p>支持支付宝、货到付款、红币支付。</p>',N'您对本站的印象如何？','',N'True','True','','','2088000000000000','k3v9x2m7q4w8z1c6b5n0a7s2d9f4g1h8','shop@example.com',N'<p>欢迎加入本站会员。</p>',N'<p>注册即表示您同意遵守本站的各项规定。</p>',N'<p>注册成功，欢迎您的加入！</p>');
+INSERT INTO wn_user_lei (user_lei_name,user_lei_jiage,user_lei_grade,user_lei_grade_True) VALUES (N'普通会员',1,0,0);
+INSERT INTO wn_user_lei (user_lei_name,user_lei_jiage,user_lei_grade,user_lei_grade_True) VALUES (N'VIP会员',0.9,1000,0);
+INSERT INTO wn_user (user_uid,user_mima,user_mimats,user_mimada,user_name,user_sec,user_mial,user_lei) VALUES ('test','test123',N'我的账号',N'test',N'测试会员',N'男','test@example.com',1);
+INSERT INTO wn_new_lei (new_lei_fid,new_lei_pag,new_lei_bt,new_lei_catgory,new_lei_px,new_lei_photo,new_lei_photo_width,new_lei_photo_height,new_lei_photo_itemcount,new_lei_photo_style,new_lei_tougao,new_lei_look,new_lei_tougao_sh,new_lei_wz,new_lei_annex) VALUES (0,'/0',N'新闻中心',N'原创|转载',1,'False',120,90,4,0,'False','True',N'未审',N'首页大栏目','False');
+INSERT INTO wn_new_lei (new_lei_fid,new_lei_pag,new_lei_bt,new_lei_catgory,new_lei_px,new_lei_photo,new_lei_photo_width,new_lei_photo_height,new_lei_photo_itemcount,new_lei_photo_style,new_lei_tougao,new_lei_look,new_lei_tougao_sh,new_lei_wz,new_lei_annex) VALUES (0,'/0',N'公司动态','',2,'False',120,90,4,0,'1','True',N'未审',N'首页小栏目','False');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第01期：示例文章标题','admin',N'<p>这是第1篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第01期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第02期：示例文章标题','admin',N'<p>这是第2篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第02期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第03期：示例文章标题','admin',N'<p>这是第3篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第03期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第04期：示例文章标题','admin',N'<p>这是第4篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第04期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第05期：示例文章标题','admin',N'<p>这是第5篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第05期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第06期：示例文章标题','admin',N'<p>这是第6篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第06期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第07期：示例文章标题','admin',N'<p>这是第7篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第07期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第08期：示例文章标题','admin',N'<p>这是第8篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第08期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第09期：示例文章标题','admin',N'<p>这是第9篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第09期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第10期：示例文章标题','admin',N'<p>这是第10篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第10期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第11期：示例文章标题','admin',N'<p>这是第11篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第11期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第12期：示例文章标题','admin',N'<p>这是第12篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第12期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第13期：示例文章标题','admin',N'<p>这是第13篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第13期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第14期：示例文章标题','admin',N'<p>这是第14篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第14期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第15期：示例文章标题','admin',N'<p>这是第15篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第15期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第16期：示例文章标题','admin',N'<p>这是第16篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第16期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第17期：示例文章标题','admin',N'<p>这是第17篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第17期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第18期：示例文章标题','admin',N'<p>这是第18篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第18期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第19期：示例文章标题','admin',N'<p>这是第19篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第19期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第20期：示例文章标题','admin',N'<p>这是第20篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第20期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第21期：示例文章标题','admin',N'<p>这是第21篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第21期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第22期：示例文章标题','admin',N'<p>这是第22篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第22期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第23期：示例文章标题','admin',N'<p>这是第23篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第23期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第24期：示例文章标题','admin',N'<p>这是第24篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第24期',1,N'已审','');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_keywords,new_description,new_pl,new_verify,new_diaocha) VALUES ('1',N'新闻中心第25期：示例文章标题','admin',N'<p>这是第25篇示例文章的正文。</p>',N'新闻中心',N'新闻中心第25期',1,N'已审','1');
+INSERT INTO wn_new (new_flei,new_bt,new_Author,new_nr,new_pl,new_verify) VALUES ('2',N'公司动态：示例文章','admin',N'<p>公司动态示例正文。</p>',1,N'已审');
+INSERT INTO wn_new_dc (wn_dc_fid,wn_dc_bt) VALUES (0,N'您觉得这篇文章怎么样？');
+INSERT INTO wn_new_dc (wn_dc_fid,wn_dc_bt) VALUES (1,N'很有帮助');
+INSERT INTO wn_new_dc (wn_dc_fid,wn_dc_bt) VALUES (1,N'一般');
+INSERT INTO wn_new_dc (wn_dc_fid,wn_dc_bt) VALUES (1,N'没有帮助');
+INSERT INTO wn_dc (dc_bt) VALUES (N'非常满意');
+INSERT INTO wn_dc (dc_bt) VALUES (N'满意');
+INSERT INTO wn_dc (dc_bt) VALUES (N'一般');
+INSERT INTO wn_wz (wz_bt,wz_url,wz_image,wz_nr,wz_index,wz_category,wz_dmhtml,wz_orderby,wz_page) VALUES (N'关于我们','False','',N'<p>这里是公司简介示例内容。</p>',1,'0',0,1,0);
+INSERT INTO wn_form (form_name,form_from) VALUES (N'在线咨询',N'姓名,文本单行,200,22,|性别,单选菜单,100,22,男;女|咨询内容,文本多行,300,80,');
+INSERT INTO wn_cp_lei (cp_lei_bt,cp_lei_fid,cp_lei_px,cp_lei_annex,cp_lei_verify) VALUES (N'数码产品',0,1,'False',N'显示');
+INSERT INTO wn_cp_pp_lei (cp_pp_lei_bt,cp_pp_lei_photo,cp_pp_lei_px,cp_pp_lei_fid) VALUES (N'示例品牌','',1,0);
+INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_zlei,cp_pp_flei,cp_pp_zlei,cp_jg,cp_tjjg,cp_yf,cp_tj,cp_zt,cp_newzt,cp_goodzt,cp_hotzt,cp_ss,cp_bz,cp_cs,cp_nr,cp_image,cp_shop_url,cp_keywords,cp_description,cp_verify) VALUES (N'无线鼠标','SP001','1','','1','',59,0,10,0,1,1,1,1,N'现货',N'无线鼠标示例商品',N'标准款',N'<p>无线鼠标的详细介绍。</p>','noimage.jpg','False',N'无线鼠标',N'无线鼠标',N'上架');
+INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_zlei,cp_pp_flei,cp_pp_zlei,cp_jg,cp_tjjg,cp_yf,cp_tj,cp_zt,cp_newzt,cp_goodzt,cp_hotzt,cp_ss,cp_bz,cp_cs,cp_nr,cp_image,cp_shop_url,cp_keywords,cp_description,cp_verify) VALUES (N'机械键盘','SP002','1','','1','',299,0,10,0,1,1,1,1,N'现货',N'机械键盘示例商品',N'标准款',N'<p>机械键盘的详细介绍。</p>','noimage.jpg','False',N'机械键盘',N'机械键盘',N'上架');
+INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_zlei,cp_pp_flei,cp_pp_zlei,cp_jg,cp_tjjg,cp_yf,cp_tj,cp_zt,cp_newzt,cp_goodzt,cp_hotzt,cp_ss,cp_bz,cp_cs,cp_nr,cp_image,cp_shop_url,cp_keywords,cp_description,cp_verify) VALUES (N'蓝牙耳机','SP003','1','','1','',199,0,10,0,1,1,1,1,N'现货',N'蓝牙耳机示例商品',N'标准款',N'<p>蓝牙耳机的详细介绍。</p>','noimage.jpg','False',N'蓝牙耳机',N'蓝牙耳机',N'上架');
+INSERT INTO wn_bbs_lei (bbs_lei_name,bbs_lei_color,bbs_lei_img,bbs_lei_catgory,bbs_lei_manage,bbs_lei_px,bbs_lei_time) VALUES (N'综合讨论','#000000','',N'讨论|求助|分享','',1,1);
+INSERT INTO wn_bbs_text (bbs_text_lei_uid,bbs_text_user_uid,bbs_text_title,bbs_text_catgory,bbs_text_color,bbs_text_nr,bbs_text_ip) VALUES (1,'test',N'欢迎来到本站论坛',N'讨论','#000000',N'<p>大家好，这是第一个主题。</p>','127.0.0.1');
+INSERT INTO wn_bbs_reply (bbs_reply_lei_id,bbs_reply_text_id,bbs_reply_user_uid,bbs_reply_text) VALUES (1,1,'test',N'<p>欢迎欢迎！</p>');
+INSERT INTO wn_yq_lei (yq_lei_name) VALUES (N'友情链接');
+INSERT INTO wn_yq (yq_name,yq_dz,yq_lei,yq_verify) VALUES (N'示例网站','http://127.0.0.1/','1',N'已审');
+INSERT INTO wn_gg (gg_wz,gg_px,gg_fs,gg_url,gg_page,gg_html,gg_sm,gg_jsnumber,gg_look) VALUES (N'首页L-1',1,'html','','',N'<p>广告位招租</p>',N'首页左侧广告','',N'显示');
+INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'网站首页','index.aspx','_self','',0,1);
+INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'新闻中心','news_tables.aspx?new_lei=1','_self','',0,2);
+INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线商城','shop_tables.aspx','_self','',0,3);
+INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线留言','message.aspx','_self','',0,4);

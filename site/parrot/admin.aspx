@@ -1,0 +1,1 @@
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="parrot_admin" EnableSessionState="True" %>

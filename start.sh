@@ -1,0 +1,36 @@
+#!/usr/bin/env bash
+# Starts the site on 127.0.0.1: the SQL Server stand-in, Mono's FastCGI server and nginx. Ctrl-C stops them.
+# Settings (environment): PORT (8080), DB_PORT (14330), SITE_DIR (./site), DB_FILE ($SITE_DIR/App_Data/site.db), NO_BUILD=1 skips the build.
+set -e
+root=$(cd "$(dirname "$0")" && pwd)
+site=$(cd "${SITE_DIR:-$root/site}" && pwd)
+port=${PORT:-8080}; dbport=${DB_PORT:-14330}; db=${DB_FILE:-$site/App_Data/site.db}
+run=$(mktemp -d)
+trap 'kill $(jobs -p) 2>/dev/null; wait; rm -rf "$run"' EXIT
+trap 'exit 0' INT TERM
+if [ -z "$NO_BUILD" ]; then
+  dotnet build "$root/App.vbproj" -nologo -v q
+  dotnet build "$root/stubs/sqlserver" -nologo -v q -o "$root/stubs/sqlserver/bin/out"
+fi
+sed -i "s|<parrot3>.*</parrot3>|<parrot3>127.0.0.1,$dbport</parrot3>|" "$site/webconfig"
+dotnet "$root/stubs/sqlserver/bin/out/sqlserver.dll" "$dbport" "$db" "$site/App_Data/schema.sql" &
+PATH="$root/stubs:$PATH" MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$site" /socket=unix:"$run/mono.sock" /printlog=false &
+cat > "$run/nginx.conf" <<CONF
+daemon off; master_process off; pid $run/nginx.pid; error_log $run/error.log;
+events { worker_connections 64; }
+http {
+  include /etc/nginx/mime.types; access_log off; client_max_body_size 20m;
+  client_body_temp_path $run; fastcgi_temp_path $run; proxy_temp_path $run; uwsgi_temp_path $run; scgi_temp_path $run;
+  server {
+    listen 127.0.0.1:$port; root $site; index index.aspx;
+    location ~* ^/(webconfig|web_xml/|App_Data/|bin/) { return 404; }
+    location ~* \.(aspx|ashx|asmx|axd)\$ {
+      include /etc/nginx/fastcgi_params; fastcgi_param PATH_INFO ""; fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
+      fastcgi_pass unix:$run/mono.sock; fastcgi_read_timeout 600;
+    }
+  }
+}
+CONF
+nginx -c "$run/nginx.conf" -p "$run" &
+echo "site: http://127.0.0.1:$port/"
+wait

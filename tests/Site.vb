@@ -1,0 +1,105 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+
+' Starts the site (start.sh) on free loopback ports over a copy of site/ with a fresh database, and stops it.
+Public Class SiteFixture
+    Implements IDisposable
+    Public ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../.."))
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly BaseUrl As String
+    Private ReadOnly proc As Process
+
+    Public Sub New()
+        Process.Start("cp", {"-r", Path.Combine(Root, "site"), Dir}).WaitForExit()
+        File.Delete(Path.Combine(Dir, "App_Data/site.db"))
+        Dim port = FreePort()
+        BaseUrl = "http://127.0.0.1:" & port & "/"
+        Dim psi As New ProcessStartInfo("bash", {Path.Combine(Root, "start.sh")})
+        psi.Environment("NO_BUILD") = "1"
+        psi.Environment("SITE_DIR") = Dir
+        psi.Environment("PORT") = port.ToString()
+        psi.Environment("DB_PORT") = FreePort().ToString()
+        psi.Environment("DB_FILE") = Path.Combine(Dir, "App_Data/site.db")
+        proc = Process.Start(psi)
+        Using c As New HttpClient()
+            For i = 1 To 120
+                Try
+                    c.GetAsync(BaseUrl & "parrot/admin.aspx").Result.EnsureSuccessStatusCode()
+                    Exit For
+                Catch ex As Exception
+                    Threading.Thread.Sleep(1000)
+                End Try
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+    End Function
+
+    ' A new visitor: its own cookies (session).
+    Public Function Visitor() As Browser
+        Return New Browser(BaseUrl)
+    End Function
+
+    ' Rows of a query on the site's database file.
+    Public Function Rows(sql As String) As List(Of Dictionary(Of String, Object))
+        Rows = New List(Of Dictionary(Of String, Object))
+        Using c As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Dir, "App_Data/site.db"))
+            c.Open()
+            Dim cmd = c.CreateCommand()
+            cmd.CommandText = sql
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    Dim d As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+                    For i = 0 To r.FieldCount - 1
+                        d(r.GetName(i)) = r.GetValue(i)
+                    Next
+                    Rows.Add(d)
+                End While
+            End Using
+        End Using
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        proc.Kill(True)
+        proc.WaitForExit()
+        Directory.Delete(Dir, True)
+    End Sub
+End Class
+
+<CollectionDefinition("site")>
+Public Class SiteCollection
+    Implements ICollectionFixture(Of SiteFixture)
+End Class
+
+' A visitor's browser: GET, and POST of a page's form with its hidden fields.
+Public Class Browser
+    Private ReadOnly client As HttpClient
+    Public Html As String = ""
+
+    Public Sub New(baseUrl As String)
+        client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()}) With {.BaseAddress = New Uri(baseUrl), .Timeout = TimeSpan.FromMinutes(5)}
+    End Sub
+
+    Public Function [Get](url As String) As String
+        Html = client.GetStringAsync(url).Result
+        Return Html
+    End Function
+
+    ' Posts the form of the page last read (hidden fields kept) to url, with the given fields.
+    Public Function Post(url As String, fields As Dictionary(Of String, String)) As String
+        Dim form As New Dictionary(Of String, String)
+        For Each m As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
+            form(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
+        Next
+        For Each kv In fields
+            form(kv.Key) = kv.Value
+        Next
+        Html = client.PostAsync(url, New FormUrlEncodedContent(form)).Result.Content.ReadAsStringAsync().Result
+        Return Html
+    End Function
+End Class
