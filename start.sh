@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Starts the site on 127.0.0.1: the SQL Server stand-in, Mono's FastCGI server and nginx. Ctrl-C stops them.
-# Settings (environment): PORT (8080), DB_PORT (14330), SITE_DIR (./site), DB_FILE ($SITE_DIR/App_Data/site.db), NO_BUILD=1 skips the build.
+# Settings (environment): PORT (8080), DB_PORT (14330), SITE_DIR (./site), DB_FILE ($SITE_DIR/App_Data/site.db), MAIL_DIR (mailbox of the mail server on 127.0.0.1:25), NO_BUILD=1 skips the build.
 set -e
 root=$(cd "$(dirname "$0")" && pwd)
 site=$(cd "${SITE_DIR:-$root/site}" && pwd)
@@ -10,10 +10,12 @@ trap 'kill $(jobs -p) 2>/dev/null; wait; rm -rf "$run"' EXIT
 trap 'exit 0' INT TERM
 if [ -z "$NO_BUILD" ]; then
   dotnet build "$root/App.vbproj" -nologo -v q
-  dotnet build "$root/stubs/sqlserver" -nologo -v q -o "$root/stubs/sqlserver/bin/out"
+  dotnet build "$root/stubs/sqlserver" -nologo -v q
 fi
 sed -i "s|<parrot3>.*</parrot3>|<parrot3>127.0.0.1,$dbport</parrot3>|" "$site/webconfig"
-dotnet "$root/stubs/sqlserver/bin/out/sqlserver.dll" "$dbport" "$db" "$site/App_Data/schema.sql" &
+dotnet run --no-build --project "$root/stubs/sqlserver" -- "$dbport" "$db" "$site/App_Data/schema.sql" &
+mail=${MAIL_DIR:-$run/mail}; mkdir -p "$mail"
+/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$mail" 2>/dev/null &
 PATH="$root/stubs:$PATH" MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$site" /socket=unix:"$run/mono.sock" /printlog=false &
 cat > "$run/nginx.conf" <<CONF
 daemon off; master_process off; pid $run/nginx.pid; error_log $run/error.log;

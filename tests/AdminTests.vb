@@ -11,7 +11,7 @@ Public Class AdminTests
         For Each page In IO.Directory.GetFiles(IO.Path.Combine(site.Dir, "parrot"), "*.aspx")
             Dim name = IO.Path.GetFileName(page)
             If name = "index.aspx" OrElse name = "uploadcms.aspx" Then Continue For
-            Assert.Contains("程序被非法修改", site.Visitor().Get("parrot/" & name))
+            Assert.True(site.Visitor().Get("parrot/" & name).Contains("程序被非法修改"), name)
         Next
     End Sub
 End Class

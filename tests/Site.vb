@@ -20,6 +20,7 @@ Public Class SiteFixture
         psi.Environment("PORT") = port.ToString()
         psi.Environment("DB_PORT") = FreePort().ToString()
         psi.Environment("DB_FILE") = Path.Combine(Dir, "App_Data/site.db")
+        psi.Environment("MAIL_DIR") = Path.Combine(Dir, "mail")
         proc = Process.Start(psi)
         Using c As New HttpClient()
             For i = 1 To 120
@@ -101,5 +102,23 @@ Public Class Browser
         Next
         Html = client.PostAsync(url, New FormUrlEncodedContent(form)).Result.Content.ReadAsStringAsync().Result
         Return Html
+    End Function
+
+    ' GETs the captcha in this visitor's session and reads its 4 digits (web_aspx/web_captcha.aspx: 5x7 glyphs scaled 3x, 84x29 BMP).
+    Public Function Captcha() As String
+        Const g = "EHJLPHE4C4444EEH1248VV2421HE26AIV22VGU11HE68GUHHEV124888EHHEHHEEHHF12C"
+        Dim b = client.GetByteArrayAsync("web_aspx/web_captcha.aspx").Result
+        Captcha = ""
+        For i = 0 To 3
+            Dim s = ""
+            For r = 0 To 6
+                Dim v = 0
+                For c = 0 To 4
+                    v = v * 2 + If(b(54 + ((23 - 3 * r) * 84 + 5 + 20 * i + 3 * c) * 3) < 128, 1, 0)
+                Next
+                s &= "0123456789ABCDEFGHIJKLMNOPQRSTUV"(v)
+            Next
+            Captcha &= g.IndexOf(s) \ 7
+        Next
     End Function
 End Class
