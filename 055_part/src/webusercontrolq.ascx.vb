@@ -39,7 +39,7 @@ Partial Public Class web_ascx_WebUserControlQ
                     web_tj = sql_string(ubb.query_string("new_lei"))
                 Else
                     Dim new_lei_id As String() = ubb.tables("select * from wn_new_lei where new_lei_id=" & sql_id(ubb.query_string("new_lei"))).rows(0).item("new_lei_pag").ToString.Remove(0, 1).Split("/"c)
-                    web_tj = sql_string(ubb.query_string(new_lei_id(0)))
+                    web_tj = sql_string(new_lei_id(0))
                 End If
             Catch ex As Exception
             End Try

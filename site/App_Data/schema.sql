@@ -415,7 +415,7 @@ INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_zlei,cp_pp_flei,cp_pp_zlei,cp_jg,cp_
 INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_zlei,cp_pp_flei,cp_pp_zlei,cp_jg,cp_tjjg,cp_yf,cp_tj,cp_zt,cp_newzt,cp_goodzt,cp_hotzt,cp_ss,cp_bz,cp_cs,cp_nr,cp_image,cp_shop_url,cp_keywords,cp_description,cp_verify) VALUES (N'机械键盘','SP002','1','','1','',299,0,10,0,1,1,1,1,N'现货',N'机械键盘示例商品',N'标准款',N'<p>机械键盘的详细介绍。</p>','noimage.jpg','False',N'机械键盘',N'机械键盘',N'上架');
 INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_zlei,cp_pp_flei,cp_pp_zlei,cp_jg,cp_tjjg,cp_yf,cp_tj,cp_zt,cp_newzt,cp_goodzt,cp_hotzt,cp_ss,cp_bz,cp_cs,cp_nr,cp_image,cp_shop_url,cp_keywords,cp_description,cp_verify) VALUES (N'蓝牙耳机','SP003','1','','1','',199,0,10,0,1,1,1,1,N'现货',N'蓝牙耳机示例商品',N'标准款',N'<p>蓝牙耳机的详细介绍。</p>','noimage.jpg','False',N'蓝牙耳机',N'蓝牙耳机',N'上架');
 INSERT INTO wn_bbs_lei (bbs_lei_name,bbs_lei_color,bbs_lei_img,bbs_lei_catgory,bbs_lei_manage,bbs_lei_px,bbs_lei_time) VALUES (N'综合讨论','#000000','',N'讨论|求助|分享','',1,1);
-INSERT INTO wn_bbs_text (bbs_text_lei_uid,bbs_text_user_uid,bbs_text_title,bbs_text_catgory,bbs_text_color,bbs_text_nr,bbs_text_ip) VALUES (1,'test',N'欢迎来到本站论坛',N'讨论','#000000',N'<p>大家好，这是第一个主题。</p>','127.0.0.1');
+INSERT INTO wn_bbs_text (bbs_text_lei_uid,bbs_text_user_uid,bbs_text_title,bbs_text_catgory,bbs_text_color,bbs_text_nr,bbs_text_ip) VALUES (1,'test',N'欢迎来到本站论坛',N'讨论','#000000',N'<p>大家好，这是第一个主题。</p>','');
 INSERT INTO wn_bbs_reply (bbs_reply_lei_id,bbs_reply_text_id,bbs_reply_user_uid,bbs_reply_text) VALUES (1,1,'test',N'<p>欢迎欢迎！</p>');
 INSERT INTO wn_yq_lei (yq_lei_name) VALUES (N'友情链接');
 INSERT INTO wn_yq (yq_name,yq_dz,yq_lei,yq_verify) VALUES (N'示例网站','http://127.0.0.1/','1',N'已审');
@@ -424,3 +424,6 @@ INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'网站首页','
 INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'新闻中心','news_tables.aspx?new_lei=1','_self','',0,2);
 INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线商城','shop_tables.aspx','_self','',0,3);
 INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线留言','message.aspx','_self','',0,4);
+INSERT INTO wn_diyclass (class_name,class_code,class_item,class_category,class_count,class_sqlsing,class_LoseHtml,class_config,class_timesing,class_jsnumber) VALUES (N'最新文章',N'<li>[链接][标题][/链接] [时间]</li>','wn_new',N'所有类别',5,N'order by new_id desc',0,'For','yyyy-MM-dd','');
+INSERT INTO wn_ly (ly_lei,ly_bt,ly_name,ly_nr,ly_reply,ly_verify) VALUES (N'咨询',N'欢迎留言',N'访客',N'网站很好用，期待更多内容。',N'谢谢支持！',N'已审');
+INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线咨询','UserForm.aspx?id=1','_self','',0,5);

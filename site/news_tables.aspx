@@ -1,0 +1,1 @@
+News_tables.aspx

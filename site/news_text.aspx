@@ -1,0 +1,1 @@
+News_text.aspx

@@ -1,0 +1,1 @@
+Shoptrolley.aspx
