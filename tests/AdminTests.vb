@@ -11,7 +11,7 @@ Public Class AdminTests
         For Each page In IO.Directory.GetFiles(IO.Path.Combine(site.Dir, "parrot"), "*.aspx")
             Dim name = IO.Path.GetFileName(page)
             If name = "index.aspx" OrElse name = "uploadcms.aspx" Then Continue For
-            If {"admin_Customer_auto.aspx", "admin_Customerserver_add.aspx", "admin_nav.aspx"}.Contains(name) Then Continue For ' their code has no licence check
+            If {"admin_Customer_auto.aspx", "admin_Customerserver_add.aspx", "admin_nav.aspx", "admin_news_gather_replace.aspx", "web_news_gather_action.aspx", "admin_email_add.aspx", "admin_changpin.aspx", "admin_ddadd.aspx", "admin_update_youqing.aspx"}.Contains(name) Then Continue For ' their code has no licence check
             Assert.True(site.Visitor().Get("parrot/" & name).Contains("程序被非法修改"), name)
         Next
     End Sub
@@ -53,5 +53,67 @@ Public Class AdminTests
         Dim row = site.Rows("select n_url, n_open, n_fid from wn_nav where n_bt='" & name & "'").Single()
         Assert.Equal("http://nav.example/", CStr(row("n_url")))
         Assert.Equal("_blank", CStr(row("n_open")))
+    End Sub
+    ' Gathering word list (no licence check in its code): the posted list is stored.
+    <Fact>
+    Public Sub GatherReplaceWordsAreSaved()
+        Dim v = site.Visitor(), words = "w" & Guid.NewGuid().ToString("N").Substring(0, 8) & ",替换词"
+        v.Get("parrot/admin_news_gather_replace.aspx")
+        Assert.Contains("词库更新成功", v.Post("parrot/admin_news_gather_replace.aspx", New Dictionary(Of String, String) From {{"pz_gatherreplace", words}, {"gather_replace_ok", "保存词库"}}))
+        Assert.Equal(words, CStr(site.Rows("select pz_gatherreplace from wn_pz").First()("pz_gatherreplace")))
+    End Sub
+
+    ' Running a gathering rule (no licence check): the list page on this site is read and each linked article becomes a wn_new row.
+    <Fact>
+    Public Sub GatheringRuleInsertsTheLinkedArticles()
+        Dim key = "g" & Guid.NewGuid().ToString("N").Substring(0, 8), host = site.BaseUrl.TrimEnd("/"c)
+        IO.File.WriteAllText(IO.Path.Combine(site.Dir, "html", key & "_list.html"), "<div id=""list""><a href=""/html/" & key & "_1.html"">1</a></div>")
+        IO.File.WriteAllText(IO.Path.Combine(site.Dir, "html", key & "_1.html"), "<h1>" & key & "标题</h1><div id=""nr""><p>正文</p></div>")
+        site.Rows("insert into wn_new_caiji(new_caiji_name,new_caiji_flei,new_caiji_author,new_caiji_verify,new_caiji_pl,new_caiji_charset,new_caiji_com,new_caiji_newtablesurl,new_caiji_newtablestop,new_caiji_newtablesfoot,new_caiji_newtexturl,new_caiji_newbttop,new_caiji_newbtfoot,new_caiji_newnrtop,new_caiji_newnrfoot) values('" & key & "','1','admin','已审','True','utf-8','" & host & "','" & host & "/html/" & key & "_list.html','<div id=""list"">','</div>','/html/" & key & "_\d\.html','<h1>','</h1>','<div id=""nr"">','</div>')")
+        Dim id = site.Rows("select new_caiji_id from wn_new_caiji where new_caiji_name='" & key & "'").Single()("new_caiji_id")
+        Assert.Contains("数据采集完成", site.Visitor().Get("parrot/web_news_gather_action.aspx?id=" & id))
+        Assert.Equal("<p>正文</p>", CStr(site.Rows("select new_nr from wn_new where new_bt='" & key & "标题'").Single()("new_nr")))
+    End Sub
+
+    ' Admin letter to all members (no licence check): each member gets an unread copy, with the tags replaced, and the outbox a read one.
+    <Fact>
+    Public Sub AdminLetterReachesEveryMember()
+        Dim v = site.Visitor(), title = "t" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        v.Get("parrot/admin_email_add.aspx")
+        Assert.Contains("信件发送成功", v.Post("parrot/admin_email_add.aspx", New Dictionary(Of String, String) From {{"add_email_user_lei", "Ever"}, {"add_email_post", "站内信件"}, {"add_email_bt", title}, {"add_email_nr", "你好[!--用户名--]"}, {"add_email_ok", "发送"}}))
+        Dim rows = site.Rows("select email_nr, email_verify from wn_email where email_bt='" & title & "' and email_your_name='test' order by email_name")
+        Assert.Equal({"未读", "已读"}, rows.Select(Function(r) CStr(r("email_verify"))).ToArray())
+        Assert.Equal("你好test", CStr(rows(0)("email_nr")))
+    End Sub
+
+    ' Product list (no licence check): a ticked product is taken off the shelf.
+    <Fact>
+    Public Sub ProductListTakesTheTickedProductOffTheShelf()
+        Dim name = "p" & Guid.NewGuid().ToString("N").Substring(0, 8), v = site.Visitor()
+        site.Rows("insert into wn_cp(cp_name,cp_flei,cp_jg,cp_verify) values('" & name & "','1',10,'上架')")
+        Dim id = site.Rows("select cp_id from wn_cp where cp_name='" & name & "'").Single()("cp_id").ToString()
+        Assert.Contains(name, v.Get("parrot/admin_changpin.aspx"))
+        v.Post("parrot/admin_changpin.aspx", New Dictionary(Of String, String) From {{"cp_int_id", id}, {"cp_quantity_downverify", "下架"}})
+        Assert.Equal("下架", CStr(site.Rows("select cp_verify from wn_cp where cp_id=" & id).Single()("cp_verify")))
+    End Sub
+
+    ' Buy-now link maker (no licence check): the link to Shop_Goods.aspx carries the item and a signature.
+    <Fact>
+    Public Sub OrderLinkCarriesTheItemAndASignature()
+        Dim v = site.Visitor()
+        v.Get("parrot/admin_ddadd.aspx")
+        Dim html = WebUtility.HtmlDecode(v.Post("parrot/admin_ddadd.aspx", New Dictionary(Of String, String) From {{"dd_name", "item"}, {"dd_spmunber", "A100"}, {"dd_howmoney", "12.5"}, {"dd_spsl", "2"}, {"dd_yf", "3"}, {"dd_zffs", "alipay"}, {"Button1", "生成链接代码"}}))
+        Assert.Matches("Shop_Goods\.aspx\?name=item&hh=A100&jg=12\.5&sl=2&yf=3&fs=alipay&time=\d{14}&md5=[0-9A-F]{32}""", html)
+    End Sub
+
+    ' Friend link editor (no licence check): name and address are changed.
+    <Fact>
+    Public Sub FriendLinkIsEdited()
+        Dim name = "y" & Guid.NewGuid().ToString("N").Substring(0, 8), v = site.Visitor()
+        site.Rows("insert into wn_yq(yq_name,yq_dz,yq_lei) values('" & name & "','http://old.example/','1')")
+        Dim url = "parrot/admin_update_youqing.aspx?update_id=" & site.Rows("select yq_id from wn_yq where yq_name='" & name & "'").Single()("yq_id").ToString()
+        Assert.Contains(name, v.Get(url))
+        Assert.Contains("修改成功", v.Post(url, New Dictionary(Of String, String) From {{"up_name", name & "x"}, {"up_dz", "http://new.example/"}, {"up_lei", "1"}, {"up_ok", "保存修改"}}))
+        Assert.Equal("http://new.example/", CStr(site.Rows("select yq_dz from wn_yq where yq_name='" & name & "x'").Single()("yq_dz")))
     End Sub
 End Class

@@ -56,7 +56,7 @@ Partial Class parrot_admin_bbs_texttable
             For i As Integer = 0 To Request.Form("bbs_int_id").Split(",").Length - 1
                 ' Replies are deleted before their thread. Each statement starts with "▓", so the
                 ' whole batch goes to sql_execute as one string.
-                sql_commandtext &= "▓delete from wn_bbs_reply where bbs_reply_lei_id=" & CLng(Val(Request.Form("bbs_int_id").Split(",")(i)))
+                sql_commandtext &= "▓delete from wn_bbs_reply where bbs_reply_text_id=" & CLng(Val(Request.Form("bbs_int_id").Split(",")(i)))
                 sql_commandtext &= "▓delete from wn_bbs_text where bbs_text_id=" & CLng(Val(Request.Form("bbs_int_id").Split(",")(i)))
             Next
             ' Remove(0, 1) drops the leading "▓" so the batch does not begin with an empty

@@ -38,7 +38,7 @@ Partial Public Class user_user_bbs_texttable
                 If Long.TryParse(Request.Form("bbs_int_id").Split(",")(count), bbs_id) Then
                     ' Replies go first, and only those of a thread this member owns, so another
                     ' member's id deletes nothing.
-                    sql_commandtext = sql_commandtext & "▓delete from wn_bbs_reply where bbs_reply_lei_id in (select bbs_text_id from wn_bbs_text where bbs_text_id=" & bbs_id & " and " & sql_owner & ")" '追加多条SQL语句命令
+                    sql_commandtext = sql_commandtext & "▓delete from wn_bbs_reply where bbs_reply_text_id in (select bbs_text_id from wn_bbs_text where bbs_text_id=" & bbs_id & " and " & sql_owner & ")" '追加多条SQL语句命令
                     sql_commandtext = sql_commandtext & "▓delete from wn_bbs_text where bbs_text_id=" & bbs_id & " and " & sql_owner '追加多条SQL语句命令
                 End If
             Next

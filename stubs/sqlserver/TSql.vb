@@ -48,9 +48,10 @@ Public Module TSql
                 k = "W"c : j = s.IndexOf(If(c = "["c, "]"c, """"c), j) + 1 : If j = 0 Then j = s.Length
             ElseIf Char.IsDigit(c) Then
                 k = "N"c
-                While j < s.Length AndAlso (Char.IsLetterOrDigit(s(j)) OrElse s(j) = "."c) : j += 1 : End While
+                While j < s.Length AndAlso (Char.IsDigit(s(j)) OrElse s(j) = "."c) : j += 1 : End While
             ElseIf Char.IsLetter(c) OrElse c = "_"c OrElse c = "@"c OrElse c = "#"c Then
                 k = "W"c
+                If pre.Length = 0 AndAlso r.Count > 0 AndAlso r(r.Count - 1).K = "N"c Then pre.Append(" "c) ' T-SQL takes "0and"
                 While j < s.Length AndAlso (Char.IsLetterOrDigit(s(j)) OrElse "_@#$.".Contains(s(j))) : j += 1 : End While
             ElseIf j < s.Length AndAlso {"<>", "!=", "<=", ">=", "||"}.Contains(s.Substring(i, 2)) Then
                 j += 1
