@@ -41,7 +41,7 @@ Partial Class qiye_admin_admin_youqing
 
         field = "yq_id,yq_name,yq_lei,yq_dz,yq_verify" : where_sql = "" : order_sql = "order by yq_id desc"
         page_style = ubb.tables("select pz_bt from wn_pz").Rows(0).Item("pz_bt")
-        If ubb.query_string("select_user_lei") <> "" Then where_sql = "and user_lei=" & Val(ubb.query_string("select_user_lei")) & ""
+        If ubb.query_string("select_user_lei") <> "" Then where_sql = "and yq_lei=" & Val(ubb.query_string("select_user_lei")) & ""
         ' The search column is accepted only if it is one of the names in field.
         If ubb.query_string("select_user_item") <> "" And Array.IndexOf(field.Split(","c), ubb.query_string("select_user_item")) >= 0 Then where_sql = "and " & ubb.query_string("select_user_item") & " like '%" & Replace(ubb.query_string("select_user_sing"), "'", "''") & "%'"
         Dim page_ye As String = ubb.query_string("page_ye")

@@ -25,7 +25,7 @@ Partial Class parrot_admin_ddadd
         shop_dd_urlstring = shop_dd_urlstring & "fs=" & dd_zffs.Text & "&"
         shop_dd_urlstring = shop_dd_urlstring & "time=" & Now.ToString("yyyyMMddHHmmss") & "&"
 
-        shop_dd_urlstring = shop_dd_urlstring & "md5=" & ubb.md5(shop_dd_urlstring & Server.UrlEncode("红鹦鹉在线订单链接代码生成"))
+        shop_dd_urlstring = shop_dd_urlstring & "md5=" & ubb.md5(shop_dd_urlstring & Server.UrlEncode("ORDER_LINK_SIGNING_SECRET"))
 
 
         TextBox4.Text = "<a href=""http://" & Request.Url.Authority & ubb.url() & "Shop_Goods.aspx" & shop_dd_urlstring & """ target=""_blank"">"

@@ -19,7 +19,7 @@
 <td><%# Eval("dd_sgname") %></td><td><%# Eval("dd_fkfs") %></td><td><%# Eval("dd_sj") %></td><td><%# Eval("dd_zhifu") %></td>
 <td><a href="admin_ddtext.aspx?admin_id=<%# Eval("dd_id") %>">查看</a> | <a href="admin_add_changpin_dd.aspx?delete=dd&amp;delete_id=<%# Eval("dd_id") %>" onclick="return confirm('确认删除此订单？');">删除</a></td></tr>
 </ItemTemplate></asp:Repeater>
-<tr><td colspan="11"><asp:Button ID="dd_quantity_delete" runat="server" Text="删除选中" OnClientClick="return confirm('确认删除选中的订单？交易中的订单不会被删除。');" /> <a href="admin_ddadd.aspx">生成订单链接</a></td></tr>
+<tr><td colspan="11"><asp:Button ID="dd_quantity_delete" runat="server" Text="删除选中" OnClientClick="return confirm('确认删除选中的订单？交易中的订单不会被删除。');" /> <a href="admin_ddadd.aspx">生成订单链接</a> | <a href="admin_peizhi_zhifu.aspx">支付宝设置</a></td></tr>
 <tr><td colspan="11"><asp:Label ID="web_page" runat="server"></asp:Label></td></tr>
 </table>
 </form>

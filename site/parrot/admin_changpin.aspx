@@ -15,7 +15,7 @@
 <p>分类：<asp:DropDownList ID="cp_sou_lei" runat="server" onchange="location.href='admin_changpin.aspx?sou_flei='+this.value;"></asp:DropDownList> <asp:DropDownList ID="cp_sou_zlei" runat="server"></asp:DropDownList>
 名称/货号：<asp:TextBox ID="cp_sou_bt" runat="server" CssClass="lvsetext150x22"></asp:TextBox>
 <input type="button" value="搜索" onclick="var z=document.getElementById('cp_sou_zlei');location.href='admin_changpin.aspx?sou='+encodeURIComponent(document.getElementById('cp_sou_bt').value)+'&amp;sou_flei='+document.getElementById('cp_sou_lei').value+'&amp;sou_zlei='+(z?z.value:'');" />
-排序：<a href="admin_changpin.aspx?<%= url_string %>">最新</a> | <a href="admin_changpin.aspx?<%= url_string %>&amp;sou_px=cp_jg">价格</a> | <a href="admin_changpin.aspx?<%= url_string %>&amp;sou_px=cp_zt_px">推荐</a> | <a href="admin_add_changpin.aspx">添加商品</a></p>
+排序：<a href="admin_changpin.aspx?<%= url_string %>">最新</a> | <a href="admin_changpin.aspx?<%= url_string %>&amp;sou_px=cp_jg">价格</a> | <a href="admin_changpin.aspx?<%= url_string %>&amp;sou_px=cp_zt_px">推荐</a> | <a href="admin_add_changpin.aspx">添加商品</a> | <a href="admin_peizhi_changpin.aspx">文章与商城设置</a></p>
 <table class="admintable" width="100%">
 <tr><th>选</th><th>图片</th><th>商品名称</th><th>价格</th><th>特价</th><th>推荐</th><th>新品</th><th>精品</th><th>热卖</th><th>会员打折</th><th>状态</th><th>操作</th></tr>
 <asp:Repeater ID="data_cp" runat="server"><ItemTemplate>
