@@ -10,8 +10,7 @@ Public Class AdminTests
     Public Sub AdminPagesAnswerWithTheLicenceRefusal()
         For Each page In IO.Directory.GetFiles(IO.Path.Combine(site.Dir, "parrot"), "*.aspx")
             Dim name = IO.Path.GetFileName(page)
-            If name = "index.aspx" OrElse name = "uploadcms.aspx" Then Continue For
-            If {"admin_Customer_auto.aspx", "admin_Customerserver_add.aspx", "admin_nav.aspx", "admin_news_gather_replace.aspx", "web_news_gather_action.aspx", "admin_email_add.aspx", "admin_changpin.aspx", "admin_ddadd.aspx", "admin_update_youqing.aspx"}.Contains(name) Then Continue For ' their code has no licence check
+            If {"index.aspx", "uploadcms.aspx", "user_new_pl_hy.aspx", "admin_Customer_auto.aspx", "admin_Customerserver_add.aspx", "admin_nav.aspx", "admin_news_gather_replace.aspx", "web_news_gather_action.aspx", "admin_email_add.aspx", "admin_changpin.aspx", "admin_ddadd.aspx", "admin_update_youqing.aspx"}.Contains(name) Then Continue For ' their code has no licence check
             Assert.True(site.Visitor().Get("parrot/" & name).Contains("程序被非法修改"), name)
         Next
     End Sub

@@ -55,6 +55,7 @@ Public Class FrontTests
         fields(Field(b, "add_ly_captcha")) = b.Captcha()
         Assert.Contains("提交成功", b.Post("message.aspx", fields))
         Assert.Equal("未审", CStr(site.Rows("select ly_verify from wn_ly where ly_bt='" & title & "'")(0)("ly_verify")))
+        Assert.Contains("在线留言的消息[" & title & "]", site.Mails())
     End Sub
 
     <Fact>

@@ -65,6 +65,12 @@ Public Class SiteFixture
         End Using
     End Function
 
+    ' The mails the site sent, as the fixture's mail server keeps them, with encoded headers decoded.
+    Public Function Mails() As String
+        Dim all = String.Concat(Directory.GetFiles(Path.Combine(Dir, "mail"), "*", SearchOption.AllDirectories).Select(Function(f) File.ReadAllText(f)))
+        Return Regex.Replace(all, "=\?utf-8\?B\?([^?]*)\?=", Function(m) Text.Encoding.UTF8.GetString(Convert.FromBase64String(m.Groups(1).Value)), RegexOptions.IgnoreCase)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill(True)
         proc.WaitForExit()

@@ -20,9 +20,9 @@ Partial Public Class web_js_web_wz
             wz_class_string = wz_class_string + "font-weight: bold;"
         End If
         Dim web_id As String = ""
-        ' VB's And evaluates both sides, so the count query runs even when jsno is empty. Quotes
+        ' AndAlso skips the count query when jsno is empty (query_string then gives Nothing). Quotes
         ' are doubled to stay inside the SQL literal.
-        If ubb.query_string("jsno") <> "" And ubb.scalar("select count(*) from wn_wz where wz_jsnumber='" + ubb.query_string("jsno").Replace("'", "''") + "'") > 0 Then
+        If ubb.query_string("jsno") <> "" AndAlso ubb.scalar("select count(*) from wn_wz where wz_jsnumber='" + ubb.query_string("jsno").Replace("'", "''") + "'") > 0 Then
             web_id = "wz_jsnumber='" + ubb.query_string("jsno").Replace("'", "''") + "'"
         Else
             ' Val reads leading digits and gives 0 when there are none, e.g. "12abc" becomes 12.

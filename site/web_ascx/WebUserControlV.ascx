@@ -1,7 +1,7 @@
 <%@ Control Language="vb" AutoEventWireup="false" Inherits="web_ascx_WebUserControlV" %>
 <% Dim q As String = ubb.url() & "shop_tables.aspx?cp_lei=" & ubb.query_string("cp_lei") & "&cp_pp_lei=" & ubb.query_string("cp_pp_lei") & "&web_dh_sou_lei=" & ubb.query_string("web_dh_sou_lei") & "&sou=" & Server.UrlEncode(ubb.query_string("sou")) & "&order=" %>
 <div class="string_12" style="border:1px solid #CCCCCC;line-height:30px;padding:0 10px;">排序：<a href="<%=q%>">默认</a> | <a href="<%=q%>jg_desc">价格从高到低</a> | <a href="<%=q%>jg_asc">价格从低到高</a> | <a href="<%=q%>tjjg_desc">特价</a> | <a href="<%=q%>cp_zt">主推</a> | <a href="<%=q%>cp_newzt">新品</a> | <a href="<%=q%>cp_goodzt">精品</a> | <a href="<%=q%>cp_hotzt">热销</a>
-<span style="float:right;">支付方式：<%=Replace(Replace(Replace(payPlatform_sing, "noweb", "货到付款"), "redb", "红币支付"), "alipay", "支付宝")%></span></div>
+<span style="float:right;">支付方式：<%=Replace(Replace(Replace(Replace(payPlatform_sing, "|", "、"), "noweb", "货到付款"), "redb", "红币支付"), "alipay", "支付宝")%></span></div>
 <div class="string_12" style="overflow:hidden;">
 <% For Each r As DataRow In shop_tables.Rows
 Dim href As String = ubb.a_control_href(r("cp_shop_url"), ubb.url() & "shop_text.aspx?cp_id=" & r("cp_id")) %>

@@ -12,9 +12,10 @@
     <form id="form1" runat="server">
     <table width="100%" border="1" bordercolor="#e5e5e5" cellspacing="0" cellpadding="5">
         <tr bgcolor="#0066cc"><td style="color:#fff"><b>在线客服</b>
-            <a href="web_Customerserver.aspx?category=CustomerClose" onclick="window.close();" style="float:right;color:#fff">结束交谈</a></td></tr>
+            <a href="web_Customerserver.aspx?category=CustomerClose" style="float:right;color:#fff">结束交谈</a></td></tr>
         <tr><td><iframe src="web_Customerserver_add.aspx" width="100%" height="420" frameborder="0" scrolling="auto"></iframe></td></tr>
     </table>
     </form>
+    <% If Request.QueryString("category") = "CustomerClose" Then %><script type="text/javascript">window.close();</script><% End If %>
 </body>
 </html>

@@ -20,7 +20,7 @@
     <form id="form1" runat="server">
     <div class="pl_box">
         <div class="string_14"><b>网友评论</b> <span class="string_12_999999">（共 <%=pl_count_text%> 条）</span></div>
-        <asp:Repeater ID="news_pl_text" runat="server">
+        <asp:Repeater ID="news_pl_text" runat="server" EnableViewState="false">
             <ItemTemplate>
                 <div class="pl_item">
                     <span class="string_12_999999">网友 <%# Eval("pl_user_name") %> 于 <%# Eval("pl_shijian") %> 发表评论：</span>

@@ -4,9 +4,8 @@
 <head><meta http-equiv="Content-Type" content="text/html; charset=utf-8" /><title>会员登录</title>
 <link href="../web_css/body.css" rel="stylesheet" type="text/css" /><link href="../web_css/textbox.css" rel="stylesheet" type="text/css" /></head>
 <body style="margin:0">
-<% Dim c = xml_tables.Tables("item").Rows(0) %>
 <form id="form1" runat="server">
-<div style="height:27px;line-height:27px;padding:0 8px;border:1px solid <%=c("css_user_login_border")%>;background:<%=c("css_user_login_bgcorlor")%> url('<%=c("css_user_login_bgimages")%>')">
+<div style="height:27px;line-height:27px;padding:0 8px;border:1px solid <%=xml_tables.Tables(0).Rows(0)("css_user_login_border")%>;background:<%=xml_tables.Tables(0).Rows(0)("css_user_login_bgcorlor")%><%=IIf(xml_tables.Tables(0).Rows(0)("css_user_login_bgimages") <> "", " url('" & xml_tables.Tables(0).Rows(0)("css_user_login_bgimages") & "')", "")%>">
 <% If ubb.user_login_boolean() Then %>
 欢迎您，<b><%=Server.HtmlEncode(Server.UrlDecode(Session("user_name")))%></b>（<%=Server.UrlDecode(Session("user_catgory_name"))%>）　<a href="<%=ubb.url()%>usercontrolpanel.aspx" target="_top">会员中心</a> | <asp:LinkButton ID="LinkButton1" runat="server" Text="安全退出" />
 <% Else %>

@@ -136,6 +136,7 @@ Public Module TSql
                         Dim v = t(i + 2).T.Trim("'"c).Trim().ToLowerInvariant()
                         If v = "true" OrElse v = "1" Then t(i + 2).T = "1" : t(i + 2).K = "N"c
                         If v = "false" OrElse v = "0" Then t(i + 2).T = "0" : t(i + 2).K = "N"c
+                        If i + 3 < t.Count AndAlso t(i + 3).Pre = "" Then t(i + 3).Pre = " " ' T-SQL takes "'True'and"
                     End If
                 Case "S"c
                     Dim d = NormDate(s.Substring(1, s.Length - 2))

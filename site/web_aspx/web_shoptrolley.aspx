@@ -1,0 +1,1 @@
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="web_aspx_web_shoptrolley" EnableViewState="false" %><a href="<%=ubb.url()%>shoptrolley.aspx" class="string_12">购物车：<%=trolley_count%> 件商品</a>
