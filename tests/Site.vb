@@ -68,7 +68,7 @@ Public Class SiteFixture
     ' The mails the site sent, as the fixture's mail server keeps them, with encoded headers decoded.
     Public Function Mails() As String
         Dim all = String.Concat(Directory.GetFiles(Path.Combine(Dir, "mail"), "*", SearchOption.AllDirectories).Select(Function(f) File.ReadAllText(f)))
-        Return Regex.Replace(all, "=\?utf-8\?B\?([^?]*)\?=", Function(m) Text.Encoding.UTF8.GetString(Convert.FromBase64String(m.Groups(1).Value)), RegexOptions.IgnoreCase)
+        Return Regex.Replace(all, "(=\?utf-8\?[BQ]\?[^?]*\?=\s*)+", Function(run) Text.Encoding.UTF8.GetString(Regex.Matches(run.Value, "=\?utf-8\?([BQ])\?([^?]*)\?=", RegexOptions.IgnoreCase).SelectMany(Function(w) If(w.Groups(1).Value.ToUpper() = "B", Convert.FromBase64String(w.Groups(2).Value), Text.Encoding.Latin1.GetBytes(Regex.Replace(w.Groups(2).Value.Replace("_", " "), "=([0-9A-F]{2})", Function(h) ChrW(Convert.ToInt32(h.Groups(1).Value, 16)).ToString())))).ToArray()), RegexOptions.IgnoreCase)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
