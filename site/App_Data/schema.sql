@@ -429,3 +429,6 @@ INSERT INTO wn_ly (ly_lei,ly_bt,ly_name,ly_nr,ly_reply,ly_verify) VALUES (N'咨�
 INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线咨询','UserForm.aspx?id=1','_self','',0,5);
 INSERT INTO wn_cp_lei (cp_lei_bt,cp_lei_fid,cp_lei_px,cp_lei_annex,cp_lei_verify) VALUES (N'办公用品',0,2,'False',N'显示');
 WITH n(i) AS (SELECT 1 UNION ALL SELECT i+1 FROM n WHERE i<28) INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_pp_flei,cp_jg,cp_yf,cp_bz,cp_nr,cp_zt_px) SELECT N'办公文具','OF','2','1',9.9,0,N'办公文具示例商品',N'<p>办公文具示例。</p>','2020-01-01 00:00:00' FROM n;
+INSERT INTO wn_cp_dd (dd_uid,dd_name,dd_hh,dd_sl,dd_dh,dd_dz,dd_xm,dd_sgname,dd_cp_id,dd_cp_jg,dd_cp_yf,dd_cp_hj,dd_fkfs_select) VALUES ('20260101120000001',N'无线鼠标','SP001',1,'010-00000000',N'北京市示例路1号','test',N'测试会员','1',59,10,69,'0');
+INSERT INTO wn_cp_dd (dd_uid,dd_name,dd_hh,dd_sl,dd_dh,dd_dz,dd_xm,dd_sgname,dd_cp_id,dd_cp_jg,dd_cp_yf,dd_cp_hj,dd_fkfs,dd_zhifu) VALUES ('20260101120000002',N'机械键盘','SP002',1,'010-00000001',N'上海市示例路2号',N'未登陆用户',N'访客','2',299,10,309,N'货到付',11);
+INSERT INTO wn_goods (g_name,g_site,g_manner,g_equation,g_quantity,g_effective_time,g_user_id,g_outuser_time) VALUES (N'十元运费券',N'订单运算',N'运输费用',N'递减',10,'2036-12-31','1','2026-01-01');

@@ -8,7 +8,7 @@
 <tr><td align="right" width="100">文章分类：</td><td><asp:DropDownList ID="up_new_lei" runat="server" AutoPostBack="True" /> <asp:DropDownList ID="update_new_catgory" runat="server" Visible="False" /></td></tr>
 <tr><td align="right">文章标题：</td><td><asp:TextBox ID="update_new_bt" runat="server" Width="400" MaxLength="255" /> <span style="color:red">*</span></td></tr>
 <tr><td align="right">文章图片：</td><td><asp:CheckBox ID="up_new_tw" runat="server" Text="图片文章" /></td></tr>
-<asp:Label ID="up_new_image2" runat="server" /><asp:FileUpload ID="up_new_image" runat="server" /></td></tr>
+<asp:Label ID="up_new_image2" runat="server" /><asp:FileUpload ID="up_new_image" runat="server" /><% If up_new_image.Visible Then %></td></tr><% End If %>
 <tr><td align="right">文章选项：</td><td><asp:CheckBox ID="up_new_pl" runat="server" Text="允许评论" /> <asp:CheckBox ID="up_new_js" runat="server" Text="幻灯播放" /> <asp:CheckBox ID="up_new_jspage" runat="server" Text="分页显示" /></td></tr>
 <tr><td align="right">关键字：</td><td><asp:TextBox ID="up_new_keywords" runat="server" Width="400" MaxLength="255" /></td></tr>
 <tr><td align="right">描述：</td><td><asp:TextBox ID="up_new_description" runat="server" Width="400" MaxLength="255" /></td></tr>

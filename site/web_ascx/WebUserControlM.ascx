@@ -14,7 +14,7 @@ Dim dj As Double = If(r("cp_tj"), r("cp_tjjg"), ubb.user_shop_jg(r("cp_jg"), "Fa
 sum += dj * sl %>
 <tr><td width="60"><img src="<%=ubb.url()%>file_shopimages/sl/<%=r("cp_image")%>" width="50" height="50" alt="" /></td>
 <td><a href="<%=ubb.url()%>shop_text.aspx?cp_id=<%=r("cp_id")%>"><%=r("cp_name")%></a></td><td>￥<%=dj%></td>
-<td><% If sl > 1 Then %><a href="shoptrolley.aspx?shop=<%=Server.UrlEncode(item)%>&shop_sl_dow=<%=Server.UrlEncode(r("cp_id") & "|" & (sl - 1))%>">－</a><% End If %> <%=sl%> <a href="shoptrolley.aspx?shop=<%=Server.UrlEncode(item)%>&shop_sl_up=<%=Server.UrlEncode(r("cp_id") & "|" & (sl + 1))%>">＋</a></td>
+<td><% If sl > 1 Then %><a href="shoptrolley.aspx?shop=<%=Server.UrlEncode(item)%>&amp;shop_sl_dow=<%=Server.UrlEncode(r("cp_id") & "|" & (sl - 1))%>">－</a><% End If %> <%=sl%> <a href="shoptrolley.aspx?shop=<%=Server.UrlEncode(item)%>&amp;shop_sl_up=<%=Server.UrlEncode(r("cp_id") & "|" & (sl + 1))%>">＋</a></td>
 <td>￥<%=dj * sl%></td><td><a href="shoptrolley.aspx?delete=<%=Server.UrlEncode(item)%>">删除</a></td></tr>
 <% End If
 Next

@@ -1,0 +1,154 @@
+Imports System.Text.RegularExpressions
+
+' Shop: product list, product page, cart and cart order, reviews, side boxes, embed script, Alipay return pages.
+<Collection("site")>
+Public Class ShopTests
+    Private ReadOnly site As SiteFixture
+    Public Sub New(site As SiteFixture)
+        Me.site = site
+    End Sub
+
+    ' The posted name of the control whose id ends with id, in html.
+    Private Shared Function Field(html As String, id As String) As String
+        Return Regex.Match(html, "name=""([^""]*" & id & ")""").Groups(1).Value
+    End Function
+
+    ' A visitor who keeps cookies as browsers do: HttpClient's cookie container splits the cart cookie (1|1,2|1) at its commas.
+    Private Class Shopper
+        Private ReadOnly client As HttpClient
+        Private ReadOnly jar As New Dictionary(Of String, String)
+        Public Html As String = ""
+
+        Public Sub New(baseUrl As String)
+            client = New HttpClient(New HttpClientHandler With {.UseCookies = False, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(baseUrl)}
+        End Sub
+
+        ' GETs url, or POSTs the page last read (hidden fields kept) with fields; follows redirects.
+        Public Function Send(url As String, Optional fields As Dictionary(Of String, String) = Nothing) As String
+            Dim form As HttpContent = Nothing
+            If fields IsNot Nothing Then
+                Dim f As New Dictionary(Of String, String)
+                For Each m As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
+                    f(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
+                Next
+                For Each kv In fields : f(kv.Key) = kv.Value : Next
+                form = New FormUrlEncodedContent(f)
+            End If
+            Do
+                Dim req As New HttpRequestMessage(If(form Is Nothing, HttpMethod.Get, HttpMethod.Post), url) With {.Content = form}
+                If jar.Count > 0 Then req.Headers.TryAddWithoutValidation("Cookie", String.Join("; ", jar.Select(Function(c) c.Key & "=" & c.Value)))
+                Dim res = client.SendAsync(req).Result, cookies As IEnumerable(Of String) = Nothing
+                If res.Headers.TryGetValues("Set-Cookie", cookies) Then
+                    For Each c In cookies
+                        Dim kv = c.Split(";"c)(0).Split("="c, 2)
+                        If kv(1) = "" Then jar.Remove(kv(0)) Else jar(kv(0)) = kv(1)
+                    Next
+                End If
+                If res.Headers.Location Is Nothing Then Html = res.Content.ReadAsStringAsync().Result : Return Html
+                url = res.Headers.Location.ToString() : form = Nothing
+            Loop
+        End Function
+
+        ' Adds products to the cart through the product page's add-to-cart link.
+        Public Sub Add(ParamArray ids As Integer())
+            For Each id In ids
+                Send("shop_text.aspx?cp_id=" & id)
+                Send(WebUtility.HtmlDecode(Regex.Match(Html, "href=""(shoptrolley.aspx\?cp_id=\d+)"">加入购物车").Groups(1).Value))
+            Next
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub ProductListShowsSeededProductsFiltersByCategoryAndPages()
+        Dim b = site.Visitor()
+        Assert.Contains("蓝牙耳机", b.Get("shop_tables.aspx"))
+        b.Get("shop_tables.aspx?cp_lei=1")
+        Assert.Contains("无线鼠标", b.Html)
+        Assert.DoesNotContain("办公文具", b.Html)
+        b.Get("shop_tables.aspx?cp_lei=2")
+        Assert.Contains("当前共有 28 条信息 | 共 2 页", b.Html)
+        Assert.Equal(27, Regex.Matches(b.Html, "class=""shop_v_item""").Count)
+        b.Get("shop_tables.aspx?cp_lei=2&page_ye=2")
+        Assert.Contains("第 2 页", b.Html)
+        Assert.Single(Regex.Matches(b.Html, "class=""shop_v_item"""))
+    End Sub
+
+    <Fact>
+    Public Sub ProductPageShowsPriceAndText()
+        Dim html = site.Visitor().Get("shop_text.aspx?cp_id=2")
+        Assert.Contains("机械键盘", html)
+        Assert.Contains("￥299", html)
+        Assert.Contains("机械键盘的详细介绍", html)
+        Assert.Contains("Shop_Goods.aspx?cp_id=2", html)
+    End Sub
+
+    <Fact>
+    Public Sub CartShowsTwoProductsWithTheirSum()
+        Dim s As New Shopper(site.BaseUrl)
+        s.Add(1, 2)
+        Assert.Contains("无线鼠标", s.Html)
+        Assert.Contains("机械键盘", s.Html)
+        Assert.Contains("<span id=""trolley_sum"">358</span>", s.Html)
+    End Sub
+
+    <Fact>
+    Public Sub CartOrderRefusesAnEmptyNameThenIsStored()
+        Dim s As New Shopper(site.BaseUrl), addr = "地址" & Guid.NewGuid().ToString("N")
+        s.Add(1, 3)
+        Dim ok = Field(s.Html, "trolley_ok"), f = New Dictionary(Of String, String) From {{Field(s.Html, "dd_xm"), ""}, {Field(s.Html, "dd_dh"), "13800000000"}, {Field(s.Html, "dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}
+        Assert.Contains("有必填项为填", s.Send("shoptrolley.aspx", f))
+        Assert.Empty(site.Rows("select * from wn_cp_dd where dd_dz='" & addr & "'"))
+        f(Field(s.Html, "dd_xm")) = "张三"
+        Assert.Contains("订单提交成功", s.Send("shoptrolley.aspx", f))
+        Dim row = Assert.Single(site.Rows("select * from wn_cp_dd where dd_dz='" & addr & "'"))
+        Assert.Equal("trolleys", CStr(row("dd_cp_id")))
+        Assert.Equal("1|1,3|1", CStr(row("dd_hh")))
+        Assert.Equal(258.0, CDbl(row("dd_cp_jg")))
+        Assert.Equal(268.0, CDbl(row("dd_cp_hj")))
+    End Sub
+
+    <Fact>
+    Public Sub MembersReviewIsStored()
+        Dim b = site.Visitor(), text = "好评" & Guid.NewGuid().ToString("N")
+        b.Get("User_Login.aspx")
+        Dim ok = Field(b.Html, "web_user_login_ok")
+        b.Post("User_Login.aspx", New Dictionary(Of String, String) From {{Field(b.Html, "user_uid"), "test"}, {Field(b.Html, "user_mima"), "test123"}, {ok & ".x", "1"}, {ok & ".y", "1"}})
+        b.Get("web_aspx/web_cp_pl_text.aspx?cp_id=6")
+        Assert.Contains(text, b.Post("web_aspx/web_cp_pl_text.aspx?cp_id=6", New Dictionary(Of String, String) From {{"cp_pl_nr", text}, {"cp_pl_ok", "发表评论"}}))
+        Assert.Single(site.Rows("select * from wn_cp_pl where pl_uid=6 and pl_user_name='test' and pl_nr='" & text & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub RandomAndMiniCartBoxesRender()
+        Dim s As New Shopper(site.BaseUrl)
+        s.Add(2)
+        s.Send("shop_tables.aspx")
+        Assert.Contains("购物车：1 件商品", s.Html)
+        Assert.Contains("web_aspx/web_shop_randomtable.aspx", s.Html)
+        Assert.Contains("随机推荐", s.Send("web_aspx/web_shop_randomtable.aspx"))
+        Assert.Matches("shop_text.aspx\?cp_id=\d+", s.Html)
+    End Sub
+
+    <Fact>
+    Public Sub EmbedScriptWritesTheCategorysProducts()
+        Dim js = site.Visitor().Get("web_js/web_shop_table.aspx?lei=1&top=5&imgwidth=100&imgheight=100")
+        Assert.Contains("function js_shop_imgpx", js)
+        Assert.Contains("document.write(", js)
+        Assert.Contains("蓝牙耳机", js)
+        Assert.Contains("shop_text.aspx?cp_id=1", js)
+    End Sub
+
+    <Fact>
+    Public Sub AlipayReturnAndNotifyAnswerUnverifiedAndChangeNoOrder()
+        Dim b = site.Visitor(), addr = "地址" & Guid.NewGuid().ToString("N")
+        b.Get("Shop_Goods.aspx?cp_id=3")
+        Dim ok = Field(b.Html, "add_dd_ok")
+        Assert.Contains("订单提交成功", b.Post("Shop_Goods.aspx?cp_id=3", New Dictionary(Of String, String) From {{Field(b.Html, "dd_xm"), "未登陆用户"}, {Field(b.Html, "userxx8"), "1"}, {Field(b.Html, "dd_dh"), "13800000000"}, {Field(b.Html, "dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}))
+        Dim before = Assert.Single(site.Rows("select dd_uid,dd_zhifu,dd_fkfs,dd_Platform_uid from wn_cp_dd where dd_dz='" & addr & "'"))
+        Dim no = before("dd_uid").ToString()
+        Assert.Contains("验证失败", b.Get("Platform_zhifubao/return_url.aspx?out_trade_no=" & no & "&trade_status=TRADE_FINISHED&price=209&notify_id=1&sign=x"))
+        Dim notify = New HttpClient().PostAsync(site.BaseUrl & "Platform_zhifubao/notify_url.aspx", New FormUrlEncodedContent(New Dictionary(Of String, String) From {{"out_trade_no", no}, {"trade_no", "2026T1"}, {"trade_status", "TRADE_FINISHED"}, {"notify_id", "1"}, {"sign", "x"}})).Result.Content.ReadAsStringAsync().Result
+        Assert.Equal("fail", notify)
+        Assert.Equal(before, Assert.Single(site.Rows("select dd_uid,dd_zhifu,dd_fkfs,dd_Platform_uid from wn_cp_dd where dd_dz='" & addr & "'")))
+    End Sub
+End Class
