@@ -11,11 +11,13 @@ Partial Class news_text
     Public NewsTime As String
     Public NewsTocall As String
     Public NewsImage As String
+    Public tb As DataTable
     ' 加载  
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Val turns a non-numeric new_id into 0, or reads only the leading digits ("12abc" gives
         ' 12), so only a number reaches the SQL; a value too large for Long makes CLng throw.
-        Dim tables As DataTable = ubb.tables("select new_flei,new_bt,new_catgory,new_url,new_image,new_nr,new_Author,new_shijian,new_paihang,new_keywords,new_description from wn_new where new_id=" & CLng(Val(ubb.query_string("new_id"))))
+        Dim tables As DataTable = ubb.tables("select new_id,new_flei,new_bt,new_catgory,new_url,new_image,new_nr,new_Author,new_shijian,new_paihang,new_keywords,new_description from wn_new where new_id=" & CLng(Val(ubb.query_string("new_id"))))
+        tb = tables
         If tables.Rows.Count > 0 Then '判断是否有值'
             ' The stored string "False" means no external link; any other value is used as the
             ' redirect target.
