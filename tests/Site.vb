@@ -99,15 +99,30 @@ Public Class Browser
 
     ' Posts the form of the page last read (hidden fields kept) to url, with the given fields.
     Public Function Post(url As String, fields As Dictionary(Of String, String)) As String
-        Dim form As New Dictionary(Of String, String)
+        Html = client.PostAsync(url, New FormUrlEncodedContent(Form(fields))).Result.Content.ReadAsStringAsync().Result
+        Return Html
+    End Function
+
+    ' Posts like Post, as multipart/form-data with one file in the file input named fileField.
+    Public Function PostFile(url As String, fields As Dictionary(Of String, String), fileField As String, fileName As String, data As Byte()) As String
+        Dim content As New MultipartFormDataContent()
+        For Each kv In Form(fields)
+            content.Add(New StringContent(kv.Value), kv.Key)
+        Next
+        content.Add(New ByteArrayContent(data), fileField, fileName)
+        Html = client.PostAsync(url, content).Result.Content.ReadAsStringAsync().Result
+        Return Html
+    End Function
+
+    Private Function Form(fields As Dictionary(Of String, String)) As Dictionary(Of String, String)
+        Dim all As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
-            form(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
+            all(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
         Next
         For Each kv In fields
-            form(kv.Key) = kv.Value
+            all(kv.Key) = kv.Value
         Next
-        Html = client.PostAsync(url, New FormUrlEncodedContent(form)).Result.Content.ReadAsStringAsync().Result
-        Return Html
+        Return all
     End Function
 
     ' GETs the captcha in this visitor's session and reads its 4 digits (web_aspx/web_captcha.aspx: 5x7 glyphs scaled 3x, 84x29 BMP).

@@ -78,7 +78,7 @@ Partial Public Class user_user_dindan
         End If
         Dim so, bt, bth, spe_id As String
         bth = "dd_id,dd_name,dd_cp_hj,dd_sj,dd_fkfs,dd_zhifu,dd_Platform_uid"
-        spe_id = ""
+        spe_id = " and dd_xm='" & Replace(Server.UrlDecode(Session("user_name")), "'", "''") & "'"
         so = "order by dd_id desc"
         Dim pz As DataTable
 
