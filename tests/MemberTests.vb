@@ -101,7 +101,7 @@ Public Class MemberTests
         Assert.Contains("密码提示：提示", Send(b, "User_RetakePassword.aspx", New Dictionary(Of String, String) From {{"__EVENTTARGET", Name(b, "select_uid")}, {"select_uid", uid}}))
         Assert.Contains("输入的资料与注册时的不一致", Send(b, "User_RetakePassword.aspx", New Dictionary(Of String, String) From {{"select_uid", uid}, {"select_mimada", "wrong"}, {"select_email", uid & "@example.com"}}, "web_user_select_ok"))
         Assert.Contains("密码找回成功", Send(b, "User_RetakePassword.aspx", New Dictionary(Of String, String) From {{"select_uid", uid}, {"select_mimada", "ans"}, {"select_email", uid & "@example.com"}}, "web_user_select_ok"))
-        Assert.Contains("[" & uid & "]密码找回信息", site.Mails())
+        Assert.Contains("To: " & uid & "@example.com", site.Mails()) ' the recovery mail goes to the member's address
     End Sub
 
     <Fact>
