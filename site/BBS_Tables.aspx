@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" Inherits="BBS_Tables" %><!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"><html xmlns="http://www.w3.org/1999/xhtml" runat="server">
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="BBS_Select" %><!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"><html xmlns="http://www.w3.org/1999/xhtml" runat="server">
 <head>
 <meta http-equiv="Content-Type" content="text/html; charset=utf-8" />
 <title>论坛版块 - <%=Slogan%> - <%=ubb.xml_tables("web_config.xml", "pz_name")%></title>
