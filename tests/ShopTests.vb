@@ -13,50 +13,14 @@ Public Class ShopTests
         Return Regex.Match(html, "name=""([^""]*" & id & ")""").Groups(1).Value
     End Function
 
-    ' A visitor who keeps cookies as browsers do: HttpClient's cookie container splits the cart cookie (1|1,2|1) at its commas.
-    Private Class Shopper
-        Private ReadOnly client As HttpClient
-        Private ReadOnly jar As New Dictionary(Of String, String)
-        Public Html As String = ""
-
-        Public Sub New(baseUrl As String)
-            client = New HttpClient(New HttpClientHandler With {.UseCookies = False, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(baseUrl)}
-        End Sub
-
-        ' GETs url, or POSTs the page last read (hidden fields kept) with fields; follows redirects.
-        Public Function Send(url As String, Optional fields As Dictionary(Of String, String) = Nothing) As String
-            Dim form As HttpContent = Nothing
-            If fields IsNot Nothing Then
-                Dim f As New Dictionary(Of String, String)
-                For Each m As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
-                    f(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
-                Next
-                For Each kv In fields : f(kv.Key) = kv.Value : Next
-                form = New FormUrlEncodedContent(f)
-            End If
-            Do
-                Dim req As New HttpRequestMessage(If(form Is Nothing, HttpMethod.Get, HttpMethod.Post), url) With {.Content = form}
-                If jar.Count > 0 Then req.Headers.TryAddWithoutValidation("Cookie", String.Join("; ", jar.Select(Function(c) c.Key & "=" & c.Value)))
-                Dim res = client.SendAsync(req).Result, cookies As IEnumerable(Of String) = Nothing
-                If res.Headers.TryGetValues("Set-Cookie", cookies) Then
-                    For Each c In cookies
-                        Dim kv = c.Split(";"c)(0).Split("="c, 2)
-                        If kv(1) = "" Then jar.Remove(kv(0)) Else jar(kv(0)) = kv(1)
-                    Next
-                End If
-                If res.Headers.Location Is Nothing Then Html = res.Content.ReadAsStringAsync().Result : Return Html
-                url = res.Headers.Location.ToString() : form = Nothing
-            Loop
-        End Function
-
-        ' Adds products to the cart through the product page's add-to-cart link.
-        Public Sub Add(ParamArray ids As Integer())
-            For Each id In ids
-                Send("shop_text.aspx?cp_id=" & id)
-                Send(WebUtility.HtmlDecode(Regex.Match(Html, "href=""(shoptrolley.aspx\?cp_id=\d+)"">加入购物车").Groups(1).Value))
-            Next
-        End Sub
-    End Class
+    ' A visitor who put products in the cart through the product page's add-to-cart link.
+    Private Function Shopper(ParamArray ids As Integer()) As Browser
+        Shopper = site.Visitor()
+        For Each id In ids
+            Shopper.Get("shop_text.aspx?cp_id=" & id)
+            Shopper.Get(WebUtility.HtmlDecode(Regex.Match(Shopper.Html, "href=""(shoptrolley.aspx\?cp_id=\d+)"">加入购物车").Groups(1).Value))
+        Next
+    End Function
 
     <Fact>
     Public Sub ProductListShowsSeededProductsFiltersByCategoryAndPages()
@@ -84,8 +48,7 @@ Public Class ShopTests
 
     <Fact>
     Public Sub CartShowsTwoProductsWithTheirSum()
-        Dim s As New Shopper(site.BaseUrl)
-        s.Add(1, 2)
+        Dim s = Shopper(1, 2)
         Assert.Contains("无线鼠标", s.Html)
         Assert.Contains("机械键盘", s.Html)
         Assert.Contains("<span id=""trolley_sum"">358</span>", s.Html)
@@ -93,13 +56,12 @@ Public Class ShopTests
 
     <Fact>
     Public Sub CartOrderRefusesAnEmptyNameThenIsStored()
-        Dim s As New Shopper(site.BaseUrl), addr = "地址" & Guid.NewGuid().ToString("N")
-        s.Add(1, 3)
+        Dim s = Shopper(1, 3), addr = "地址" & Guid.NewGuid().ToString("N")
         Dim ok = Field(s.Html, "trolley_ok"), f = New Dictionary(Of String, String) From {{Field(s.Html, "dd_xm"), ""}, {Field(s.Html, "dd_dh"), "13800000000"}, {Field(s.Html, "dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}
-        Assert.Contains("有必填项为填", s.Send("shoptrolley.aspx", f))
+        Assert.Contains("有必填项为填", s.Post("shoptrolley.aspx", f))
         Assert.Empty(site.Rows("select * from wn_cp_dd where dd_dz='" & addr & "'"))
         f(Field(s.Html, "dd_xm")) = "张三"
-        Assert.Contains("订单提交成功", s.Send("shoptrolley.aspx", f))
+        Assert.Contains("订单提交成功", s.Post("shoptrolley.aspx", f))
         Dim row = Assert.Single(site.Rows("select * from wn_cp_dd where dd_dz='" & addr & "'"))
         Assert.Equal("trolleys", CStr(row("dd_cp_id")))
         Assert.Equal("1|1,3|1", CStr(row("dd_hh")))
@@ -120,12 +82,11 @@ Public Class ShopTests
 
     <Fact>
     Public Sub RandomAndMiniCartBoxesRender()
-        Dim s As New Shopper(site.BaseUrl)
-        s.Add(2)
-        s.Send("shop_tables.aspx")
+        Dim s = Shopper(2)
+        s.Get("shop_tables.aspx")
         Assert.Contains("购物车：1 件商品", s.Html)
         Assert.Contains("web_aspx/web_shop_randomtable.aspx", s.Html)
-        Assert.Contains("随机推荐", s.Send("web_aspx/web_shop_randomtable.aspx"))
+        Assert.Contains("随机推荐", s.Get("web_aspx/web_shop_randomtable.aspx"))
         Assert.Matches("shop_text.aspx\?cp_id=\d+", s.Html)
     End Sub
 

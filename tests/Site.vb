@@ -83,24 +83,24 @@ Public Class SiteCollection
     Implements ICollectionFixture(Of SiteFixture)
 End Class
 
-' A visitor's browser: GET, and POST of a page's form with its hidden fields.
+' A visitor's browser: GET, and POST of a page's form with its hidden fields. It keeps cookies as browsers do
+' (HttpClient's own container splits a cookie such as the cart's 1|1,2|1 at its commas) and follows redirects.
 Public Class Browser
     Private ReadOnly client As HttpClient
+    Private ReadOnly jar As New Dictionary(Of String, String)
     Public Html As String = ""
 
     Public Sub New(baseUrl As String)
-        client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()}) With {.BaseAddress = New Uri(baseUrl), .Timeout = TimeSpan.FromMinutes(5)}
+        client = New HttpClient(New HttpClientHandler With {.UseCookies = False, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(baseUrl), .Timeout = TimeSpan.FromMinutes(5)}
     End Sub
 
     Public Function [Get](url As String) As String
-        Html = client.GetStringAsync(url).Result
-        Return Html
+        Return Send(url, Nothing)
     End Function
 
     ' Posts the form of the page last read (hidden fields kept) to url, with the given fields.
     Public Function Post(url As String, fields As Dictionary(Of String, String)) As String
-        Html = client.PostAsync(url, New FormUrlEncodedContent(Form(fields))).Result.Content.ReadAsStringAsync().Result
-        Return Html
+        Return Send(url, New FormUrlEncodedContent(Form(fields)))
     End Function
 
     ' Posts like Post, as multipart/form-data with one file in the file input named fileField.
@@ -110,8 +110,30 @@ Public Class Browser
             content.Add(New StringContent(kv.Value), kv.Key)
         Next
         content.Add(New ByteArrayContent(data), fileField, fileName)
-        Html = client.PostAsync(url, content).Result.Content.ReadAsStringAsync().Result
+        Return Send(url, content)
+    End Function
+
+    Private Function Send(url As String, content As HttpContent) As String
+        Html = Fetch(url, content).Content.ReadAsStringAsync().Result
         Return Html
+    End Function
+
+    ' Sends the request with this visitor's cookies, keeps the cookies it sets, follows redirects; the final answer must be a success.
+    Private Function Fetch(url As String, content As HttpContent) As HttpResponseMessage
+        Dim target As New Uri(client.BaseAddress, url)
+        Do
+            Dim req As New HttpRequestMessage(If(content Is Nothing, HttpMethod.Get, HttpMethod.Post), target) With {.Content = content}
+            If jar.Count > 0 Then req.Headers.TryAddWithoutValidation("Cookie", String.Join("; ", jar.Select(Function(c) c.Key & "=" & c.Value)))
+            Dim res = client.SendAsync(req).Result, cookies As IEnumerable(Of String) = Nothing
+            If res.Headers.TryGetValues("Set-Cookie", cookies) Then
+                For Each c In cookies
+                    Dim kv = c.Split(";"c)(0).Split("="c, 2)
+                    If kv(1) = "" Then jar.Remove(kv(0)) Else jar(kv(0)) = kv(1)
+                Next
+            End If
+            If res.Headers.Location Is Nothing Then Return res.EnsureSuccessStatusCode()
+            target = New Uri(target, res.Headers.Location) : content = Nothing
+        Loop
     End Function
 
     Private Function Form(fields As Dictionary(Of String, String)) As Dictionary(Of String, String)
@@ -128,7 +150,7 @@ Public Class Browser
     ' GETs the captcha in this visitor's session and reads its 4 digits (web_aspx/web_captcha.aspx: 5x7 glyphs scaled 3x, 84x29 BMP).
     Public Function Captcha() As String
         Const g = "EHJLPHE4C4444EEH1248VV2421HE26AIV22VGU11HE68GUHHEV124888EHHEHHEEHHF12C"
-        Dim b = client.GetByteArrayAsync("web_aspx/web_captcha.aspx").Result
+        Dim b = Fetch("web_aspx/web_captcha.aspx", Nothing).Content.ReadAsByteArrayAsync().Result
         Captcha = ""
         For i = 0 To 3
             Dim s = ""
