@@ -15,6 +15,7 @@ fi
 sed -i "s|<parrot3>.*</parrot3>|<parrot3>127.0.0.1,$dbport</parrot3>|" "$site/webconfig"
 sed -i "s|http://127.0.0.1:[0-9]*/update/|http://127.0.0.1:$port/update/|g" "$site/web_xml/web_config.xml" "$site/web_xml/web_upload.xml"
 dotnet run --no-build --project "$root/stubs/sqlserver" -- "$dbport" "$db" "$site/App_Data/schema.sql" &
+for i in $(seq 150); do (exec 3<>"/dev/tcp/127.0.0.1/$dbport") 2>/dev/null && break; sleep 0.2; done
 mail=${MAIL_DIR:-$run/mail}; mkdir -p "$mail/tmp" "$mail/new" "$mail/cur"
 /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$mail" 2>/dev/null &
 PATH="$root/stubs:$PATH" MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$site" /socket=unix:"$run/mono.sock" /printlog=false &
