@@ -12,6 +12,8 @@ if [ -z "$NO_BUILD" ]; then
   dotnet build "$root/App.vbproj" -nologo -v q
   dotnet build "$root/stubs/sqlserver" -nologo -v q
 fi
+# folders the pages write to
+(cd "$site" && mkdir -p css_document file_document file_editorfile/image file_newsimages/sl file_userimages html mdb_bak user/user_document user_aspx user_css user_js)
 sed -i "s|<parrot3>.*</parrot3>|<parrot3>127.0.0.1,$dbport</parrot3>|" "$site/webconfig"
 sed -i "s|http://127.0.0.1:[0-9]*/update/|http://127.0.0.1:$port/update/|g" "$site/web_xml/web_config.xml" "$site/web_xml/web_upload.xml"
 dotnet run --no-build --project "$root/stubs/sqlserver" -- "$dbport" "$db" "$site/App_Data/schema.sql" &
