@@ -1,12 +1,7 @@
-' Shopping-cart page (购物车, template web_html/Shoptrolley.html): ?cp_id=N puts product N in cookie shop_trolley (`<cp_id>|<qty>,…`, read by WebUserControlM), then the cart control is loaded.
+' Shopping-cart page (购物车, template web_html/Shoptrolley.html): ?cp_id=N puts product N in cookie shop_trolley (`<cp_id>|<qty>,…`, read by WebUserControlM), then the page loads its controls as Shop_Goods does.
 Public Class Shoptrolley
-    Inherits System.Web.UI.Page
-    Implements System.Web.SessionState.IRequiresSessionState
-    Public ubb As New functionubb
-    Public Slogan As String = ubb.xml_tables("web_config.xml", "pz_Slogan")
-    Public Keywords As String = ubb.xml_tables("web_config.xml", "pz_Keywords")
-    Public Description As String = ubb.xml_tables("web_config.xml", "pz_Description")
-    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Inherits Shop_Goods
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         Dim cp_id As Long
         If Long.TryParse(Request.QueryString("cp_id"), cp_id) Then
             Dim trolley As String = If(Request.Cookies("shop_trolley") Is Nothing, "", Request.Cookies("shop_trolley").Value)
@@ -15,6 +10,6 @@ Public Class Shoptrolley
             End If
             Response.Redirect("shoptrolley.aspx")
         End If
-        ubb.control_ascx()
+        MyBase.OnLoad(e)
     End Sub
 End Class
