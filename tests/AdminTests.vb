@@ -33,13 +33,15 @@ Public Class AdminTests
         Assert.Equal("自动回复", CStr(site.Rows("select auto_txt from wn_Customer_auto where auto_key='" & key & "'").Single()("auto_txt")))
     End Sub
 
-    ' The operator's chat reply (no licence check in its code) is stored as an 在线客服 message.
+    ' The operator's chat reply (no licence check in its code) is stored as an 在线客服 message in the visitor's conversation.
     <Fact>
     Public Sub OperatorChatReplyIsStored()
         Dim v = site.Visitor(), text = "reply" & Guid.NewGuid().ToString("N").Substring(0, 8)
         v.Get("parrot/admin_Customerserver_add.aspx?customer_name=10.0.0.9")
         v.Post("parrot/admin_Customerserver_add.aspx?customer_name=10.0.0.9", New Dictionary(Of String, String) From {{"TextBox1", text}, {"button1", "发送回复"}})
-        Assert.Contains("在线客服", CStr(site.Rows("select info_name from wn_Customer_text where info_text='" & text & "'").Single()("info_name")))
+        Dim row = site.Rows("select info_name, info_ip from wn_Customer_text where info_text='" & text & "'").Single()
+        Assert.Contains("在线客服", CStr(row("info_name")))
+        Assert.Equal("10.0.0.9", CStr(row("info_ip"))) ' the reply joins that visitor's conversation
     End Sub
 
     ' Navigation (no licence check in its code): choosing an external link shows name and address; adding stores the entry.

@@ -7,7 +7,7 @@ Partial Public Class parrot_admin_Customerserver_add
     Implements System.Web.SessionState.IRequiresSessionState
 
     Public ubb As New functionubb
-    Dim customer_ip As String = ubb.truthip()
+    Dim customer_ip As String = ubb.query_string("customer_name")
 
     Protected Sub button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles button1.Click
 
