@@ -1,3 +1,5 @@
+Imports System.Text.RegularExpressions
+
 <Collection("site")>
 Public Class AdminTests
     Private ReadOnly site As SiteFixture
@@ -98,13 +100,17 @@ Public Class AdminTests
         Assert.Equal("下架", CStr(site.Rows("select cp_verify from wn_cp where cp_id=" & id).Single()("cp_verify")))
     End Sub
 
-    ' Buy-now link maker (no licence check): the link to Shop_Goods.aspx carries the item and a signature.
+    ' Buy-now link maker (no licence check): the link to Shop_Goods.aspx carries the item and a signature,
+    ' which the order form takes; with an altered price it goes back to the home page.
     <Fact>
     Public Sub OrderLinkCarriesTheItemAndASignature()
         Dim v = site.Visitor()
         v.Get("parrot/admin_ddadd.aspx")
-        Dim html = WebUtility.HtmlDecode(v.Post("parrot/admin_ddadd.aspx", New Dictionary(Of String, String) From {{"dd_name", "item"}, {"dd_spmunber", "A100"}, {"dd_howmoney", "12.5"}, {"dd_spsl", "2"}, {"dd_yf", "3"}, {"dd_zffs", "alipay"}, {"Button1", "生成链接代码"}}))
-        Assert.Matches("Shop_Goods\.aspx\?name=item&hh=A100&jg=12\.5&sl=2&yf=3&fs=alipay&time=\d{14}&md5=[0-9A-F]{32}""", html)
+        Dim html = WebUtility.HtmlDecode(v.Post("parrot/admin_ddadd.aspx", New Dictionary(Of String, String) From {{"dd_name", "USB Hub"}, {"dd_spmunber", "A100"}, {"dd_howmoney", "12.5"}, {"dd_spsl", "2"}, {"dd_yf", "3"}, {"dd_zffs", "alipay"}, {"Button1", "生成链接代码"}}))
+        Dim link = Regex.Match(html, "Shop_Goods\.aspx\?name=USB\+Hub&hh=A100&jg=12\.5&sl=2&yf=3&fs=alipay&time=\d{14}&md5=[0-9A-F]{32}(?="")").Value
+        Assert.NotEqual("", link)
+        Assert.Contains("商品单价：</td><td>￥12.5", v.Get(link))
+        Assert.DoesNotContain("在线订单", v.Get(link.Replace("jg=12.5", "jg=1")))
     End Sub
 
     ' Friend link editor (no licence check): name and address are changed.

@@ -18,7 +18,7 @@ Public Class FrontAsideTests
         Return d
     End Function
 
-    ' An empty comment is refused, a real one is stored and listed; a reply to it needs the captcha.
+    ' An empty comment is refused, a real one is stored and listed; a reply to it must not be empty and needs the captcha.
     <Fact>
     Public Sub CommentIsStoredAndReplyTakesTheCaptcha()
         Dim v = site.Visitor(), url = "web_aspx/web_news_pl_text.aspx?new_id=7"
@@ -28,6 +28,7 @@ Public Class FrontAsideTests
         Assert.Contains("评论测试一二三", v.Post(url, Form("new_pl_nr", "评论测试一二三", "new_pl_ok", "发表评论")))
         Dim hy = "parrot/user_new_pl_hy.aspx?pl_id=" & Num("select pl_id from wn_new_pl where pl_uid=7")
         v.Get(hy)
+        Assert.Contains("回应内容不能为空", v.Post(hy, Form("pl_hy", "", "pl_hy_captcha", "12", "pl_hy_ok", "提交回应")))
         Assert.Contains("验证码不正确", v.Post(hy, Form("pl_hy", "回应测试", "pl_hy_captcha", "12", "pl_hy_ok", "提交回应")))
         Assert.Contains("回应评论成功", v.Post(hy, Form("pl_hy", "回应测试", "pl_hy_captcha", v.Captcha(), "pl_hy_ok", "提交回应")))
         Assert.Contains("回应测试", CStr(site.Rows("select pl_nr from wn_new_pl where pl_uid=7")(0)("pl_nr")))

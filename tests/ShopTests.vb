@@ -46,12 +46,19 @@ Public Class ShopTests
         Assert.Contains("Shop_Goods.aspx?cp_id=2", html)
     End Sub
 
+    ' The cart lists its products with their sum; ＋ and 删除 act on their own product only (11 and 1: 9.9 and 59).
     <Fact>
-    Public Sub CartShowsTwoProductsWithTheirSum()
+    Public Sub CartShowsTwoProductsWithTheirSumAndEditsEachAlone()
         Dim s = Shopper(1, 2)
         Assert.Contains("无线鼠标", s.Html)
         Assert.Contains("机械键盘", s.Html)
         Assert.Contains("<span id=""trolley_sum"">358</span>", s.Html)
+        s = Shopper(11, 1)
+        s.Get(WebUtility.HtmlDecode(Regex.Match(s.Html, "href=""(shoptrolley.aspx\?shop=1%7c1&amp;shop_sl_up=[^""]+)"">＋").Groups(1).Value))
+        Assert.Contains("<span id=""trolley_sum"">127.9</span>", s.Html)
+        s.Get(Regex.Match(s.Html, "href=""(shoptrolley.aspx\?delete=1%7c2)"">删除").Groups(1).Value)
+        Assert.Contains("<span id=""trolley_sum"">9.9</span>", s.Html)
+        Assert.DoesNotContain("无线鼠标", s.Html)
     End Sub
 
     <Fact>

@@ -15,7 +15,7 @@ Partial Class parrot_user_new_pl_hy
             hy_nc = hy_nc.Remove(hy_nc.LastIndexOf("."), hy_nc.Length - hy_nc.LastIndexOf("."))
             hy_nc = hy_nc & ".*"
         End If
-        pl_hy_nr = ubb.nbb(pl_hy.Text).ToString.ToLower
+        pl_hy_nr = (ubb.nbb(pl_hy.Text) & "").ToString.ToLower
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.com", "外链网址被屏蔽") '外链
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.net", "外链网址被屏蔽") '外链
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.org", "外链网址被屏蔽") '外链

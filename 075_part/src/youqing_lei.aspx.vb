@@ -25,7 +25,7 @@ Partial Public Class parrot_admin_youqing_lei
         yq_lei.DataSource = dt
         yq_lei.DataBind()
 
-        If ubb.query_string("delete_yq_lei") = "delete" Then
+        If Request.QueryString("delete_yq_lei") = "delete" Then
             If ubb.query_string("delete_yq_lei_id") = "1" Then
                 Response.Write("<script>alert('对不起，你不能删除系统默认分类');history.back();</script>")
                 Response.End()

@@ -23,7 +23,7 @@ Partial Public Class parrot_admin_new_diaocha
 		ubb.cms_anquan()
 		new_dc_tb = ubb.tables("select * from wn_new_dc where wn_dc_fid=0 order by wn_dc_id desc")
 		If ubb.query_string("url") = "over" Then sql_commandtext = "update wn_new_dc set wn_dc_int=0 where wn_dc_fid=" & query_id("id") : sql_commandtext = sql_commandtext & "▓" & "delete from wn_new_dc_spread where s_uid='" & query_id("id") & "'" : ubb.sql_execute(sql_commandtext) : Response.Redirect("admin_new_diaocha.aspx")		'停用
-		If ubb.query_string("url") = "delete" Then sql_commandtext = "delete from wn_new_dc where wn_dc_id=" & query_id("id") & " or wn_dc_fid=" & query_id("id") : sql_commandtext = sql_commandtext & "▓" & "delete from wn_new_dc_spread where s_uid='" & query_id("id") & "'" : ubb.sql_execute(sql_commandtext) : Response.Redirect("admin_new_diaocha.aspx")		'删除
+		If Request.QueryString("url") = "delete" Then sql_commandtext = "delete from wn_new_dc where wn_dc_id=" & query_id("id") & " or wn_dc_fid=" & query_id("id") : sql_commandtext = sql_commandtext & "▓" & "delete from wn_new_dc_spread where s_uid='" & query_id("id") & "'" : ubb.sql_execute(sql_commandtext) : Response.Redirect("admin_new_diaocha.aspx")		'删除
 		If ubb.query_string("url") = "deletes" Then ubb.sql_execute("delete from wn_new_dc where wn_dc_id=" & query_id("fid")) : Response.Redirect("admin_new_diaocha.aspx")		'删除调查项目
 	End Sub
 

@@ -47,7 +47,7 @@ Partial Public Class parrot_admin_user_lei
         ds = ubb.tables("select * from wn_user_lei order by user_lei_id asc")
         user_lei.DataSource = ds
         user_lei.DataBind()
-        If ubb.query_string("delete_user_lei") = "delete" Then
+        If Request.QueryString("delete_user_lei") = "delete" Then
             If ubb.query_string("delete_user_lei_id") = "1" Then
                 Response.Write("<script>alert('对不起，你不能删除系统默认分类');history.back();</script>"): Response.End()
             Else

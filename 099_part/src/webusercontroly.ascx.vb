@@ -57,14 +57,14 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
             shop_image_url = "file_shopimages/noimage.jpg"
             Dim cp_wz As String
             cp_wz = "?"
-            cp_wz = cp_wz & "name=" & Server.UrlEncode(ubb.query_string("name")) & "&"
-            cp_wz = cp_wz & "hh=" & ubb.query_string("hh") & "&"
-            cp_wz = cp_wz & "jg=" & ubb.query_string("jg") & "&"
-            cp_wz = cp_wz & "sl=" & ubb.query_string("sl") & "&"
-            cp_wz = cp_wz & "yf=" & ubb.query_string("yf") & "&"
-            cp_wz = cp_wz & "fs=" & ubb.query_string("fs") & "&"
-            cp_wz = cp_wz & "time=" & ubb.query_string("time") & "&"
-            If ubb.md5(cp_wz & Server.UrlEncode("ORDER_LINK_SIGNING_SECRET")) = ubb.query_string("md5") Then
+            cp_wz = cp_wz & "name=" & Server.UrlEncode(Request.QueryString("name")) & "&"
+            cp_wz = cp_wz & "hh=" & Request.QueryString("hh") & "&"
+            cp_wz = cp_wz & "jg=" & Request.QueryString("jg") & "&"
+            cp_wz = cp_wz & "sl=" & Request.QueryString("sl") & "&"
+            cp_wz = cp_wz & "yf=" & Request.QueryString("yf") & "&"
+            cp_wz = cp_wz & "fs=" & Request.QueryString("fs") & "&"
+            cp_wz = cp_wz & "time=" & Request.QueryString("time") & "&"
+            If ubb.md5(cp_wz & Server.UrlEncode("ORDER_LINK_SIGNING_SECRET")) = Request.QueryString("md5") Then
                 userxx(6) = ubb.query_string("name")
                 userxx(7) = ubb.query_string("hh")
                 userxx(9) = ubb.query_string("jg")

@@ -39,23 +39,21 @@ Partial Class web_ascx_WebUserControlM
 
             '删除产品
             If ubb.query_string("delete") <> "" Then
-                shop_trolley_string = shop_trolley_string.Replace("," & ubb.query_string("delete"), "")
-                shop_trolley_string = shop_trolley_string.Replace(ubb.query_string("delete") & ",", "")
-                shop_trolley_string = shop_trolley_string.Replace(ubb.query_string("delete"), "")
+                shop_trolley_string = ("," & shop_trolley_string & ",").Replace("," & ubb.query_string("delete") & ",", ",").Trim(","c)
                 Response.Cookies("shop_trolley").Value = shop_trolley_string
                 Response.Redirect("shoptrolley.aspx")
             End If
 
             '更新产品数量
             If ubb.query_string("shop") <> "" And ubb.query_string("shop_sl_up") <> "" Then
-                shop_trolley_string = shop_trolley_string.Replace(ubb.query_string("shop"), ubb.query_string("shop_sl_up"))
+                shop_trolley_string = ("," & shop_trolley_string & ",").Replace("," & ubb.query_string("shop") & ",", "," & ubb.query_string("shop_sl_up") & ",").Trim(","c)
                 Response.Cookies("shop_trolley").Value = shop_trolley_string
                 Response.Redirect("shoptrolley.aspx")
             End If
 
             '更新产品数量
             If ubb.query_string("shop") <> "" And ubb.query_string("shop_sl_dow") <> "" Then
-                shop_trolley_string = shop_trolley_string.Replace(ubb.query_string("shop"), ubb.query_string("shop_sl_dow"))
+                shop_trolley_string = ("," & shop_trolley_string & ",").Replace("," & ubb.query_string("shop") & ",", "," & ubb.query_string("shop_sl_dow") & ",").Trim(","c)
                 Response.Cookies("shop_trolley").Value = shop_trolley_string
                 Response.Redirect("shoptrolley.aspx")
             End If

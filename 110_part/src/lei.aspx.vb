@@ -30,7 +30,7 @@ Public Class parrot_admin_bbs_lei
             If ubb.xml_tables("red_parrot.xml", "parrot_bbs") = "True" Then
                 bbs_lei_repeater.DataSource = ubb.tables("select bbs_lei_id,bbs_lei_name,bbs_lei_catgory from wn_bbs_lei")
                 bbs_lei_repeater.DataBind()
-                If ubb.query_string("delete_bbs_lei") = "delete" And ubb.query_string("delete_bbs_lei_id") <> "" And IsNumeric(ubb.query_string("delete_bbs_lei_id")) Then
+                If Request.QueryString("delete_bbs_lei") = "delete" And ubb.query_string("delete_bbs_lei_id") <> "" And IsNumeric(ubb.query_string("delete_bbs_lei_id")) Then
 
                     sql_commandtext = "delete from wn_bbs_text where bbs_text_lei_uid=" & ubb.query_string("delete_bbs_lei_id")
                     sql_commandtext = sql_commandtext & "▓delete from wn_bbs_reply where bbs_reply_lei_id=" & ubb.query_string("delete_bbs_lei_id")

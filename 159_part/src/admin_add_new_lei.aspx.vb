@@ -144,7 +144,7 @@ Public Class qiye_admin_admin_add_lei
                         System.IO.File.Delete(Server.MapPath("../file_newsimages/" & newTable.Rows(i).Item("new_image")))
                         System.IO.File.Delete(Server.MapPath("../file_newsimages/sl/" & newTable.Rows(i).Item("new_image")))
                     End If
-                    sql_commandtext = sql_commandtext & "delete from wn_new where new_id=" & newTable.Rows(i).Item("new_id")
+                    sql_commandtext = sql_commandtext & If(sql_commandtext = "", "", "▓") & "delete from wn_new where new_id=" & newTable.Rows(i).Item("new_id")
                     sql_commandtext = sql_commandtext & "▓delete from wn_new_pl where pl_uid=" & newTable.Rows(i).Item("new_id")
                     sql_commandtext = sql_commandtext & "▓delete from wn_new_mood where mood_news_id=" & newTable.Rows(i).Item("new_id")
 
