@@ -19,11 +19,12 @@ Public Class FrontTests
     End Function
 
     <Fact>
-    Public Sub HomeListsSeededArticlesInItsBlocks()
+    Public Sub HomeListsSeededArticlesInItsBlocksAndNavLeadsToTheForum()
         Dim html = site.Visitor().Get("index.aspx")
         Assert.Contains("新闻中心第25期：示例文章标题", html)
         Assert.Contains("公司动态：示例文章", html)
         Assert.Contains("news_tables.aspx?new_lei=1", html)
+        Assert.Contains("<a href=""BBS_Panel.aspx"" target=""_self"" title="""">论坛", html)
     End Sub
 
     <Fact>

@@ -427,6 +427,7 @@ INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线留言','
 INSERT INTO wn_diyclass (class_name,class_code,class_item,class_category,class_count,class_sqlsing,class_LoseHtml,class_config,class_timesing,class_jsnumber) VALUES (N'最新文章',N'<li>[链接][标题][/链接] [时间]</li>','wn_new',N'所有类别',5,N'order by new_id desc',0,'For','yyyy-MM-dd','');
 INSERT INTO wn_ly (ly_lei,ly_bt,ly_name,ly_nr,ly_reply,ly_verify) VALUES (N'咨询',N'欢迎留言',N'访客',N'网站很好用，期待更多内容。',N'谢谢支持！',N'已审');
 INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'在线咨询','UserForm.aspx?id=1','_self','',0,5);
+INSERT INTO wn_nav (n_bt,n_url,n_open,n_sm,n_fid,n_px) VALUES (N'论坛','BBS_Panel.aspx','_self','',0,6);
 INSERT INTO wn_cp_lei (cp_lei_bt,cp_lei_fid,cp_lei_px,cp_lei_annex,cp_lei_verify) VALUES (N'办公用品',0,2,'False',N'显示');
 WITH n(i) AS (SELECT 1 UNION ALL SELECT i+1 FROM n WHERE i<28) INSERT INTO wn_cp (cp_name,cp_hh,cp_flei,cp_pp_flei,cp_jg,cp_yf,cp_bz,cp_nr,cp_zt_px) SELECT N'办公文具','OF','2','1',9.9,0,N'办公文具示例商品',N'<p>办公文具示例。</p>','2020-01-01 00:00:00' FROM n;
 INSERT INTO wn_cp_dd (dd_uid,dd_name,dd_hh,dd_sl,dd_dh,dd_dz,dd_xm,dd_sgname,dd_cp_id,dd_cp_jg,dd_cp_yf,dd_cp_hj,dd_fkfs_select) VALUES ('20260101120000001',N'无线鼠标','SP001',1,'010-00000000',N'北京市示例路1号','test',N'测试会员','1',59,10,69,'0');

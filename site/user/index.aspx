@@ -10,6 +10,7 @@
 <tr><td>我的文章：<a href="user_news.aspx">文章管理</a> | <a href="user_add_news.aspx">发表文章</a> | <a href="user_adminnews.aspx">版主审核</a></td></tr>
 <tr><td>我的订单：<a href="user_dindan.aspx">订单列表</a> | <a href="user_mygoods.aspx">我的物品</a> | <a href="user_redBchongzhi.aspx">红币充值</a></td></tr>
 <tr><td>站内信件：<a href="user_email.aspx">收件箱</a> | <a href="user_email.aspx?box=out">发件箱</a> | <a href="user_add_email.aspx">写信</a></td></tr>
+<tr><td>我的论坛：<a href="user_bbs_texttable.aspx">我的主题</a> | <a href="user_bbs_reply.aspx">我的回复</a></td></tr>
 <tr><td>我的文件：<a href="user_images.aspx">图片空间</a></td></tr>
 </table>
 推广链接：<input type="text" readonly="readonly" style="width:400px" value="<%=user_Spread_url & user_id_string%>" />　已推广 <b><%=user_spread_ip_count%></b> 人次

@@ -75,7 +75,7 @@ Public Module Db
     End Function
 
     Function Exec(st As List(Of Tok), prm As Dictionary(Of String, Object)) As Result
-        Dim f = st(0).L, r As New Result, bits As New List(Of String), text As String
+        Dim f = st(0).L, r As New Result, bits As New Dictionary(Of String, String), text As String
         If f = "set" OrElse f = "use" Then Return r
         Dim create = f = "create" AndAlso st.Count > 2 AndAlso st(1).L = "table"
         text = If(create, CreateTable(st, bits), Rewrite(st))
@@ -104,8 +104,9 @@ Public Module Db
             If create Then
                 Dim tb = Bare(String.Concat(st.GetRange(2, st.FindIndex(Function(x) x.T = "(") - 2).Select(Function(x) x.T)), False)
                 If bits.Count > 0 Then
-                    Dim fix = String.Join(",", bits.Select(Function(b) $"{b}=CASE WHEN typeof({b})<>'text' THEN {b} WHEN lower(trim({b})) IN ('true','1') THEN 1 WHEN lower(trim({b})) IN ('false','0','') THEN 0 ELSE 1 END"))
-                    Dim cond = String.Join(" OR ", bits.Select(Function(b) $"typeof(new.{b})='text'"))
+                    ' Text written into a bit or number column is converted as SQL Server does ('' is 0; no number is an error).
+                    Dim fix = String.Join(",", bits.Select(Function(b) $"{b.Key}=CASE WHEN typeof({b.Key})<>'text' THEN {b.Key} " & If(b.Value = "bit", $"WHEN lower(trim({b.Key})) IN ('true','1') THEN 1 WHEN lower(trim({b.Key})) IN ('false','0','') THEN 0 ELSE 1 END", $"WHEN trim({b.Key})='' THEN 0 WHEN trim({b.Key}) GLOB '*[0-9]*' AND trim({b.Key}) NOT GLOB '*[^0-9.eE+-]*' THEN CAST(trim({b.Key}) AS {If(b.Value.EndsWith("int"), "INTEGER", "REAL")}) ELSE RAISE(ABORT, 'Conversion failed when converting the nvarchar value to data type {b.Value}.') END")))
+                    Dim cond = String.Join(" OR ", bits.Keys.Select(Function(b) $"typeof(new.{b})='text'"))
                     For Each ev In {"INSERT", "UPDATE"}
                         cmd.CommandText = $"CREATE TRIGGER {tb}_bit_{ev} AFTER {ev} ON {tb} WHEN {cond} BEGIN UPDATE {tb} SET {fix} WHERE rowid=new.rowid; END"
                         cmd.ExecuteNonQuery()
