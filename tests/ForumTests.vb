@@ -8,24 +8,10 @@ Public Class ForumTests
         Me.site = site
     End Sub
 
-    ' The posted name of the control whose id ends with id, on the page last read.
-    Private Shared Function Field(b As Browser, id As String) As String
-        Return Regex.Match(b.Html, "name=""([^""]*" & id & ")""").Groups(1).Value
-    End Function
-
-    ' A visitor logged in as the seeded member test/test123.
-    Private Function Member() As Browser
-        Dim b = site.Visitor()
-        b.Get("User_Login.aspx")
-        Dim ok = Field(b, "web_user_login_ok")
-        b.Post("User_Login.aspx?urlfrom=BBS_Panel.aspx", New Dictionary(Of String, String) From {{Field(b, "user_uid"), "test"}, {Field(b, "user_mima"), "test123"}, {ok & ".x", "1"}, {ok & ".y", "1"}})
-        Return b
-    End Function
-
     ' Posts the page last read through the image button ok, with the session's captcha.
     Private Shared Sub Submit(b As Browser, url As String, ok As String, fields As Dictionary(Of String, String))
-        Dim okName = Field(b, ok)
-        fields(Field(b, "bbs_captcha")) = b.Captcha()
+        Dim okName = b.Field(ok)
+        fields(b.Field("bbs_captcha")) = b.Captcha()
         fields(okName & ".x") = "1" : fields(okName & ".y") = "1"
         b.Post(url, fields)
     End Sub
@@ -47,20 +33,20 @@ Public Class ForumTests
 
     <Fact>
     Public Sub TopicShowsRepliesAndTakesAMembersReply()
-        Dim b = Member(), url = "BBS_Text.aspx?text_id=1", text = "回复" & Guid.NewGuid().ToString("N")
+        Dim b = site.Login("test", "test123"), url = "BBS_Text.aspx?text_id=1", text = "回复" & Guid.NewGuid().ToString("N")
         Assert.Contains("欢迎欢迎！", b.Get(url))
-        Submit(b, url, "bbs_reply_ok", New Dictionary(Of String, String) From {{Field(b, "bbs_reply_nr"), ""}})
+        Submit(b, url, "bbs_reply_ok", New Dictionary(Of String, String) From {{b.Field("bbs_reply_nr"), ""}})
         Assert.Contains("回复内容不能为空", b.Html)
-        Submit(b, url, "bbs_reply_ok", New Dictionary(Of String, String) From {{Field(b, "bbs_reply_nr"), text}})
+        Submit(b, url, "bbs_reply_ok", New Dictionary(Of String, String) From {{b.Field("bbs_reply_nr"), text}})
         Assert.Contains(text, b.Html)
         Assert.Single(site.Rows("select * from wn_bbs_reply where bbs_reply_text='" & text & "' and bbs_reply_text_id=1 and bbs_reply_lei_id=1 and bbs_reply_user_uid='test'"))
     End Sub
 
     <Fact>
     Public Sub MemberPostsATopic()
-        Dim b = Member(), url = "BBS_Publish.aspx?bbs_category_id=1", title = "新主题" & Guid.NewGuid().ToString("N")
+        Dim b = site.Login("test", "test123"), url = "BBS_Publish.aspx?bbs_category_id=1", title = "新主题" & Guid.NewGuid().ToString("N")
         b.Get(url)
-        Submit(b, url, "bbs_text_ok", New Dictionary(Of String, String) From {{Field(b, "bbs_text_title"), title}, {Field(b, "bbs_text_nr"), "主题正文"}})
+        Submit(b, url, "bbs_text_ok", New Dictionary(Of String, String) From {{b.Field("bbs_text_title"), title}, {b.Field("bbs_text_nr"), "主题正文"}})
         Assert.Contains(title, b.Html)
         Assert.Single(site.Rows("select * from wn_bbs_text where bbs_text_title='" & title & "' and bbs_text_lei_uid=1 and bbs_text_user_uid='test'"))
     End Sub
@@ -78,7 +64,7 @@ Public Class ForumTests
         site.Rows("insert into wn_bbs_text (bbs_text_lei_uid,bbs_text_user_uid,bbs_text_title,bbs_text_time) values (1,'test','" & title & "','2026-01-01 00:00:00')")
         Dim id = site.Rows("select bbs_text_id from wn_bbs_text where bbs_text_title='" & title & "'")(0)("bbs_text_id")
         site.Rows("insert into wn_bbs_reply (bbs_reply_lei_id,bbs_reply_text_id,bbs_reply_user_uid,bbs_reply_text,bbs_reply_time) values (1," & id & ",'test','x','2026-01-01 00:00:00')")
-        Dim b = Member()
+        Dim b = site.Login("test", "test123")
         Assert.Contains("BBS_Text.aspx?text_id=" & id & """", b.Get("user/user_bbs_reply.aspx"))
         Assert.Contains(title, b.Html)
         Assert.Contains(title, b.Get("user/user_bbs_texttable.aspx"))

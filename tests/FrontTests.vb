@@ -8,11 +8,6 @@ Public Class FrontTests
         Me.site = site
     End Sub
 
-    ' The posted name of the control whose id ends with id, on the page last read.
-    Private Shared Function Field(b As Browser, id As String) As String
-        Return Regex.Match(b.Html, "name=""([^""]*" & id & ")""").Groups(1).Value
-    End Function
-
     ' The article list of a list page: between the breadcrumb and the pager.
     Private Function List(url As String) As String
         Return Regex.Match(site.Visitor().Get(url), "当前位置([\s\S]*?)当前共有").Groups(1).Value
@@ -52,8 +47,8 @@ Public Class FrontTests
     Public Sub GuestbookTakesAMessage()
         Dim b = site.Visitor(), title = "留言" & Guid.NewGuid().ToString("N")
         b.Get("message.aspx")
-        Dim fields As New Dictionary(Of String, String) From {{Field(b, "ly_name"), "访客"}, {Field(b, "ly_bt"), title}, {Field(b, "ly_nr"), "留言内容"}, {Field(b, "web_liuyan_ok"), "提交留言"}}
-        fields(Field(b, "add_ly_captcha")) = b.Captcha()
+        Dim fields As New Dictionary(Of String, String) From {{b.Field("ly_name"), "访客"}, {b.Field("ly_bt"), title}, {b.Field("ly_nr"), "留言内容"}, {b.Field("web_liuyan_ok"), "提交留言"}}
+        fields(b.Field("add_ly_captcha")) = b.Captcha()
         Assert.Contains("提交成功", b.Post("message.aspx", fields))
         Assert.Equal("未审", CStr(site.Rows("select ly_verify from wn_ly where ly_bt='" & title & "'")(0)("ly_verify")))
         Assert.Contains("在线留言的消息[" & title & "]", site.Mails())
@@ -63,8 +58,8 @@ Public Class FrontTests
     Public Sub CustomFormSubmissionIsStored()
         Dim b = site.Visitor(), name = "访客" & Guid.NewGuid().ToString("N")
         b.Get("UserForm.aspx?id=1")
-        Dim fields As New Dictionary(Of String, String) From {{"form_text_0", name}, {"form_text_1", "女"}, {"form_text_2", "咨询内容"}, {Field(b, "web_form_ok"), "提交"}}
-        fields(Field(b, "from_captcha")) = b.Captcha()
+        Dim fields As New Dictionary(Of String, String) From {{"form_text_0", name}, {"form_text_1", "女"}, {"form_text_2", "咨询内容"}, {b.Field("web_form_ok"), "提交"}}
+        fields(b.Field("from_captcha")) = b.Captcha()
         Assert.Contains("提交成功", b.Post("UserForm.aspx?id=1", fields))
         Assert.Equal(name & "|女|咨询内容|", CStr(site.Rows("select form_text_text from wn_form_text where form_text_uid=1 and form_text_text like '" & name & "%'")(0)("form_text_text")))
     End Sub

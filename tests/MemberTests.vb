@@ -35,16 +35,9 @@ Public Class MemberTests
         Return uid
     End Function
 
-    Private Function Login(uid As String, password As String) As Browser
-        Dim b = site.Visitor()
-        b.Get("User_Login.aspx")
-        Send(b, "User_Login.aspx", New Dictionary(Of String, String) From {{"user_uid", uid}, {"user_mima", password}}, "web_user_login_ok")
-        Return b
-    End Function
-
     Private Function NewMember() As (Uid As String, B As Browser)
         Dim uid = Register(site.Visitor())
-        Return (uid, Login(uid, "pass12345"))
+        Return (uid, site.Login(uid, "pass12345"))
     End Function
 
     <Fact>
@@ -63,12 +56,12 @@ Public Class MemberTests
 
     <Fact>
     Public Sub LogInAndOut()
-        Dim b = Login("test", "test123")
+        Dim b = site.Login("test", "test123")
         Assert.Contains("欢迎您，test", b.Get("user/index.aspx"))
         Assert.Contains("欢迎您，<b>test</b>", b.Get("web_aspx/web_user_login.aspx"))
         Assert.Contains("你已经成功安全退出", b.Post("web_aspx/web_user_login.aspx", New Dictionary(Of String, String) From {{"__EVENTTARGET", "LinkButton1"}}))
         Assert.Contains("你还没登陆", b.Get("user/index.aspx"))
-        Assert.Contains("用户名或密码不正确", Login("test", "wrong").Html)
+        Assert.Contains("用户名或密码不正确", site.Login("test", "wrong").Html)
     End Sub
 
     <Fact>
@@ -78,7 +71,7 @@ Public Class MemberTests
         Assert.Contains("修改失败", Send(m.B, "user/user_up_password.aspx", New Dictionary(Of String, String) From {{"user_mima", "bad"}, {"user_newmima", "newpass99"}, {"user_newmima2", "newpass99"}, {"up_mima_ok", "修改密码"}}))
         Assert.Contains("密码修改成功", Send(m.B, "user/user_up_password.aspx", New Dictionary(Of String, String) From {{"user_mima", "pass12345"}, {"user_newmima", "newpass99"}, {"user_newmima2", "newpass99"}, {"up_mima_ok", "修改密码"}}))
         Assert.Equal("newpass99", CStr(site.Rows("select user_mima from wn_user where user_uid='" & m.Uid & "'")(0)("user_mima")))
-        Assert.Contains("欢迎您", Login(m.Uid, "newpass99").Get("user/index.aspx"))
+        Assert.Contains("欢迎您", site.Login(m.Uid, "newpass99").Get("user/index.aspx"))
     End Sub
 
     <Fact>
@@ -123,7 +116,7 @@ Public Class MemberTests
     ' Seeded orders: 20260101120000001 is test's, 20260101120000002 a guest's.
     <Fact>
     Public Sub SeeOwnOrdersAndOneOrdersText()
-        Dim b = Login("test", "test123")
+        Dim b = site.Login("test", "test123")
         Dim own = site.Rows("select dd_id from wn_cp_dd where dd_uid='20260101120000001'")(0)("dd_id")
         Dim other = site.Rows("select dd_id from wn_cp_dd where dd_uid='20260101120000002'")(0)("dd_id")
         Dim list = b.Get("user/user_dindan.aspx")
@@ -136,7 +129,7 @@ Public Class MemberTests
 
     <Fact>
     Public Sub ListOwnGoods()
-        Assert.Contains("十元运费券", Login("test", "test123").Get("user/user_mygoods.aspx"))
+        Assert.Contains("十元运费券", site.Login("test", "test123").Get("user/user_mygoods.aspx"))
         Assert.DoesNotContain("十元运费券", NewMember().B.Get("user/user_mygoods.aspx"))
     End Sub
 
@@ -155,7 +148,7 @@ Public Class MemberTests
         m.B.Get("user/user_add_email.aspx")
         Assert.Contains("信件发送成功", m.B.Post("user/user_add_email.aspx", New Dictionary(Of String, String) From {{"add_email_your_name", "test"}, {"add_email_bt", subject}, {"add_email_nr", "信件正文"}, {"add_email_ok", "发送"}}))
         Assert.Contains(subject, m.B.Get("user/user_email.aspx?box=out"))
-        Dim t = Login("test", "test123")
+        Dim t = site.Login("test", "test123")
         Dim id = Regex.Match(t.Get("user/user_email.aspx"), "user_email_text.aspx\?id=(\d+)"">" & subject).Groups(1).Value
         Assert.Contains("信件正文", t.Get("user/user_email_text.aspx?id=" & id))
         Assert.Equal("已读", CStr(site.Rows("select email_verify from wn_email where email_id=" & id)(0)("email_verify")))

@@ -8,11 +8,6 @@ Public Class ShopTests
         Me.site = site
     End Sub
 
-    ' The posted name of the control whose id ends with id, in html.
-    Private Shared Function Field(html As String, id As String) As String
-        Return Regex.Match(html, "name=""([^""]*" & id & ")""").Groups(1).Value
-    End Function
-
     ' A visitor who put products in the cart through the product page's add-to-cart link.
     Private Function Shopper(ParamArray ids As Integer()) As Browser
         Shopper = site.Visitor()
@@ -64,10 +59,10 @@ Public Class ShopTests
     <Fact>
     Public Sub CartOrderRefusesAnEmptyNameThenIsStored()
         Dim s = Shopper(1, 3), addr = "地址" & Guid.NewGuid().ToString("N")
-        Dim ok = Field(s.Html, "trolley_ok"), f = New Dictionary(Of String, String) From {{Field(s.Html, "dd_xm"), ""}, {Field(s.Html, "dd_dh"), "13800000000"}, {Field(s.Html, "dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}
+        Dim ok = s.Field("trolley_ok"), f = New Dictionary(Of String, String) From {{s.Field("dd_xm"), ""}, {s.Field("dd_dh"), "13800000000"}, {s.Field("dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}
         Assert.Contains("有必填项为填", s.Post("shoptrolley.aspx", f))
         Assert.Empty(site.Rows("select * from wn_cp_dd where dd_dz='" & addr & "'"))
-        f(Field(s.Html, "dd_xm")) = "张三"
+        f(s.Field("dd_xm")) = "张三"
         Assert.Contains("订单提交成功", s.Post("shoptrolley.aspx", f))
         Dim row = Assert.Single(site.Rows("select * from wn_cp_dd where dd_dz='" & addr & "'"))
         Assert.Equal("trolleys", CStr(row("dd_cp_id")))
@@ -78,10 +73,7 @@ Public Class ShopTests
 
     <Fact>
     Public Sub MembersReviewIsStored()
-        Dim b = site.Visitor(), text = "好评" & Guid.NewGuid().ToString("N")
-        b.Get("User_Login.aspx")
-        Dim ok = Field(b.Html, "web_user_login_ok")
-        b.Post("User_Login.aspx", New Dictionary(Of String, String) From {{Field(b.Html, "user_uid"), "test"}, {Field(b.Html, "user_mima"), "test123"}, {ok & ".x", "1"}, {ok & ".y", "1"}})
+        Dim b = site.Login("test", "test123"), text = "好评" & Guid.NewGuid().ToString("N")
         b.Get("web_aspx/web_cp_pl_text.aspx?cp_id=6")
         Assert.Contains(text, b.Post("web_aspx/web_cp_pl_text.aspx?cp_id=6", New Dictionary(Of String, String) From {{"cp_pl_nr", text}, {"cp_pl_ok", "发表评论"}}))
         Assert.Single(site.Rows("select * from wn_cp_pl where pl_uid=6 and pl_user_name='test' and pl_nr='" & text & "'"))
@@ -110,8 +102,8 @@ Public Class ShopTests
     Public Sub AlipayReturnAndNotifyAnswerUnverifiedAndChangeNoOrder()
         Dim b = site.Visitor(), addr = "地址" & Guid.NewGuid().ToString("N")
         b.Get("Shop_Goods.aspx?cp_id=3")
-        Dim ok = Field(b.Html, "add_dd_ok")
-        Assert.Contains("订单提交成功", b.Post("Shop_Goods.aspx?cp_id=3", New Dictionary(Of String, String) From {{Field(b.Html, "dd_xm"), "未登陆用户"}, {Field(b.Html, "userxx8"), "1"}, {Field(b.Html, "dd_dh"), "13800000000"}, {Field(b.Html, "dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}))
+        Dim ok = b.Field("add_dd_ok")
+        Assert.Contains("订单提交成功", b.Post("Shop_Goods.aspx?cp_id=3", New Dictionary(Of String, String) From {{b.Field("dd_xm"), "未登陆用户"}, {b.Field("userxx8"), "1"}, {b.Field("dd_dh"), "13800000000"}, {b.Field("dd_dz"), addr}, {ok & ".x", "1"}, {ok & ".y", "1"}}))
         Dim before = Assert.Single(site.Rows("select dd_uid,dd_zhifu,dd_fkfs,dd_Platform_uid from wn_cp_dd where dd_dz='" & addr & "'"))
         Dim no = before("dd_uid").ToString()
         Assert.Contains("验证失败", b.Get("Platform_zhifubao/return_url.aspx?out_trade_no=" & no & "&trade_status=TRADE_FINISHED&price=209&notify_id=1&sign=x"))

@@ -46,6 +46,15 @@ Public Class SiteFixture
         Return New Browser(BaseUrl)
     End Function
 
+    ' A visitor logged in as this member through the login form.
+    Public Function Login(uid As String, password As String) As Browser
+        Dim b = Visitor()
+        b.Get("User_Login.aspx")
+        Dim ok = b.Field("web_user_login_ok")
+        b.Post("User_Login.aspx", New Dictionary(Of String, String) From {{b.Field("user_uid"), uid}, {b.Field("user_mima"), password}, {ok & ".x", "1"}, {ok & ".y", "1"}})
+        Return b
+    End Function
+
     ' Rows of a query on the site's database file.
     Public Function Rows(sql As String) As List(Of Dictionary(Of String, Object))
         Rows = New List(Of Dictionary(Of String, Object))
@@ -93,6 +102,11 @@ Public Class Browser
     Public Sub New(baseUrl As String)
         client = New HttpClient(New HttpClientHandler With {.UseCookies = False, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(baseUrl), .Timeout = TimeSpan.FromMinutes(5)}
     End Sub
+
+    ' The posted name of the control whose id ends with id, on the page last read.
+    Public Function Field(id As String) As String
+        Return Regex.Match(Html, "name=""([^""]*" & id & ")""").Groups(1).Value
+    End Function
 
     Public Function [Get](url As String) As String
         Return Send(url, Nothing)
