@@ -75,10 +75,10 @@ Public Module Db
     End Function
 
     Function Exec(st As List(Of Tok), prm As Dictionary(Of String, Object)) As Result
-        Dim f = st(0).L, r As New Result, bits As New Dictionary(Of String, String), text As String
+        Dim f = st(0).L, r As New Result, typed As New Dictionary(Of String, String), text As String
         If f = "set" OrElse f = "use" Then Return r
         Dim create = f = "create" AndAlso st.Count > 2 AndAlso st(1).L = "table"
-        text = If(create, CreateTable(st, bits), Rewrite(st))
+        text = If(create, CreateTable(st, typed), Rewrite(st))
         Using cmd = Conn.CreateCommand()
             cmd.CommandText = text
             If prm IsNot Nothing Then
@@ -103,12 +103,11 @@ Public Module Db
             End Using
             If create Then
                 Dim tb = Bare(String.Concat(st.GetRange(2, st.FindIndex(Function(x) x.T = "(") - 2).Select(Function(x) x.T)), False)
-                If bits.Count > 0 Then
-                    ' Text written into a bit or number column is converted as SQL Server does ('' is 0; no number is an error).
-                    Dim fix = String.Join(",", bits.Select(Function(b) $"{b.Key}=CASE WHEN typeof({b.Key})<>'text' THEN {b.Key} " & If(b.Value = "bit", $"WHEN lower(trim({b.Key})) IN ('true','1') THEN 1 WHEN lower(trim({b.Key})) IN ('false','0','') THEN 0 ELSE 1 END", $"WHEN trim({b.Key})='' THEN 0 WHEN trim({b.Key}) GLOB '*[0-9]*' AND trim({b.Key}) NOT GLOB '*[^0-9.eE+-]*' THEN CAST(trim({b.Key}) AS {If(b.Value.EndsWith("int"), "INTEGER", "REAL")}) ELSE RAISE(ABORT, 'Conversion failed when converting the nvarchar value to data type {b.Value}.') END")))
-                    Dim cond = String.Join(" OR ", bits.Keys.Select(Function(b) $"typeof(new.{b})='text'"))
+                If typed.Count > 0 Then
+                    Dim fix = String.Join(",", typed.Select(Function(c) c.Key & "=" & FromText(c.Key, c.Value)))
+                    Dim cond = String.Join(" OR ", typed.Keys.Select(Function(c) $"typeof(new.{c})='text'"))
                     For Each ev In {"INSERT", "UPDATE"}
-                        cmd.CommandText = $"CREATE TRIGGER {tb}_bit_{ev} AFTER {ev} ON {tb} WHEN {cond} BEGIN UPDATE {tb} SET {fix} WHERE rowid=new.rowid; END"
+                        cmd.CommandText = $"CREATE TRIGGER {tb}_conv_{ev} AFTER {ev} ON {tb} WHEN {cond} BEGIN UPDATE {tb} SET {fix} WHERE rowid=new.rowid; END"
                         cmd.ExecuteNonQuery()
                     Next
                 End If
@@ -116,6 +115,13 @@ Public Module Db
             End If
         End Using
         Return r
+    End Function
+
+    ' SQL Server's conversion of a text written into column c of type ty: a bit reads true/false, a number reads '' as 0; any other text is an error.
+    Function FromText(c As String, ty As String) As String
+        Dim t = $"trim({c})"
+        If ty = "bit" Then Return $"CASE WHEN typeof({c})<>'text' THEN {c} WHEN lower({t}) IN ('true','1') THEN 1 WHEN lower({t}) IN ('false','0','') THEN 0 ELSE 1 END"
+        Return $"CASE WHEN typeof({c})<>'text' THEN {c} WHEN {t}='' THEN 0 WHEN {t} GLOB '*[0-9]*' AND {t} NOT GLOB '*[^0-9.eE+-]*' THEN CAST({t} AS {If(ty.EndsWith("int"), "INTEGER", "REAL")}) ELSE RAISE(ABORT, 'Conversion failed when converting the nvarchar value to data type {ty}.') END"
     End Function
 
     ' Fixes a column's kind (inferring it from the values where the column has no declared type) and converts its values.

@@ -160,7 +160,7 @@ Public Module TSql
     End Function
 
     ' Turns a T-SQL CREATE TABLE into SQLite DDL; returns the DDL and the table's bit columns.
-    Public Function CreateTable(t As List(Of Tok), bits As Dictionary(Of String, String)) As String
+    Public Function CreateTable(t As List(Of Tok), typed As Dictionary(Of String, String)) As String
         Dim p = 3
         While p < t.Count AndAlso t(p).T <> "(" : p += 1 : End While
         Dim name = Bare(String.Concat(t.GetRange(2, p - 2).Select(Function(x) x.T)), False)
@@ -192,10 +192,10 @@ Public Module TSql
             If it.Any(Function(x) x.L = "identity") Then outs.Add(col & " INTEGER PRIMARY KEY AUTOINCREMENT") : Continue For
             Dim decl As String
             Select Case ty
-                Case "int", "smallint", "tinyint" : decl = "INT" : bits(col) = "int"
-                Case "bigint" : decl = "BIGINT" : bits(col) = "bigint"
-                Case "bit" : decl = "BIT" : bits(col) = "bit"
-                Case "float", "real", "money", "smallmoney", "decimal", "numeric" : decl = "FLOAT" : bits(col) = ty
+                Case "int", "smallint", "tinyint" : decl = "INT" : typed(col) = "int"
+                Case "bigint" : decl = "BIGINT" : typed(col) = "bigint"
+                Case "bit" : decl = "BIT" : typed(col) = "bit"
+                Case "float", "real", "money", "smallmoney", "decimal", "numeric" : decl = "FLOAT" : typed(col) = ty
                 Case "datetime", "smalldatetime", "date", "datetime2" : decl = "DATETIME"
                 Case Else : decl = "NVARCHAR COLLATE NOCASE"
             End Select
