@@ -29,6 +29,7 @@ Partial Class parrot_admin_cp_pl_hf
             Long.TryParse(ubb.query_string("pl_id"), pl_id)
             Dim mydata As New DataTable
             mydata = ubb.tables("select pl_user_name,pl_shijian,pl_verify,pl_nr,pl_hf from wn_cp_pl where pl_id=" & pl_id)
+            If mydata.Rows.Count = 0 Then Exit Sub
             pl_user_name.Text = mydata.Rows(0)("pl_user_name")
             pl_shijian.Text = mydata.Rows(0)("pl_shijian")
             pl_verify.SelectedValue = mydata.Rows(0)("pl_verify")
