@@ -38,13 +38,15 @@ Public Class parrot_admin_diyclass
 
         ubb.cms_anquan()
 
-        If ubb.query_string("codeout_id") <> "" Then
+        If ubb.query_string("codeout_id") <> "" And Not IsPostBack Then
             dim codeout as Datatable=ubb.tables("select * from wn_diyclass where class_id=" & Val(ubb.query_string("codeout_id")))
+            If codeout.Rows.Count > 0 Then
             dim fzf as string=""
             for i as integer=0 to codeout.Columns.Count-1
                 fzf=fzf & "|" & codeout.Rows(0).Item(i)
             next
             class_code.Text=fzf.Remove(0,1)
+            End If
         end If  
        
         Dim diyclass_dr As DataTable = ubb.tables("select * from wn_diyclass order by class_id desc")
@@ -53,6 +55,7 @@ Public Class parrot_admin_diyclass
         If ubb.query_string("update") = "True" And ubb.query_string("id") <> "" Then
             If Not IsPostBack Then
                 Dim dr As DataTable = ubb.tables("select * from wn_diyclass where class_id=" & Val(ubb.query_string("id")))
+                If dr.Rows.Count = 0 Then Response.Redirect("admin_diyclass.aspx")
                 class_name.text = dr.rows(0).item("class_name")
                 class_LoseHtml.text = dr.rows(0).item("class_LoseHtml")
                 class_config.text = dr.rows(0).item("class_config")
@@ -66,7 +69,7 @@ Public Class parrot_admin_diyclass
                     Case "wn_new"
                         class_category.Visible = True
                         class_category.Items.Clear()
-                        class_category.Items.Insert(0, New ListItem("所有类别", ""))
+                        class_category.Items.Insert(0, New ListItem("所有类别", "所有类别"))
                         Dim catgory() As String = ubb.request_file("../web_xml/news_catgory.xml").Split("|")
                         Try
                             For i As Integer = 0 To catgory.Length - 1
@@ -126,7 +129,7 @@ Public Class parrot_admin_diyclass
                 Case "wn_new"
                     class_category.Visible = True
                     class_category.Items.Clear()
-                    class_category.Items.Insert(0, New ListItem("所有类别", ""))
+                    class_category.Items.Insert(0, New ListItem("所有类别", "所有类别"))
                     Dim catgory() As String = ubb.request_file("../web_xml/news_catgory.xml").Split("|")
                     Try
                         For i As Integer = 0 To catgory.Length - 1
@@ -199,6 +202,10 @@ Public Class parrot_admin_diyclass
 
     Protected Sub code_come_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles code_come.Click
         Dim liantou() As String = class_code.Text.Split("|")
+        If liantou.Length < 12 Then
+            Response.Write("<script>alert('导入代码格式不正确，请检查后重试！');</script>")
+            Exit Sub
+        End If
         class_name.Text = liantou(1)
         class_code.Text = liantou(2)
         class_item.Text = liantou(3)
