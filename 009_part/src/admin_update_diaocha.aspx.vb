@@ -30,9 +30,11 @@ Public Class qiye_admin_admin_update_diaocha
             Dim dt As New DataTable '声明数据表
             dt = ubb.tables("select dc_bt,dc_id from wn_dc where dc_id=" & Val(ubb.query_string("up_dc_id")))
 
+            If dt.Rows.Count > 0 Then
             up_dc_bt.Text = dt.Rows(0).Item("dc_bt")
 
             up_dc_id.Text = dt.Rows(0).Item("dc_id")
+            End If
             dt.Dispose()
 
         End If
