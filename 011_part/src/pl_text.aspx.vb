@@ -63,7 +63,7 @@ Partial Class web_aspx_web_news_pl_text
             For pl_ye_row = 0 To newdt.Rows.Count - 1
                 dtr = newdt.Rows(pl_ye_row)
                 Try
-                    dtr("pl_user_name") = dtr("pl_user_name").Replace(dtr("pl_user_name").Substring(dtr("pl_user_name").LastIndexOf(".")), ".*")
+                    dtr("pl_user_name") = dtr("pl_user_name").Substring(0, dtr("pl_user_name").LastIndexOf(".")) & ".*"
                 Catch ex_name As Exception
                     dtr("pl_user_name") = dtr("pl_user_name")
                 End Try
@@ -79,6 +79,7 @@ Partial Class web_aspx_web_news_pl_text
             ' This is the last page index, so 25 comments make 3 pages and a value of 2.
             pl_ye_count = pds.PageCount - 1
             pl_count_text = newdt.Rows.Count
+        Catch ex_abort As System.Threading.ThreadAbortException
         Catch ex As Exception
             ' Any failure while loading or deleting sends the visitor to Server_Error.aspx.
             Response.Redirect(ubb.url() & "Server_Error.aspx")
@@ -114,7 +115,7 @@ Partial Class web_aspx_web_news_pl_text
                 newpl = Text.RegularExpressions.Regex.Replace(newpl, "http\:\/\/([\s\S]*?)\.hk", "外链网址被屏蔽", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 newpl = Text.RegularExpressions.Regex.Replace(newpl, "http\:\/\/([\s\S]*?)\.biz", "外链网址被屏蔽", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 newpl = Text.RegularExpressions.Regex.Replace(newpl, "http\:\/\/([\s\S]*?)\.me", "外链网址被屏蔽", Text.RegularExpressions.RegexOptions.IgnoreCase)
-                newpl = Text.RegularExpressions.Regex.Replace(newpl, "http\:\/\/([\s\S]*?)\.aisa", "外链网址被屏蔽", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                newpl = Text.RegularExpressions.Regex.Replace(newpl, "http\:\/\/([\s\S]*?)\.asia", "外链网址被屏蔽", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 newpl = Text.RegularExpressions.Regex.Replace(newpl, "http\:\/\/([\s\S]*?)\.tv", "外链网址被屏蔽", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 ' The verify state comes from pz_pl_sh in the config. Only rows marked 已审 are
                 ' listed by the page.
