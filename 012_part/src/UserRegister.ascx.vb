@@ -69,6 +69,7 @@ Partial Class web_ascx_WebUserControl_UserRegister
             Response.Write("<script>alert('输入的验证码不正确,请修正后重试');history.back();</script>")
             Response.End()
         Else
+            user_uid.Text = user_uid.Text.Replace(" ", "")
             Dim check_user As Integer = ubb.scalar("select count(*) from wn_user where user_uid='" & ubb.nbb(user_uid.Text) & "'")
             If check_user > 0 Then
                 Response.Write("<script>alert('用户名已经被占用，请更换用户名后重试');history.back();</script>")
@@ -80,7 +81,8 @@ Partial Class web_ascx_WebUserControl_UserRegister
                 Response.Write("<script>alert('推荐人账号不存在，请修正后重试');history.back();</script>")
                 Response.End()
             Else
-                ubb.sql_execute("insert into wn_user(user_uid,user_mima,user_mimats,user_mimada,user_name,user_sec,user_mial,user_QQ,user_dh,user_dz,user_yz,user_lei,user_grade,user_admingrade,user_recommend_uid)values('" & ubb.nbb(user_uid.Text.Replace(" ", "")) & "','" & user_mima.Text.Replace(" ", "") & "','" & ubb.nbb(user_mimats.Text) & "','" & ubb.nbb(user_mimada.Text) & "','" & ubb.nbb(user_name.Text) & "','" & ubb.nbb(Request.Form.Item("user_sec")) & "','" & ubb.nbb(user_mial.Text) & "','" & ubb.nbb(user_qq.Text) & "','" & ubb.nbb(user_dh.Text) & "','" & ubb.nbb(user_dz.Text) & "','" & ubb.nbb(user_yz.Text) & "','1', '', '','" & ubb.nbb(user_recommend_uid.Text) & "')")
+                Session.Remove("captcha_int")
+                ubb.sql_execute("insert into wn_user(user_uid,user_mima,user_mimats,user_mimada,user_name,user_sec,user_mial,user_QQ,user_dh,user_dz,user_yz,user_lei,user_grade,user_admingrade,user_recommend_uid)values('" & ubb.nbb(user_uid.Text.Replace(" ", "")) & "','" & user_mima.Text & "','" & ubb.nbb(user_mimats.Text) & "','" & ubb.nbb(user_mimada.Text) & "','" & ubb.nbb(user_name.Text) & "','" & ubb.nbb(Request.Form.Item("user_sec")) & "','" & ubb.nbb(user_mial.Text) & "','" & ubb.nbb(user_qq.Text) & "','" & ubb.nbb(user_dh.Text) & "','" & ubb.nbb(user_dz.Text) & "','" & ubb.nbb(user_yz.Text) & "','1', '', '','" & ubb.nbb(user_recommend_uid.Text) & "')")
 
                 System.IO.Directory.CreateDirectory(Server.MapPath(ubb.url & "user/user_document/" & user_uid.Text))
 
@@ -111,6 +113,8 @@ Partial Class web_ascx_WebUserControl_UserRegister
         If Request.Cookies("user_Spread").Value.Length = 0 Then Exit Sub
         Dim spread_id As Integer
         If Not Integer.TryParse(Request.Cookies("user_Spread").Value, spread_id) Then Exit Sub
-        user_recommend_uid.Text = ubb.tables("select top 1 user_uid from wn_user where user_id=" & spread_id).rows(0).item("user_uid")
+        Dim spread_dt As System.Data.DataTable = ubb.tables("select top 1 user_uid from wn_user where user_id=" & spread_id)
+        If spread_dt.Rows.Count = 0 Then Exit Sub
+        user_recommend_uid.Text = spread_dt.Rows(0).Item("user_uid")
     End Sub
 End Class
