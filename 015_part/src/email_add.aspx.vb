@@ -33,11 +33,14 @@ Partial Class parrot_admin_email_add
                         sql_commandtext = sql_commandtext & "▓insert into wn_email(email_my_name,email_your_name,email_name,email_bt,email_nr,email_verify)values('管理员','" & add_email_data.Rows(this_i).Item("user_uid").ToString().Replace("'", "''") & "','False','" & ubb.nbb(add_email_bt.Text) & "','" & user_information_replace(add_email_nr.Text, add_email_data.Rows(this_i)) & "','未读')"
 
                     Next
-                    ubb.sql_execute(sql_commandtext.Remove(0, 1))
+                    If sql_commandtext <> "" Then ubb.sql_execute(sql_commandtext.Remove(0, 1))
                 ElseIf ubb.xml_tables("red_parrot.xml", "parrot_email") = "True" Then
                     For i As Integer = 0 To add_email_data.Rows.Count - 1
                         ubb.email_form(add_email_data.Rows(i).Item("user_mial"), ubb.nbb(add_email_bt.Text), user_information_replace(add_email_nr.Text, add_email_data.Rows(i)))
                     Next
+                Else
+                    add_email_ts.Text = "信件发送失败，站点未开启邮件发送功能"
+                    Exit Sub
                 End If
                 add_email_ts.Text = "信件发送成功，并已存到发件箱中，请注意查阅"
             ElseIf add_email_user_lei.Text = "自定输入" Or (add_email_user_lei.Text <> "Ever" And add_email_user_lei.Text <> "自定输入" And add_email_your_name.Text <> "Ever") Then
@@ -60,6 +63,9 @@ Partial Class parrot_admin_email_add
                         ubb.sql_execute(sql_commandtext)
                     ElseIf ubb.xml_tables("red_parrot.xml", "parrot_email") = "True" Then
                         ubb.email_form(add_email_data.Rows(0).Item("user_mial"), ubb.nbb(add_email_bt.Text), user_information_replace(add_email_nr.Text, add_email_data.Rows(0)))
+                    Else
+                        add_email_ts.Text = "信件发送失败，站点未开启邮件发送功能"
+                        Exit Sub
                     End If
                     add_email_ts.Text = "信件发送成功，并已存到发件箱中，请注意查阅"
                 End If
@@ -72,11 +78,14 @@ Partial Class parrot_admin_email_add
                         sql_commandtext = sql_commandtext & "▓insert into wn_email(email_my_name,email_your_name,email_name,email_bt,email_nr,email_verify)values('管理员','" & add_email_data.Rows(this_i).Item("user_uid").ToString().Replace("'", "''") & "','True','" & ubb.nbb(add_email_bt.Text) & "','" & user_information_replace(add_email_nr.Text, add_email_data.Rows(this_i)) & "','已读')"
                         sql_commandtext = sql_commandtext & "▓insert into wn_email(email_my_name,email_your_name,email_name,email_bt,email_nr,email_verify)values('管理员','" & add_email_data.Rows(this_i).Item("user_uid").ToString().Replace("'", "''") & "','False','" & ubb.nbb(add_email_bt.Text) & "','" & user_information_replace(add_email_nr.Text, add_email_data.Rows(this_i)) & "','未读')"
                     Next
-                    ubb.sql_execute(sql_commandtext.Remove(0, 1))
+                    If sql_commandtext <> "" Then ubb.sql_execute(sql_commandtext.Remove(0, 1))
                 ElseIf ubb.xml_tables("red_parrot.xml", "parrot_email") = "True" Then
                     For i As Integer = 0 To add_email_data.Rows.Count - 1
                         ubb.email_form(add_email_data.Rows(i).Item("user_mial"), ubb.nbb(add_email_bt.Text), user_information_replace(add_email_nr.Text, add_email_data.Rows(i)))
                     Next
+                Else
+                    add_email_ts.Text = "信件发送失败，站点未开启邮件发送功能"
+                    Exit Sub
                 End If
                 add_email_ts.Text = "信件发送成功，并已存到发件箱中，请注意查阅"
             End If
