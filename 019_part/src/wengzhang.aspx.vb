@@ -14,6 +14,7 @@ Partial Class qiye_admin_wengzhang
         ubb.cms_anquan()
         If Not IsPostBack Then
             wz_update_tb = ubb.tables("select * from wn_wz where wz_id='" & Replace(ubb.query_string("update_id"), "'", "''") & "'")
+            If wz_update_tb.Rows.Count > 0 Then
             If wz_update_tb.Rows(0)("wz_url") <> "False" Then
                 update_wz_url.Text = wz_update_tb.Rows(0)("wz_url")
             End If
@@ -28,6 +29,7 @@ Partial Class qiye_admin_wengzhang
             update_orderby.Text = ubb.fnbb(wz_update_tb.Rows(0)("wz_orderby"))
             wz_page.Checked = wz_update_tb.Rows(0)("wz_page")
             up_jsnumber.Text = wz_update_tb.Rows(0)("wz_jsnumber")
+            End If
             wz_update_tb.Dispose()
         End If 
     End Sub
