@@ -65,6 +65,20 @@ Public Class qiye_admin_add_cp_dd
                 sqlx = "and dd_uid like '%" & Replace(ubb.query_string("sou"), "'", "''") & "%' "
             End If
         End If
+        If ubb.query_string("delete") = "dd" Then
+            Dim check_dd_tb As New DataTable
+            check_dd_tb = ubb.tables("select dd_zhifu from wn_cp_dd where dd_id=" & CLng(Val(ubb.query_string("delete_id")))) '检测订单是否正在进行交易，如果是进行中的订单，不允许删除
+            ' Codes 3, 4 and 8 mark a trade in progress (paid, shipped, refund requested); such an
+            ' order is kept, and Response.End stops the page after the alert.
+            If check_dd_tb.Rows.Count > 0 AndAlso (check_dd_tb.Rows(0)("dd_zhifu") = 3 Or check_dd_tb.Rows(0)("dd_zhifu") = 4 Or check_dd_tb.Rows(0)("dd_zhifu") = 8) Then
+                Response.Write("<script>alert('对不起，你不能删除交易开始但未结束的订单！');history.back();</script>")
+                Response.End()
+            Else
+                Dim delete_dd As String = "delete from wn_cp_dd where dd_id=" & CLng(Val(ubb.query_string("delete_id")))
+                ubb.sql_execute(delete_dd)
+            End If
+            check_dd_tb.Dispose()
+        End If
         dd_tb = ubb.tables(ubb.sql_page(page_bt, fields, "wn_cp_dd", "dd_id", ubb.query_string("page_ye"), sqlx, dd_zhifu, 1))
         Dim i As Integer
         For i = 0 To dd_tb.Rows.Count - 1
@@ -81,20 +95,6 @@ Public Class qiye_admin_add_cp_dd
         Dim rs_count As Integer = ubb.scalar("select count(*) from wn_cp_dd where dd_id>0" & sqlx)
         ' Page count is rounded up, e.g. 45 orders at 20 per page gives (45 + 19) \ 20 = 3 pages.
         web_page.Text = ubb.web_page(rs_count, CLng(rs_count + page_bt - 1) \ page_bt)
-        If ubb.query_string("delete") = "dd" Then
-            Dim check_dd_tb As New DataTable
-            check_dd_tb = ubb.tables("select dd_zhifu from wn_cp_dd where dd_id=" & CLng(Val(ubb.query_string("delete_id")))) '检测订单是否正在进行交易，如果是进行中的订单，不允许删除
-            ' Codes 3, 4 and 8 mark a trade in progress (paid, shipped, refund requested); such an
-            ' order is kept, and Response.End stops the page after the alert.
-            If check_dd_tb.Rows(0)("dd_zhifu") = 3 Or check_dd_tb.Rows(0)("dd_zhifu") = 4 Or check_dd_tb.Rows(0)("dd_zhifu") = 8 Then
-                Response.Write("<script>alert('对不起，你不能删除交易开始但未结束的订单！');history.back();</script>")
-                Response.End()
-            Else
-                Dim delete_dd As String = "delete from wn_cp_dd where dd_id=" & CLng(Val(ubb.query_string("delete_id")))
-                ubb.sql_execute(delete_dd)
-            End If
-            check_dd_tb.Dispose()
-        End If
     End Sub
     Protected Sub cp_sou_ok_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cp_sou_ok.Click
         Response.Redirect("admin_add_changpin_dd.aspx?sou=" & Server.UrlEncode(dd_sou.Text))
@@ -106,6 +106,7 @@ Public Class qiye_admin_add_cp_dd
             For i As Integer = 0 To (Request.Form("dd_select").Split(",").Length - 1)
                 Dim check_dd_tb As New DataTable
                 check_dd_tb = ubb.tables("select dd_zhifu from wn_cp_dd where dd_id=" & CLng(Val(Request.Form("dd_select").Split(",")(i))))
+                If check_dd_tb.Rows.Count = 0 Then Continue For
                 ' In-progress orders are skipped silently so the rest of the selection is still
                 ' deleted.
                 If check_dd_tb.Rows(0)("dd_zhifu") = 3 Or check_dd_tb.Rows(0)("dd_zhifu") = 4 Or check_dd_tb.Rows(0)("dd_zhifu") = 8 Then
