@@ -164,10 +164,10 @@ Partial Public Class b2b_parrot_admin_peizhi_changpin
                 End If
             End If
 
-            ' Needs at least one row in wn_pz. The title and payment text are passed through fnbb
+            ' Needs at least one row in wn_pz. The title, contact and payment text are passed through fnbb
             ' here after nbb on save.
             pz_bt.Text = CStr(ubb.fnbb(CStr(dts.Rows(0)("pz_bt"))))
-            pz_cn.Text = CStr(dts.Rows(0)("pz_cn"))
+            pz_cn.Text = CStr(ubb.fnbb(CStr(dts.Rows(0)("pz_cn"))))
             pz_zhifu.Text = CStr(ubb.fnbb(CStr(dts.Rows(0)("pz_zhifu"))))
       
 
