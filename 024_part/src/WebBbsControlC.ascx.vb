@@ -53,6 +53,11 @@ Public Class web_ascx_WebBbsControlC
         Return CStr(value & "").Replace("'", "''")
     End Function
 
+    Private Function reply_owner(ByVal reply_id As String) As String
+        Dim owner_tb As DataTable = ubb.tables("select bbs_reply_user_uid from wn_bbs_reply where bbs_reply_id=" & sql_num(reply_id))
+        If owner_tb.Rows.Count = 0 Then Return ""
+        Return owner_tb.Rows(0).Item("bbs_reply_user_uid") & ""
+    End Function
     Function manage(ByVal name As String, ByVal sing As String) As String
         manage = "False"
         Dim bbs_lei_manage() As String = ubb.tables("select bbs_lei_manage from wn_bbs_lei where bbs_lei_id=" & ubb.tables("select * from wn_bbs_text where bbs_text_id=" + sql_num(ubb.query_string("text_id"))).Rows(0).Item("bbs_text_lei_uid")).rows(0).item("bbs_lei_manage").split("|")
@@ -97,10 +102,10 @@ Public Class web_ascx_WebBbsControlC
         End If
         '用COOKIE标识根据页面标识点击数的加1
         Dim user_ip As String = "True"
-        If Request.Cookies("user_Spread") Is Nothing Then
+        If Request.Cookies("user_look_web") Is Nothing Then
             GoTo look_up
         End If
-        If Request.Cookies("user_Spread").Value.Length = 0 Then
+        If Request.Cookies("user_look_web").Value.Length = 0 Then
             GoTo look_up
         End If
         If Request.Cookies("user_look_web").Value = Session.SessionID Then
@@ -150,12 +155,15 @@ look_up:
         user_reply_count.Text = ubb.scalar("select count(*) from wn_bbs_reply where bbs_reply_user_uid='" + sql_str(bbs_text_tb.Rows(0).Item("bbs_text_user_uid")) + "'")
         If ubb.query_string("update_reply_id") <> "" Then
             If IsPostBack = False Then
-                bbs_reply_nr.Text = ubb.tables("select bbs_reply_text from wn_bbs_reply where bbs_reply_id=" + sql_num(ubb.query_string("update_reply_id"))).rows(0).item("bbs_reply_text")
+                Dim reply_tb As DataTable = ubb.tables("select bbs_reply_text from wn_bbs_reply where bbs_reply_id=" + sql_num(ubb.query_string("update_reply_id")))
+                If reply_tb.Rows.Count > 0 Then bbs_reply_nr.Text = reply_tb.rows(0).item("bbs_reply_text")
             End If
         End If
         If ubb.query_string("delete_reply_id") <> "" Then
-            ubb.sql_execute("delete from wn_bbs_reply where bbs_reply_id=" + sql_num(ubb.query_string("delete_reply_id")))
-            Response.Write("<script>alert('删除成功！');document.location.href='BBS_Text.aspx?text_id=" + ubb.query_string("text_id") + "&page_ye=" + ubb.query_string("page_ye") + "';</script>")
+            If manage(reply_owner(ubb.query_string("delete_reply_id")), "delete") = "True" Then
+                ubb.sql_execute("delete from wn_bbs_reply where bbs_reply_id=" + sql_num(ubb.query_string("delete_reply_id")))
+                Response.Write("<script>alert('删除成功！');document.location.href='BBS_Text.aspx?text_id=" + ubb.query_string("text_id") + "&page_ye=" + ubb.query_string("page_ye") + "';</script>")
+            End If
         End If
     End Sub
 
@@ -175,6 +183,8 @@ look_up:
                 Response.Cookies("jspointout").Value = Server.UrlEncode("回复成功！个人积分 + " + ubb.xml_tables("web_config.xml", "pz_jifen_add_bbsreply"))
                 Response.Cookies("jspointout").Expires = DateAdd("s", 5, Now)
                 Response.Redirect("BBS_Text.aspx?text_id=" + ubb.query_string("text_id"))
+            ElseIf manage(reply_owner(ubb.query_string("update_reply_id")), "edit") <> "True" Then
+                bbs_reply_ts.Text = "您无权编辑此回复！"
             Else
                 ubb.sql_execute("update wn_bbs_reply set bbs_reply_text='" & ubb.nbb(bbs_reply_nr.Text) & "' where bbs_reply_id=" & sql_num(ubb.query_string("update_reply_id")))
                 Response.Cookies("jspointout").Value = Server.UrlEncode("编辑成功！")
