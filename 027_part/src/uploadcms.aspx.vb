@@ -1,7 +1,6 @@
 Partial Class parrot_admin_uploadcms
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
-    Dim sql_commandtext As String
     Private loadwebfile As New Net.WebClient
     Protected Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
@@ -12,6 +11,7 @@ Partial Class parrot_admin_uploadcms
             httprequest.Method = "HEAD"
             httpresponse = httprequest.GetResponse
             lenth = Convert.ToInt32(httpresponse.Headers.Item("CONTENT-LENGTH"))
+            httpresponse.Close()
             If lenth > 223 Then
                 loadwebfile.DownloadFile(ubb.xml_tables("web_config.xml", "pz_upload_url"), Server.MapPath("../web_xml/web_upload.xml"))
                 Dim str As String
@@ -19,7 +19,7 @@ Partial Class parrot_admin_uploadcms
                 str = ubb.xml_tables("web_upload.xml", "upload_file") & vbCr & "===========数据库更新信息===========" & vbCr & ubb.xml_tables("web_upload.xml", "upload_data")
                 web_version = ubb.xml_tables("web_config.xml", "pz_edition")
                 web_new_version = ubb.xml_tables("web_upload.xml", "edition")
-                If CInt(web_version.Replace(".", "")) < CInt(web_new_version.Replace(".", "")) Then
+                If CompareVersion(web_version, web_new_version) < 0 Then
                     TextBox1.Text = str
                     Button4.Enabled = True
                 Else
@@ -50,10 +50,13 @@ Partial Class parrot_admin_uploadcms
                     httprequest.Method = "HEAD"
                     httpresponse = httprequest.GetResponse
                     lenth = Convert.ToInt32(httpresponse.Headers.Item("CONTENT-LENGTH"))
+                    httpresponse.Close()
                     If lenth > 0 Then
                         loadwebfile.DownloadFile(upload_file_oneurl(0), Server.MapPath(upload_file_oneurl(1)))
+                        str = str & (i + 1) & "、 " & upload_file_oneurl(1) & "  更新成功   " & vbCr
+                    Else
+                        str = str & (i + 1) & "、  更新失败   " & vbCr
                     End If
-                    str = str & (i + 1) & "、 " & upload_file_oneurl(1) & "  更新成功   " & vbCr
                 Catch ex As Exception
                     str = str & (i + 1) & "、  更新失败   " & vbCr
                 End Try
@@ -64,16 +67,14 @@ Partial Class parrot_admin_uploadcms
             Dim upload_data_allurl() As String, z As Integer
             Dim upload_data_str As String = ubb.xml_tables("web_upload.xml", "upload_data")
             upload_data_allurl = upload_data_str.Split(New Char() {"|"c})
-            sql_commandtext = ""
             For z = 0 To upload_data_allurl.Length - 1
                 Try
-                    sql_commandtext = sql_commandtext & "▓" & upload_data_allurl(z)
+                    ubb.sql_execute(upload_data_allurl(z))
                     str = str & (z + 1) & "、 " & upload_data_allurl(z) & "  更新成功   " & vbCr
                 Catch ex As Exception
                     str = str & (z + 1) & "、 " & upload_data_allurl(z) & "  更新失败   " & vbCr
                 End Try
             Next
-            ubb.sql_execute(sql_commandtext.Remove(0, 1))
         End If
         If str.Contains("更新失败") Then
             TextBox1.Text = str & vbCr & "更新失败"
@@ -87,4 +88,16 @@ Partial Class parrot_admin_uploadcms
             TextBox1.Text = str & vbCr & "更新完毕"
         End If
     End Sub
+
+    Private Function CompareVersion(ByVal a As String, ByVal b As String) As Integer
+        Dim pa() As String = a.Split("."c), pb() As String = b.Split("."c)
+        Dim k As Integer
+        For k = 0 To Math.Max(pa.Length, pb.Length) - 1
+            Dim va As Integer = 0, vb As Integer = 0
+            If k < pa.Length Then va = CInt(pa(k))
+            If k < pb.Length Then vb = CInt(pb(k))
+            If va <> vb Then Return va.CompareTo(vb)
+        Next
+        Return 0
+    End Function
 End Class
