@@ -78,7 +78,7 @@ Partial Public Class web_aspx_web_cp_pl_text
         cp_nr = Regex.Replace(cp_nr, "http\:\/\/([\s\S]*?)\.hk", "外链网址被屏蔽", RegexOptions.IgnoreCase)
         cp_nr = Regex.Replace(cp_nr, "http\:\/\/([\s\S]*?)\.biz", "外链网址被屏蔽", RegexOptions.IgnoreCase)
         cp_nr = Regex.Replace(cp_nr, "http\:\/\/([\s\S]*?)\.me", "外链网址被屏蔽", RegexOptions.IgnoreCase)
-        cp_nr = Regex.Replace(cp_nr, "http\:\/\/([\s\S]*?)\.aisa", "外链网址被屏蔽", RegexOptions.IgnoreCase)
+        cp_nr = Regex.Replace(cp_nr, "http\:\/\/([\s\S]*?)\.asia", "外链网址被屏蔽", RegexOptions.IgnoreCase)
         cp_nr = Regex.Replace(cp_nr, "http\:\/\/([\s\S]*?)\.tv", "外链网址被屏蔽", RegexOptions.IgnoreCase)
         ubb.sql_execute("insert into wn_cp_pl(pl_uid,pl_user_name,pl_nr,pl_verify)values(" & CLng(ubb.query_string("cp_id")) & ",'" & Replace(user_name, "'", "''") & "','" & Replace(cp_nr, "'", "''") & "','" & Replace(ubb.xml_tables("web_config.xml", "pz_pl_sh"), "'", "''") & "')")
         If ubb.xml_tables("web_config.xml", "pz_pl_sh") = "未审" Then
