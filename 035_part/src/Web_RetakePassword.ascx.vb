@@ -26,7 +26,7 @@ Partial Public Class web_ascx_Web_RetakePassword
                     ubb.email_form(select_email.Text, strSbuject, strbody)
                     web_user_select_ts.Text = "密码找回成功已将密码发送到指定邮箱！"
                 Else
-                    Response.Write("<script>alert('资料验证成功！会员：" & select_uid.Text & " 在本站中的登录密码为：" & ubb.tables("select user_mima from wn_user where user_uid='" & ubb.nbb(select_uid.Text) & "'").rows(0).item("user_mima") & "');history.back();</script>")
+                    Response.Write("<script>alert('资料验证成功！会员：" & System.Web.HttpUtility.JavaScriptStringEncode(select_uid.Text) & " 在本站中的登录密码为：" & System.Web.HttpUtility.JavaScriptStringEncode(Convert.ToString(ubb.tables("select user_mima from wn_user where user_uid='" & ubb.nbb(select_uid.Text) & "'").rows(0).item("user_mima"))) & "');history.back();</script>")
                     Response.End()
                 End If
 
