@@ -64,6 +64,8 @@ Partial Public Class Shop_Text
                 Response.Redirect(cpurl)
             End If
             ubb.control_ascx()
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch ex As Exception
             Response.Redirect(ubb.url() & "Server_Error.aspx")
         End Try
