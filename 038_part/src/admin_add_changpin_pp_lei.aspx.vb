@@ -72,7 +72,7 @@ Public Class qiye_admin_admin_add_cp_pp_lei
         sql_commandtext = "insert into wn_cp_pp_lei(cp_pp_lei_bt,cp_pp_lei_photo,cp_pp_lei_px)values('" & ubb.nbb(add_cp_pp_lei_bt.Text) & "','" & ubb.nbb(add_cp_pp_lei_photo.Text) & "'," & sql_number(add_cp_pp_lei_px.Text) & ")"
         ubb.sql_execute(sql_commandtext)
         ' Suggests the next sort position, e.g. "3" becomes "4".
-        add_cp_pp_lei_px.Text = add_cp_pp_lei_px.Text + 1
+        add_cp_pp_lei_px.Text = (Double.Parse(sql_number(add_cp_pp_lei_px.Text), CultureInfo.InvariantCulture) + 1).ToString(CultureInfo.InvariantCulture)
         ' Load already ran before this handler, so the list is read again to include the change.
         Page_Load(sender, e)
     End Sub
