@@ -9,7 +9,7 @@ Public Class OutsideTests
     <Fact>
     Public Sub QQCallbackWithAMadeUpCodeCreatesNoMember()
         Dim before = site.Rows("select count(*) as n from wn_user")(0)("n")
-        Assert.Contains("Exception", site.Visitor().Get("SDKQQ/SDK_login.aspx?code=madeup&state=test"))
+        Assert.Contains("出错", site.Visitor().Get("SDKQQ/SDK_login.aspx?code=madeup&state=test"))
         Assert.Equal(before, site.Rows("select count(*) as n from wn_user")(0)("n"))
     End Sub
 

@@ -27,6 +27,20 @@ Public Class SDKQQ_SDK_login
         Loop While value >= limit
         Return min_value + CInt(value Mod range)
     End Function
+    Private Function spread_uid(ByVal spread_id As Integer) As String
+        Dim spread_tb As DataTable = ubb.tables("select top 1 user_uid from wn_user where user_id=" & spread_id)
+        If spread_tb.Rows.Count = 0 Then Return ""
+        Return CStr(spread_tb.Rows(0).Item("user_uid"))
+    End Function
+    Private Function local_url(ByVal url As String) As Boolean
+        If url <> url.Trim() OrElse Text.RegularExpressions.Regex.IsMatch(url, "[\x00-\x1f]") Then Return False
+        If url.StartsWith("//") OrElse url.StartsWith("/\") OrElse url.StartsWith("\") Then Return False
+        If url.StartsWith("/") Then Return True
+        Dim u As Uri = Nothing
+        If Not Uri.TryCreate(url, UriKind.RelativeOrAbsolute, u) Then Return False
+        If Not u.IsAbsoluteUri Then Return True
+        Return (u.Scheme = Uri.UriSchemeHttp OrElse u.Scheme = Uri.UriSchemeHttps) AndAlso String.Equals(u.Host, Request.Url.Host, StringComparison.OrdinalIgnoreCase)
+    End Function
     Public Function user_uidnonber(ByVal user_uid As String) As String
         If ubb.scalar("select count(*) from wn_user where user_uid='" & user_uid & "'") > 0 Then
             user_uid = Random_int.Next(10000000, 99999999).ToString
@@ -42,6 +56,7 @@ Public Class SDKQQ_SDK_login
             If user_lei_grade_true.Rows.Count > 0 Then
                 If user_lei_grade_true.Rows(0)("user_lei_id") > user_tb.Rows(0)("user_lei") Then
                     ubb.sql_execute("update wn_user set user_lei='" & user_lei_grade_true.Rows(0)("user_lei_id") & "' where user_id=" & user_tb.Rows(0)("user_id"))
+                    user_tb.Rows(0)("user_lei") = user_lei_grade_true.Rows(0)("user_lei_id")
                 End If
             End If
         End If
@@ -146,7 +161,7 @@ Public Class SDKQQ_SDK_login
                         user_mimada = user_uid_int.ToString
 
                         Dim user_Spread_id As Integer
-                        Dim user_Spread As String = If(Request.Cookies("user_Spread") Is Nothing, "", If(Not Integer.TryParse(Request.Cookies("user_Spread").Value, user_Spread_id), "", ubb.tables("select top 1 user_uid from wn_user where user_id=" & user_Spread_id).Rows(0).Item("user_uid")))
+                        Dim user_Spread As String = If(Request.Cookies("user_Spread") Is Nothing, "", If(Not Integer.TryParse(Request.Cookies("user_Spread").Value, user_Spread_id), "", spread_uid(user_Spread_id)))
 
                         sql_commandtext = "insert into wn_user(user_uid,user_qqsdk,user_mima,user_mimats,user_mimada,user_name,user_sec,user_mial,user_QQ,user_dh,user_dz,user_yz,user_lei,user_grade,user_admingrade,user_recommend_uid)values('" & user_uid & "','" & ubb.nbb(user_mima) & "','" & ubb.nbb(user_password) & "','" & ubb.nbb(users_mimats) & "','" & ubb.nbb(user_mimada) & "','" & ubb.nbb(user_mial) & "','" & ubb.nbb(usermessage_sz(6).Split(":")(1)) & "','', '', '', '', '', '1', '', '','" & ubb.nbb(user_Spread) & "')"
 
@@ -163,7 +178,7 @@ Public Class SDKQQ_SDK_login
                     Dim urlfrom As String
                     urlfrom = "http://" & Request.Url.Authority & ubb.url & "usercontrolpanel.aspx"
 
-                    If ubb.query_string("urlfrom") <> "" Then
+                    If ubb.query_string("urlfrom") <> "" AndAlso local_url(ubb.query_string("urlfrom")) Then
                         urlfrom = ubb.query_string("urlfrom")
                     End If
                     Response.Redirect(urlfrom)
@@ -171,7 +186,7 @@ Public Class SDKQQ_SDK_login
                 End If
             End If
         Catch ex As Exception
-            Response.Write(ex.ToString())
+            Response.Write("出错")
         End Try
     End Sub
 End Class
