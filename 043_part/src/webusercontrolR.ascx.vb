@@ -31,6 +31,10 @@ Public Class web_ascx_WebUserControlR
             DownLoad_jubao.ImageUrl = ubb.url() + "web_ascx/web_ascx_inages/img-98.GIF"
         End If
         tb = ubb.tables("select new_bt,new_catgory,new_author,new_shijian,new_paihang,new_nr,new_jsplay,new_jspage,new_tw,new_image,new_pl,new_id,new_flei,new_zlei,new_diaocha,new_browse_lei,new_browse,new_browse_jifen,new_annex,new_annex_style from wn_new where new_id=" & Val(ubb.query_string("new_id")))
+        If tb.Rows.Count = 0 Then
+            Me.Visible = False
+            Exit Sub
+        End If
         news_bt.Text = tb.Rows(0).Item("new_catgory") & tb.Rows(0).Item("new_bt")
         news_Author.Text = tb.Rows(0).Item("new_author").ToString().Replace("admin", ubb.xml_tables("web_config.xml", "pz_name"))
         author_sing = tb.Rows(0).Item("new_author")
@@ -50,6 +54,7 @@ Public Class web_ascx_WebUserControlR
                 Dim s As String()
                 For i = 0 To g.Length - 1 Step 1
                     s = g(i).Split("∷")
+                    If s.Length < 2 Then Continue For
                     news_text_annex_lable.Text = news_text_annex_lable.Text + "<ul><li id=""news_text_annex_div_ul_li_1"">" + s(0) + "：</li><li id=""news_text_annex_div_ul_li_2"">&nbsp;" + s(1) + "</li></ul>"
                 Next
                 news_text_annex_lable.Text = news_text_annex_lable.Text + "</div></td></tr><tr><td align=""center""><hr color=""#d3dbe6"" style=""border-bottom-style:inset"" /></td></tr>"
@@ -77,7 +82,11 @@ Public Class web_ascx_WebUserControlR
             Else
                 jsp_nayid = ubb.query_string("page_ye")
             End If
-            new_nr = strlist.Item(jsp_nayid - 1)
+            Dim page_no As Integer
+            If Not Integer.TryParse(jsp_nayid, page_no) OrElse page_no < 1 OrElse page_no > strlist.Count Then
+                page_no = 1
+            End If
+            new_nr = strlist.Item(page_no - 1)
             newsnr_jspagefoot = ubb.web_page(1, strlist.ToArray().Length)
         End If
         If tb.Rows(0).Item("new_tw") = True Then
