@@ -21,9 +21,9 @@ Public Class parrot_admin_js_flash
                     links = links & "|" & Request.Form("flash_url" & i)
                 End If
             Next
-            ' Each kept entry prepends "|" to a seed of "|", so Replace strips the doubled start:
+            ' Each kept entry prepends "|" to a seed of "|", so only the doubled start is cut off:
             ' img1 "a.jpg" and img3 "c.jpg" give "||a.jpg|c.jpg", then "a.jpg|c.jpg".
-            fsb = fsb & "pics=" & pics.Replace("||", "") & "&links=" & links.Replace("||", "")
+            fsb = fsb & "pics=" & If(pics.Length > 1, pics.Substring(2), pics) & "&links=" & If(links.Length > 1, links.Substring(2), links)
         ElseIf flash_class.Text = "class-2" Then
             '当前类型是新闻推荐
             fsb = fsb & "jsno=" & Request.Form("jsno") & "&"
