@@ -28,7 +28,7 @@ Partial Class parrot_admin_user_goods
             ' Each issued g_user_id must match a wn_user row, because Rows(0) throws when none is
             ' found.
             If row("g_user_id") <> "未发放" Then
-                row("g_user_id") = ubb.tables("select user_uid from wn_user where user_id=" & sql_id(row("g_user_id"))).Rows(0).Item("user_uid") & " <span class=lanse12>[ID:" & row("g_user_id") & "]</span>"
+                row("g_user_id") = Server.HtmlEncode(ubb.tables("select user_uid from wn_user where user_id=" & sql_id(row("g_user_id"))).Rows(0).Item("user_uid") & "") & " <span class=lanse12>[ID:" & row("g_user_id") & "]</span>"
             End If
 
             ' Any status other than these four leaves g_img_url unchanged. Otherwise the status
