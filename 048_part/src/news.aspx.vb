@@ -158,9 +158,8 @@ Partial Class parrot_admin_js_news
             news_class_strings.Text += "<td height=""30"" align=""center"" bgcolor=""#F6F6F6"" class=""huise12"">图标路径：</td>"
             news_class_strings.Text += "<td colspan=""3""  class=""wuse12"">"
             news_class_strings.Text += "<span class=""hongse12"">"
-            ' This default is the relative path "../images/img-10.GIF", unlike the absolute path
-            ' written on the first load.
-            news_class_strings.Text += "<input name=""news_image_url"" type=""text"" class=""lvsetext440x22"" id=""news_image_url"" value=""../images/img-10.GIF"" />"
+            ' This default is the same absolute path as the one written on the first load.
+            news_class_strings.Text += "<input name=""news_image_url"" type=""text"" class=""lvsetext440x22"" id=""news_image_url"" value=""http://" & Request.Url.Authority & ubb.url & "images/img-10.GIF"" />"
             news_class_strings.Text += "</span><a href=""javascript:img_mappath(this,'news_image_url');"">打开图象库</a></td>"
             news_class_strings.Text += "</tr>"
             news_class_strings.Text += "<tr>"
