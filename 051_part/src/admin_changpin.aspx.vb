@@ -172,8 +172,10 @@ Partial Class qiye_admin_admin_changpin
                 cp_image_table = New DataTable
                 cp_image_table = ubb.tables("select cp_image from wn_cp where cp_id=" + sql_id(Request.Form("cp_int_id").Split(",")(i)))
                 '删除图片
-                IO.File.Delete(Server.MapPath("../file_shopimages/" & cp_image_table.Rows(0).Item("cp_image")))
-                IO.File.Delete(Server.MapPath("../file_shopimages/sl/" & cp_image_table.Rows(0).Item("cp_image")))
+                If cp_image_table.Rows.Count > 0 AndAlso cp_image_table.Rows(0).Item("cp_image").ToString() <> "" Then
+                    IO.File.Delete(Server.MapPath("../file_shopimages/" & cp_image_table.Rows(0).Item("cp_image")))
+                    IO.File.Delete(Server.MapPath("../file_shopimages/sl/" & cp_image_table.Rows(0).Item("cp_image")))
+                End If
                 ' Statements are queued with a leading ▓ separator; Remove(0, 1) below drops the
                 ' first one so the list does not start with an empty entry.
                 sql_commandtext += "▓delete from wn_cp where cp_id=" + sql_id(Request.Form("cp_int_id").Split(",")(i))
@@ -200,6 +202,7 @@ Partial Class qiye_admin_admin_changpin
             cp_quantity_zlei.DataBind()
         Else
             cp_quantity_zlei.Visible = False
+            cp_quantity_zlei.Items.Clear()
         End If
     End Sub
 
@@ -256,6 +259,7 @@ Partial Class qiye_admin_admin_changpin
             cp_pp_quantity_zlei.DataBind()
         Else
             cp_pp_quantity_zlei.Visible = False
+            cp_pp_quantity_zlei.Items.Clear()
         End If
     End Sub
 
@@ -422,9 +426,9 @@ Partial Class qiye_admin_admin_changpin
     End Sub
 
     Protected Sub shop_jgupok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles shop_jgupok.Click
-        ' All four price inputs must be chosen or filled in; otherwise nothing runs and the page
-        ' is not rebound.
-        If shop_jgup0.Text <> "-1" And shop_jgup1.Text <> "-1" And shop_jgup2.Text <> "" And shop_jgup3.Text <> "-1" Then
+        ' All four price inputs must be chosen or filled in, and the amount must be numeric;
+        ' otherwise nothing runs and the page is not rebound.
+        If shop_jgup0.Text <> "-1" And shop_jgup1.Text <> "-1" And shop_jgup2.Text <> "" And shop_jgup3.Text <> "-1" AndAlso IsNumeric(shop_jgup2.Text) Then
             Dim sql_execute_price As String = ""
             Dim price_selected As String = ""
             Dim price_insert As String
@@ -436,7 +440,7 @@ Partial Class qiye_admin_admin_changpin
             End If
             If shop_jgup3.Text = "百份" Then
                 ' Percent mode: an input of "10" gives "(cp_jg * 0.1)", so "+" raises the price by
-                ' 10%. CType throws on non-numeric text. CStr formats the number with the current
+                ' 10%. Non-numeric text is rejected above. CStr formats the number with the current
                 ' culture, and the SQL needs "." as the decimal separator.
                 price_insert = "(" & price_selected & " * " & CStr(CType(shop_jgup2.Text, Double) / 100) & ")"
             Else
