@@ -12,7 +12,8 @@ Partial Class parrot_user_new_pl_hy
             hy_nc = Server.UrlDecode(Session("user_name"))
         Else
             hy_nc = ubb.truthip
-            hy_nc = hy_nc.Remove(hy_nc.LastIndexOf("."), hy_nc.Length - hy_nc.LastIndexOf("."))
+            Dim hy_cut As Integer = hy_nc.LastIndexOfAny(New Char() {"."c, ":"c})
+            If hy_cut >= 0 Then hy_nc = hy_nc.Remove(hy_cut, hy_nc.Length - hy_cut)
             hy_nc = hy_nc & ".*"
         End If
         pl_hy_nr = (ubb.nbb(pl_hy.Text) & "").ToString.ToLower
