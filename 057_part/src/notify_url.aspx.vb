@@ -62,13 +62,15 @@ Partial Public Class notify_url
                     Response.Write("success") '请不要修改或删除
 
                 ElseIf Request.Form("trade_status") = "TRADE_FINISHED" Then    '如果当前订单已经交易成功结束
-                    Dim dt As DataTable = ubb.tables("select top 1 dd_cp_hj,dd_cp_yf from wn_cp_dd where dd_uid='" & out_trade_no & "'")
+                    Dim dt As DataTable = ubb.tables("select top 1 dd_cp_hj,dd_cp_yf,dd_zhifu from wn_cp_dd where dd_uid='" & out_trade_no & "'")
+                    If Convert.ToString(dt.Rows(0).Item("dd_zhifu")) <> "5" Then
                     Dim xfjf As Integer = (dt.Rows(0).Item("dd_cp_hj") - dt.Rows(0).Item("dd_cp_yf")) * ubb.xml_tables("web_config.xml", "pz_shop_jf")
 
                     sql_commandtext = "update wn_cp_dd set dd_Platform_uid='" & trade_no & "',dd_fkfs='支付宝',dd_zhifu='5' where dd_uid='" + out_trade_no + "'"
                     Dim dd_xm As String = Replace(Convert.ToString(ubb.tables("select top 1 dd_xm from wn_cp_dd where dd_uid='" & out_trade_no & "'").Rows(0).Item("dd_xm")), "'", "''")
                     sql_commandtext += "▓update wn_user set user_jifen=user_jifen+" & xfjf & " where user_uid='" & dd_xm & "'"
                     ubb.sql_execute(sql_commandtext)
+                    End If
 
                     Response.Write("success") '请不要修改或删除
 
