@@ -6,16 +6,21 @@ Partial Class user_user_adminnews
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
     Dim sql_commandtext As String
+    Dim admin_catgory As String
     Public url_string As String
 
 
     Sub DisAbleDropDownListItem(ByVal ddl As DropDownList, ByVal catgory_id As String)
         For Each li As ListItem In ddl.Items
-            If catgory_id.Contains("," & li.Value) = False Then
+            If li.Value <> "" AndAlso (catgory_id & ",").Contains("," & li.Value & ",") = False Then
                 li.Attributes.Add("disabled", "disabled")
             End If
         Next
     End Sub
+
+    Private Function catgory_allowed(ByVal new_flei As String) As Boolean
+        Return (admin_catgory & ",").Contains("," & new_flei & ",")
+    End Function
 
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -44,7 +49,8 @@ Partial Class user_user_adminnews
                     str = str & "," & new_lei_id.Rows(i).Item("new_lei_id")
                 Next
             Next
-            If str.Contains("," & ubb.query_string("sou_flei")) = False Then
+            admin_catgory = str
+            If str = "" OrElse (ubb.query_string("sou_flei") <> "" AndAlso (str & ",").Contains("," & ubb.query_string("sou_flei") & ",") = False) Then
                 Response.Write("<script>alert('注意：请不要越权使用本系统');document.location.href='user_news.aspx';</script>")
                 Response.End()
             End If
@@ -54,6 +60,7 @@ Partial Class user_user_adminnews
 
         url_string = "sou=" & Server.UrlEncode(ubb.query_string("sou")) & "&sou_flei=" & ubb.query_string("sou_flei")
         new_sou_bt.Text = ubb.query_string("sou")
+        new_sou_lei.Items.Clear()
         new_sou_lei.Items.Insert(0, New ListItem("显示所有分类", ""))
 
         Dim catgory() As String = ubb.request_file("../web_xml/news_catgory.xml").Split("|")
@@ -78,6 +85,7 @@ Partial Class user_user_adminnews
         wn_keys = "order by new_id desc"
         If ubb.query_string("sou") <> "" Then wname = wname & "and new_bt like '%" & ubb.nbb(Server.UrlDecode(ubb.query_string("sou"))) & "%'"
         If ubb.query_string("sou_flei") <> "" Then wname = wname & "and new_flei='" & ubb.query_string("sou_flei") & "'"
+        If ubb.query_string("sou_flei") = "" Then wname = wname & " and new_flei in ('" & Replace(str.Remove(0, 1), ",", "','") & "')"
         Select Case ubb.query_string("new_zt")
             Case "Top"
                 wname = wname & " and new_top='True'"
@@ -106,7 +114,9 @@ Partial Class user_user_adminnews
                 Dim adminnews_id As Long
                 If Not Long.TryParse(Request.Form("adminnews_int_id").Split(",")(i), adminnews_id) Then Continue For
                 Dim sql_new_image As New DataTable
-                sql_new_image = ubb.tables("select new_image from wn_new where new_id=" & Request.Form("adminnews_int_id").Split(",")(i))
+                sql_new_image = ubb.tables("select new_image,new_flei from wn_new where new_id=" & Request.Form("adminnews_int_id").Split(",")(i))
+                If sql_new_image.Rows.Count = 0 Then Continue For
+                If Not catgory_allowed(sql_new_image.Rows(0).Item("new_flei").ToString()) Then Continue For
                 If sql_new_image.Rows(0).Item("new_image") <> "False" Then
                     System.IO.File.Delete(Server.MapPath("../file_newsimages/" & sql_new_image.Rows(0).Item("new_image")))
                     System.IO.File.Delete(Server.MapPath("../file_newsimages/sl/" & sql_new_image.Rows(0).Item("new_image")))
@@ -127,6 +137,8 @@ Partial Class user_user_adminnews
             For i As Integer = 0 To Request.Form("adminnews_int_id").Split(",").Length - 1
                 Dim adminnews_id As Long
                 If Not Long.TryParse(Request.Form("adminnews_int_id").Split(",")(i), adminnews_id) Then Continue For
+                Dim verify_flei As DataTable = ubb.tables("select new_flei from wn_new where new_id=" & adminnews_id)
+                If verify_flei.Rows.Count = 0 OrElse Not catgory_allowed(verify_flei.Rows(0).Item("new_flei").ToString()) Then Continue For
                 sql_commandtext = sql_commandtext & "▓update wn_new set new_verify='已审' where new_id=" & Request.Form("adminnews_int_id").Split(",")(i)
             Next
             If sql_commandtext <> "" Then ubb.sql_execute(CStr(sql_commandtext.Remove(0, 1)))
@@ -140,6 +152,8 @@ Partial Class user_user_adminnews
             For i As Integer = 0 To Request.Form("adminnews_int_id").Split(",").Length - 1
                 Dim adminnews_id As Long
                 If Not Long.TryParse(Request.Form("adminnews_int_id").Split(",")(i), adminnews_id) Then Continue For
+                Dim verify_flei As DataTable = ubb.tables("select new_flei from wn_new where new_id=" & adminnews_id)
+                If verify_flei.Rows.Count = 0 OrElse Not catgory_allowed(verify_flei.Rows(0).Item("new_flei").ToString()) Then Continue For
                 sql_commandtext = sql_commandtext & "▓update wn_new set new_verify='未审' where new_id=" & Request.Form("adminnews_int_id").Split(",")(i)
             Next
             If sql_commandtext <> "" Then ubb.sql_execute(CStr(sql_commandtext.Remove(0, 1)))
