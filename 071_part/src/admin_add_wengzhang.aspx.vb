@@ -19,7 +19,8 @@ Partial Class qiye_admin_admin_add_wengzhang
             ubb.sql_execute("insert into wn_wz(wz_bt,wz_url,wz_image,wz_nr,wz_index,wz_category,wz_dmhtml,wz_keywords,wz_description,wz_orderby,wz_page,wz_jsnumber)values('" & ubb.nbb(add_bt.Text) & "','" & ubb.nbb(wz_url) & "','" & ubb.nbb(add_image.Text) & "','" & ubb.nbb(wz_nr) & "','" & Replace(add_index.Text, "'", "''") & "','" & Replace(add_wz_category.Text, "'", "''") & "','" & Replace(add_wz_dmhtml.Text, "'", "''") & "','" & ubb.nbb(add_wz_keywords.Text) & "','" & ubb.nbb(add_wz_description.Text) & "','" & Replace(add_wz_orderby.Text, "'", "''") & "','" & wz_page.Checked & "','" & Replace(add_jsnumber.Text, "'", "''") & "')")
             add_bt.Text = ""
             add_image.Text = ""
-            add_wz_orderby.Text = CInt(add_wz_orderby.Text) + 1
+            Dim next_orderby As Integer
+            If Integer.TryParse(add_wz_orderby.Text, next_orderby) Then add_wz_orderby.Text = next_orderby + 1
             add_nr.Text = ""
             add_ts.Text = "!你已经成功发表一篇文章"
             Response.Write("<script language=JavaScript>parent.leftFrame.location.reload();</script>")
