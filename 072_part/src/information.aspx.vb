@@ -13,6 +13,11 @@ Partial Class information
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim information_id As String = ubb.query_string("wz_id")
         Dim information As DataTable = ubb.tables("select * from wn_wz where wz_id=" & Val(information_id))
+        If information.Rows.Count = 0 Then
+            Response.StatusCode = 404
+            Me.Page.Visible = False
+            Exit Sub
+        End If
         ' "False" means the article is not a link. Any other value is used as the redirect target.
         If information.Rows(0).Item("wz_url") = "False" Then
             Slogan = ubb.xml_tables("web_config.xml", "pz_Slogan")
@@ -53,7 +58,11 @@ Partial Class information
                         page_ye = ubb.query_string("page_ye")
                     End If
                     ' page_ye is 1-based, so page_ye=3 shows InformationArray(2).
-                    informationText = InformationArray(page_ye - 1)
+                    Dim page_no As Integer
+                    If Not Integer.TryParse(page_ye, page_no) OrElse page_no < 1 OrElse page_no > InformationArray.Count Then
+                        page_no = 1
+                    End If
+                    informationText = InformationArray(page_no - 1)
                     informationText = informationText & ubb.web_page(1, InformationArray.ToArray().Length)
                 End If
             Else
