@@ -51,11 +51,11 @@ Partial Public Class web_js_web_shop_table
             shop_tj = "where (cp_flei='" + Replace(shop_lei, "'", "''") + "' or cp_zlei='" + Replace(shop_lei, "'", "''") + "') and cp_verify='上架'all"
         End If
         If ubb.query_string("where") = "all" Then
-            shop_tj = shop_tj.Replace("all", "")
+            shop_tj = shop_tj.Remove(shop_tj.Length - 3)
         ElseIf Regex.IsMatch(If(ubb.query_string("where"), ""), "^\w+$") Then
-            shop_tj = shop_tj.Replace("all", " and " + ubb.query_string("where") + "='True'")
+            shop_tj = shop_tj.Remove(shop_tj.Length - 3) + " and " + ubb.query_string("where") + "='True'"
         Else
-            shop_tj = shop_tj.Replace("all", "")
+            shop_tj = shop_tj.Remove(shop_tj.Length - 3)
         End If
         Dim shop_sx As String = "order by cp_id desc"
         If ubb.query_string("random") = "True" Then
