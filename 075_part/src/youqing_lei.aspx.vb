@@ -26,7 +26,7 @@ Partial Public Class parrot_admin_youqing_lei
         yq_lei.DataBind()
 
         If Request.QueryString("delete_yq_lei") = "delete" Then
-            If ubb.query_string("delete_yq_lei_id") = "1" Then
+            If query_id("delete_yq_lei_id") = 1 Then
                 Response.Write("<script>alert('对不起，你不能删除系统默认分类');history.back();</script>")
                 Response.End()
             Else
@@ -39,7 +39,10 @@ Partial Public Class parrot_admin_youqing_lei
 
         If ubb.query_string("yq_lei_id") <> "" Then
             If Not Page.IsPostBack Then
-                yq_lei_name.Text = ubb.tables("select yq_lei_name from wn_yq_lei where yq_lei_id=" & query_id("yq_lei_id")).rows(0).item("yq_lei_name")
+                Dim lei_dt As DataTable = ubb.tables("select yq_lei_name from wn_yq_lei where yq_lei_id=" & query_id("yq_lei_id"))
+                If lei_dt IsNot Nothing AndAlso lei_dt.Rows.Count > 0 Then
+                    yq_lei_name.Text = lei_dt.Rows(0).Item("yq_lei_name")
+                End If
             End If
             yq_lei_up.Visible = True
             yq_lei_ok.Visible = False
