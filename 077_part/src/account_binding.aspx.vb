@@ -16,6 +16,9 @@ Partial Class web_ascx_user_Account_Binding
             Else
                 Try
                     System.IO.Directory.Delete(path_in(ubb.url() & "user/user_document/", user_dt_1.Rows(0)("user_uid").ToString()), True)
+                Catch ex As Exception
+                End Try
+                Try
                     If user_dt_1.Rows(0)("user_img") <> "img-28.gif" Then
                         System.IO.File.Delete(path_in("../file_editorfile/", user_dt_1.Rows(0)("user_img").ToString()))
                     End If
