@@ -44,7 +44,7 @@ Public Class user_user_mygoods
         If ubb.query_string("goods_use") = "True" And ubb.query_string("goods_use_id") <> "" And Long.TryParse(ubb.query_string("goods_use_id"), goods_use_id) Then
             Dim goods_use As DataTable = ubb.tables("select * from wn_goods where g_site='自定使用' and g_effective='有效' and g_id=" & goods_use_id)
             If goods_use.Rows.Count > 0 Then
-                If ubb.scalar("select count(*) from wn_user where user_id=" & goods_use.Rows(0)("g_user_id")) > 0 And goods_use.Rows(0)("g_user_id") = Session("user_id") Then
+                If CStr(goods_use.Rows(0)("g_user_id")) = CStr(Session("user_id")) AndAlso ubb.scalar("select count(*) from wn_user where user_id=" & goods_use.Rows(0)("g_user_id")) > 0 Then
                     Dim sql(1) As String
                     Select Case goods_use.Rows(0)("g_manner")
                         Case "会员积分"
@@ -73,7 +73,7 @@ Public Class user_user_mygoods
         If ubb.query_string("goods_delete") = "True" And ubb.query_string("goods_id") <> "" And Long.TryParse(ubb.query_string("goods_id"), goods_id) Then
             Dim goods_delete As DataTable = ubb.tables("select g_user_id from wn_goods where g_id=" & goods_id)
             If goods_delete.Rows.Count > 0 Then
-                If goods_delete.Rows(0)("g_user_id") = Session("user_id") Then
+                If CStr(goods_delete.Rows(0)("g_user_id")) = CStr(Session("user_id")) Then
                     ubb.sql_execute("update wn_goods set g_user_id='未发放' where g_id=" & goods_id)
                     Response.Redirect("user_mygoods.aspx")
                 End If
