@@ -63,6 +63,7 @@ Public Class parrot_admin_diyascx
     Protected Sub diy_ascx_ok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles diy_ascx_ok.Click
         If ascx_name.Text = "" Or ascx_code.Text = "" Then
             diy_ascx_ts.Text = "有必填项没填，请修正后重试！"
+            Exit Sub
         Else
             Dim content_send As String = ascx_code.Text
             ' Removes every runat="server" attribute, in any letter case, before saving.
