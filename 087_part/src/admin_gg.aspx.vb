@@ -38,7 +38,7 @@ Public Class qiye_admin_admin_gg
                 End If
             End If
             If gg_sql = True Then
-                If ubb.tables("select * from wn_gg where gg_wz='幻灯片九图轮显'").rows.count > 9 Then
+                If add_gg_wz.Text = "幻灯片九图轮显" AndAlso ubb.tables("select * from wn_gg where gg_wz='幻灯片九图轮显'").rows.count >= 9 Then
                     gg_sql = False
                     add_gg_ts.Text = "[幻灯片九图轮显]不能超过 9 个"
                 End If
