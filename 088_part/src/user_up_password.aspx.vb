@@ -20,7 +20,7 @@ Partial Public Class user_user_up_password
         ElseIf user_newmima.Text <> user_newmima2.Text Then
             up_mima_ts.Text = "输入的两次密码不一致，请修正后重试"
         ElseIf ubb.scalar("select count(*) from wn_user where user_uid='" & user_uid.Text.Replace("'", "''") & "'and user_mima='" & user_mima.Text.Replace("'", "''") & "'") > 0 Then
-            ubb.sql_execute("update wn_user set user_mima='" & user_newmima2.Text.Replace(" ", "").Replace("'", "''") & "'where user_uid='" & user_uid.Text.Replace("'", "''") & "'")
+            ubb.sql_execute("update wn_user set user_mima='" & user_newmima2.Text.Replace("'", "''") & "'where user_uid='" & user_uid.Text.Replace("'", "''") & "'")
             up_mima_ts.Text = "密码修改成功，请务必牢记新密码"
         Else
             up_mima_ts.Text = "修改失败，密码不正确"
