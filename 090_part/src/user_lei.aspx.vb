@@ -57,6 +57,10 @@ Partial Public Class parrot_admin_user_lei
                     Response.End()
                     Exit Sub
                 End If
+                If delete_id = 1 Then
+                    Response.Write("<script>alert('对不起，你不能删除系统默认分类');history.back();</script>"): Response.End()
+                    Exit Sub
+                End If
                 sql_commandtext = "update wn_user set user_lei='1' where user_lei='" & delete_id & "'"
                 ' Members move to category 1 before their category row is deleted, so none point
                 ' at a removed id.
