@@ -20,9 +20,9 @@ Partial Class qiye_admin_admin_admin
             If Request.Form("up_admin_ymima") = dt.Rows(0)("admin_mima") And Request.Form("up_admin_yname") = dt.Rows(0)("admin_name") Then
 
                 If Request.Form("up_admin_nname") = "" Then
-                    admin_sql = "update wn_admin set admin_mima='" & ubb.nbb(Request.Form("up_admin_nmima")) & "'"
+                    admin_sql = "update wn_admin set admin_mima='" & ubb.nbb(Request.Form("up_admin_nmima")) & "' where admin_id=1"
                 Else
-                    admin_sql = "update wn_admin set admin_mima='" & ubb.nbb(Request.Form("up_admin_nmima")) & "',admin_name='" & ubb.nbb(Request.Form("up_admin_nname")) & "'"
+                    admin_sql = "update wn_admin set admin_mima='" & ubb.nbb(Request.Form("up_admin_nmima")) & "',admin_name='" & ubb.nbb(Request.Form("up_admin_nname")) & "' where admin_id=1"
                 End If
                 dt.Dispose()
                 ubb.sql_execute(admin_sql)
@@ -31,7 +31,7 @@ Partial Class qiye_admin_admin_admin
                 up_admin_ts.Text = "你输入的原密码不正确，请重试"
             End If
         Catch ex As Exception
-            up_admin_ts.Text = "请不要使用特殊字符做为用户名或密码"
+            up_admin_ts.Text = "密码修改失败，请稍后重试"
         End Try
     End Sub
 
