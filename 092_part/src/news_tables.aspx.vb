@@ -11,7 +11,10 @@ Partial Public Class news_tables
             ' Val keeps only a leading number, so "12abc" gives 12 and a non-numeric value gives
             ' 0.
             Dim collectionsLei As DataTable = ubb.tables("select new_lei_keywords,new_lei_description,new_lei_description,new_lei_bt,new_lei_diycode,new_lei_binding_table from wn_new_lei where new_lei_id=" & Val(ubb.query_string("new_lei")))
-            If collectionsLei.Rows(0)("new_lei_binding_table") <> "" Then
+            If collectionsLei.Rows.Count = 0 Then
+                Keywords = ubb.xml_tables("web_config.xml", "pz_Keywords")
+                Description = ubb.xml_tables("web_config.xml", "pz_Description")
+            ElseIf collectionsLei.Rows(0)("new_lei_binding_table") <> "" Then
                 ' The current query string is carried to the target page, and Redirect ends the
                 ' response, so the rights check and control loading below never run.
                 Response.Redirect(collectionsLei.Rows(0)("new_lei_binding_table") & System.Web.HttpContext.Current.Request.Url.Query)
