@@ -15,16 +15,19 @@ Partial Class web_ascx_WebBbsControlD
         If ubb.query_string("bbs_category_id") = "" And ubb.query_string("update_text_id") = "" Then
             Response.Redirect("BBS_Panel.aspx")
         ElseIf ubb.user_login_boolean() = False Then
-            Response.Write("<script>alert('请先登录或者注册后再发表主题！');document.location.href='User_Login.aspx?urlfrom=" + Request.Url.ToString + "';</script>")
+            Response.Write("<script>alert('请先登录或者注册后再发表主题！');document.location.href='User_Login.aspx?urlfrom=" + Server.UrlEncode(Request.Url.ToString) + "';</script>")
             Response.End()
         Else
             If ubb.query_string("update_text_id") <> "" Then
                 bbs_text_tb = ubb.tables("select bbs_text_lei_uid,bbs_text_title,bbs_text_catgory,bbs_text_nr,bbs_text_color,bbs_text_top from wn_bbs_text where bbs_text_id=" + ubb.query_string("update_text_id"))
+                If bbs_text_tb.Rows.Count = 0 Then Response.Redirect("BBS_Panel.aspx")
                 bbs_lei_idsing = bbs_text_tb.Rows(0).Item("bbs_text_lei_uid")
             Else
                 bbs_lei_idsing = ubb.query_string("bbs_category_id")
             End If
-            Dim catgory As String = ubb.tables("select bbs_lei_catgory from wn_bbs_lei where bbs_lei_id=" + bbs_lei_idsing).rows(0).item("bbs_lei_catgory")
+            Dim catgory_tb As DataTable = ubb.tables("select bbs_lei_catgory from wn_bbs_lei where bbs_lei_id=" + bbs_lei_idsing)
+            If catgory_tb.Rows.Count = 0 Then Response.Redirect("BBS_Panel.aspx")
+            Dim catgory As String = catgory_tb.rows(0).item("bbs_lei_catgory")
             Dim catgory_split, searchstring As String()
             If catgory <> "" Then
                 catgory_split = catgory.Split("|")
@@ -75,6 +78,9 @@ Partial Class web_ascx_WebBbsControlD
                     Response.Redirect("BBS_Text.aspx?text_id=" & ubb.tables("select top 1 bbs_text_id from wn_bbs_text where bbs_text_user_uid='" + Server.UrlDecode(Session("user_name")) + "' order by bbs_text_id desc").rows(0).item("bbs_text_id"))
                 End If
             Else
+                If manage <> "True" AndAlso ubb.tables("select bbs_text_user_uid from wn_bbs_text where bbs_text_id=" & ubb.query_string("update_text_id")).Rows(0).Item("bbs_text_user_uid") <> Server.UrlDecode(Session("user_name")) Then
+                    Response.Redirect("BBS_Panel.aspx")
+                End If
                 ubb.sql_execute("update wn_bbs_text set bbs_text_title='" & ubb.nbb(ubb.LoseHtml(bbs_text_title.Text)) & "',bbs_text_catgory='" & bbs_text_catgory.Text.Replace("'", "''") & "',bbs_text_color='" & bbs_text_color.Text.Replace("'", "''") & "',bbs_text_nr='" & ubb.nbb(bbs_text_nr.Text) & "',bbs_text_top='" & bbs_text_top.Checked & "' where bbs_text_id=" & ubb.query_string("update_text_id"))
                 Response.Redirect("BBS_Text.aspx?text_id=" + ubb.query_string("update_text_id"))
             End If
