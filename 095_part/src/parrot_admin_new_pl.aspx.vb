@@ -20,7 +20,7 @@ Partial Class parrot_admin_new_pl
             where = "and pl_verify ='未审'"
         End If
         Dim tables As DataTable = ubb.tables(ubb.sql_page(pagesize, fields, "wn_new_pl", "pl_id", ubb.query_string("page_ye"), where, order, 1))
-        For i As Integer = 0 To tables.Rows.Count - 1 Step 1
+        For i As Integer = tables.Rows.Count - 1 To 0 Step -1
             Dim row As DataRow = tables.Rows(i)
             '查看文章ID是否存在
             If ubb.scalar("select count(*) from wn_new where new_id=" & row("pl_uid")) > 0 Then
@@ -29,6 +29,7 @@ Partial Class parrot_admin_new_pl
             Else
                 '删除不存在的ID评论
                 ubb.sql_execute("delete from wn_new_pl where pl_id=" & row("pl_id"))
+                tables.Rows.RemoveAt(i)
             End If
         Next
         admin_new_pl.DataSource = tables
@@ -46,6 +47,7 @@ Partial Class parrot_admin_new_pl
         If Request.Form("newspl_int_id") <> "" AndAlso System.Text.RegularExpressions.Regex.IsMatch(Request.Form("newspl_int_id"), "^\d+(,\d+)*$") Then
             sql_commandtext = ""
             For i As Integer = 0 To Request.Form("newspl_int_id").Split(",").Length - 1 Step 1
+                If ubb.scalar("select count(*) from wn_new_pl where pl_id=" & Request.Form("newspl_int_id").Split(",")(i)) = 0 Then Continue For
                 ' Articles whose author is "admin" take no author deduction. The commenter
                 ' deduction below applies to every id.
                 If ubb.tables("select new_Author from wn_new where new_id=" & ubb.tables("select pl_uid from wn_new_pl where pl_id=" & Request.Form("newspl_int_id").Split(",")(i)).rows(0).item("pl_uid")).rows(0).item("new_Author") <> "admin" Then
@@ -58,9 +60,9 @@ Partial Class parrot_admin_new_pl
                 ' subqueries look up this comment's row.
                 sql_commandtext = sql_commandtext & "▓delete from wn_new_pl where pl_id=" & Request.Form("newspl_int_id").Split(",")(i)
             Next
-            ' Every statement is prefixed with ▓, so Remove(0, 1) drops the leading separator. The
-            ' regex check ensures at least one id, so the string is never empty here.
-            ubb.sql_execute(sql_commandtext.Remove(0, 1))
+            ' Every statement is prefixed with ▓, so Remove(0, 1) drops the leading separator. It is
+            ' empty when every selected comment was already gone.
+            If sql_commandtext <> "" Then ubb.sql_execute(sql_commandtext.Remove(0, 1))
         End If
         ' Load already ran before this click event, so it is called again to rebuild the list with
         ' the changes applied.
