@@ -52,12 +52,17 @@ Partial Public Class parrot_admin_data_bak
                 ' Resolving the backup path before the delete means a rejected name throws before
                 ' the live database is removed.
                 Dim bakFile As String = bak_path(ubb.query_string("mdb_bak_back"))
+                If Not System.IO.File.Exists(bakFile) Then
+                    Throw New System.IO.FileNotFoundException(bakFile)
+                End If
                 ' Delete comes first because File.Copy without overwrite fails when the target
                 ' already exists.
                 System.IO.File.Delete(Server.MapPath("../" & ds1.Tables("item").Rows(0).Item("parrot0")))
                 System.IO.File.Copy(bakFile, Server.MapPath("../" & ds1.Tables("item").Rows(0).Item("parrot0")))
                 Response.Write("<script>alert('恭喜你！数据库备份恢复成功。');document.location.href='admin_data_bak.aspx';</script>")
                 Response.End()
+            Catch abort As System.Threading.ThreadAbortException
+                Throw
             Catch ex As Exception
                 Response.Write("<script>alert('对不起，数据库正被打开并访问中，数据库备份恢复被拒绝。。');document.location.href='admin_data_bak.aspx';</script>")
                 Response.End()
