@@ -103,7 +103,7 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
             Else
                 userxx(13) = Replace(ubb.query_string("fs"), "'", "''")
             End If
-            ubb.sql_execute("insert into wn_cp_dd(dd_uid,dd_name,dd_hh,dd_sl,dd_dh,dd_email,dd_dz,dd_yp,dd_xm,dd_sgname,dd_nr,dd_qq,dd_cp_id,dd_cp_jg,dd_cp_yf,dd_cp_hj" & sqljs(0) & ",dd_fkfs_select)values('" & userxx(12) & "','" & userxx(6) & "','" & userxx(7) & "','" & userxx8.Text & "','" & ubb.nbb(dd_dh.Text) & "','" & ubb.nbb(dd_email.Text) & "','" & ubb.nbb(dd_dz.Text) & "','" & ubb.nbb(dd_yp.Text) & "','" & ubb.nbb(dd_xm.Text) & "','" & ubb.nbb(dd_sgname.Text) & "','" & ubb.nbb(dd_nr.Text) & "','" & ubb.nbb(dd_qq.Text) & "','" & Replace(ubb.query_string("cp_id"), "'", "''") & "'," & userxx(9) & "," & userxx(10) & "," & userxx(9) * userxx8.Text + userxx(10) & sqljs(1) & ",'" & userxx(13) & "')")
+            ubb.sql_execute("insert into wn_cp_dd(dd_uid,dd_name,dd_hh,dd_sl,dd_dh,dd_email,dd_dz,dd_yp,dd_xm,dd_sgname,dd_nr,dd_qq,dd_cp_id,dd_cp_jg,dd_cp_yf,dd_cp_hj" & sqljs(0) & ",dd_fkfs_select)values('" & userxx(12) & "','" & Replace(userxx(6), "'", "''") & "','" & Replace(userxx(7), "'", "''") & "','" & userxx8.Text & "','" & ubb.nbb(dd_dh.Text) & "','" & ubb.nbb(dd_email.Text) & "','" & ubb.nbb(dd_dz.Text) & "','" & ubb.nbb(dd_yp.Text) & "','" & ubb.nbb(dd_xm.Text) & "','" & ubb.nbb(dd_sgname.Text) & "','" & ubb.nbb(dd_nr.Text) & "','" & ubb.nbb(dd_qq.Text) & "','" & Replace(ubb.query_string("cp_id"), "'", "''") & "'," & userxx(9) & "," & userxx(10) & "," & userxx(9) * userxx8.Text + userxx(10) & sqljs(1) & ",'" & userxx(13) & "')")
 
 
             If ubb.xml_tables("red_parrot.xml", "parrot_email") = "True" Then
