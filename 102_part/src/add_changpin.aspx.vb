@@ -233,6 +233,8 @@ Public Class qiye_admin_admin_add_changpin
                 Else
                     shop_annex_string.Text = ""
                 End If
+            Else
+                shop_annex_string.Text = ""
             End If
         End If
         dstab.Dispose()
