@@ -17,6 +17,7 @@ Partial Class user_user_news
         Me.url_string = "sou=" & ubb.query_string("sou") & "&sou_flei=" & ubb.query_string("sou_flei") & "&sou_zlei=" & ubb.query_string("sou_zlei")
         new_sou_bt.Text = ubb.query_string("sou")
         '新闻大类
+        new_sou_lei.Items.Clear()
         new_sou_lei.Items.Insert(0, New ListItem("显示所有分类", ""))
         Try
             Dim new_soult() As String = ubb.request_file("../web_xml/news_catgory.xml").Split("|")
