@@ -59,10 +59,13 @@ Partial Class qiye_parrot_admin_user
         If Request.Form("userspl_int_id") <> "" AndAlso is_id_list(Request.Form("userspl_int_id")) Then
             sql_commandtext = ""
             For ii As Integer = 0 To Request.Form("userspl_int_id").Split(",").Length - 1
+                If ubb.scalar("select count(*) from wn_user where user_id=" + Request.Form("userspl_int_id").Split(",")(ii)) = 0 Then Continue For
                 user_name = ubb.tables("select user_uid from wn_user where user_id=" + Request.Form("userspl_int_id").Split(",")(ii)).Rows(0).Item("user_uid")
                 user_img = ubb.tables("select user_img from wn_user where user_id=" + Request.Form("userspl_int_id").Split(",")(ii)).Rows(0).Item("user_img")
                 Try
-                    System.IO.Directory.Delete(Server.MapPath(ubb.url() + "user/user_document/" + user_name), True)
+                    If System.IO.Directory.Exists(Server.MapPath(ubb.url() + "user/user_document/" + user_name)) Then
+                        System.IO.Directory.Delete(Server.MapPath(ubb.url() + "user/user_document/" + user_name), True)
+                    End If
                     If user_img <> "img-28.gif" Then
                         System.IO.File.Delete(Server.MapPath("../file_editorfile/" + user_img))
                     End If
@@ -102,7 +105,7 @@ Partial Class qiye_parrot_admin_user
             Next
 
 
-            ubb.sql_execute(sql_commandtext.Remove(0, 1))
+            If sql_commandtext <> "" Then ubb.sql_execute(sql_commandtext.Remove(0, 1))
 
         End If
         Response.Redirect("admin_user.aspx")
@@ -119,10 +122,11 @@ Partial Class qiye_parrot_admin_user
         Page_Load(sender, e)
     End Sub
     Protected Sub user_upjifen_ok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles user_upjifen_ok.Click
-        If Request.Form("userspl_int_id") <> "" And user_up_jifen2.Text <> "" AndAlso is_id_list(Request.Form("userspl_int_id")) AndAlso is_id_list(user_up_jifen2.Text) AndAlso user_up_jifen1.Items.FindByValue(user_up_jifen1.Text) IsNot Nothing AndAlso Regex.IsMatch(user_up_jifen1.Text, "^[+\-*/]?\z") Then
+        Dim jifen_value As Integer
+        If Request.Form("userspl_int_id") <> "" And user_up_jifen2.Text <> "" AndAlso is_id_list(Request.Form("userspl_int_id")) AndAlso Integer.TryParse(user_up_jifen2.Text, jifen_value) AndAlso user_up_jifen1.Items.FindByValue(user_up_jifen1.Text) IsNot Nothing AndAlso Regex.IsMatch(user_up_jifen1.Text, "^[+\-*/]?\z") Then
             sql_commandtext = ""
             For ii As Integer = 0 To Request.Form("userspl_int_id").Split(",").Length - 1
-                sql_commandtext = sql_commandtext + "▓update wn_user set user_jifen=user_jifen" + user_up_jifen1.Text + user_up_jifen2.Text + " where user_id=" + Request.Form("userspl_int_id").Split(",")(ii)
+                sql_commandtext = sql_commandtext + "▓update wn_user set user_jifen=user_jifen" + user_up_jifen1.Text + "(" + jifen_value.ToString() + ") where user_id=" + Request.Form("userspl_int_id").Split(",")(ii)
                 sql_commandtext = sql_commandtext + "▓insert into wn_user_scoring(s_uid,s_control_scoring,s_explain)values('" + Request.Form("userspl_int_id").Split(",")(ii) + "','" + user_up_jifen1.Text + user_up_jifen2.Text + "','" + Replace(user_up_jfexplain.Text, "'", "''") + "')"
             Next
             ubb.sql_execute(sql_commandtext.Remove(0, 1))
