@@ -644,19 +644,22 @@ Public Class functionubb
                 bc = "单行"
             End If
             conn.open()
-            cmd.connection = conn
-            '-----------------------------
-            If ac = "oledb" And bc = "多行" Then
-                For Each tl As String In strsql.Split("▓")
-                    cmd.commandtext = tl
+            Try
+                cmd.connection = conn
+                '-----------------------------
+                If ac = "oledb" And bc = "多行" Then
+                    For Each tl As String In strsql.Split("▓")
+                        cmd.commandtext = tl
+                        cmd.executenonquery()
+                    Next
+                Else
+                    strsql = strsql.Replace("▓", ";")
+                    cmd.commandtext = strsql
                     cmd.executenonquery()
-                Next
-            Else
-                strsql = strsql.Replace("▓", ";")
-                cmd.commandtext = strsql
-                cmd.executenonquery()
-            End If
-            conn.close()
+                End If
+            Finally
+                conn.close()
+            End Try
         End If
         Return True
 
@@ -677,8 +680,11 @@ Public Class functionubb
         cmd.connection = conn
         cmd.commandtext = sql
         Dim lvo_records As Integer
-        lvo_records = cmd.executescalar()
-        conn.close()
+        Try
+            lvo_records = cmd.executescalar()
+        Finally
+            conn.close()
+        End Try
         Return lvo_records
 
     End Function
@@ -1150,6 +1156,7 @@ Public Class functionubb
                 objRequest.Method = "HEAD"
                 Dim objResponse As System.Net.WebResponse = objRequest.GetResponse()
                 intFileLength = Convert.ToInt32(objResponse.Headers.Get("CONTENT-LENGTH")) '这里获取了文件的大小 
+                objResponse.Close()
 
                 If intFileLength < 200000 Then
 
@@ -1160,6 +1167,9 @@ Public Class functionubb
                     fd = DateTime.Now.ToString("yyyyMMdd")
                     ff = DateTime.Now.ToString("yyyyMMddHHmmss_ffff")
                     fe = http_img_in.Substring(http_img_in.LastIndexOf("."))
+                    If Not Regex.IsMatch(fe, "^\.(jpg|jpeg|gif|png|bmp)$", RegexOptions.IgnoreCase) Then
+                        fe = ".jpg"
+                    End If
                     If System.IO.Directory.Exists(HttpContext.Current.Server.MapPath(url() + "file_editorfile/image")) Then
                     Else
                         System.IO.Directory.CreateDirectory(HttpContext.Current.Server.MapPath(url() + "file_editorfile/image"))
@@ -1170,7 +1180,7 @@ Public Class functionubb
                     End If
                     Dim smaill As System.Net.WebClient = New System.Net.WebClient
                     smaill.DownloadFile(http_img_in, HttpContext.Current.Server.MapPath(url() + "file_editorfile/image/" + fd + "/" + ff + fe))
-                    sing = Regex.Replace(sing, http_img_in, url() + "file_editorfile/image/" + fd + "/" + ff + fe, RegexOptions.IgnoreCase)
+                    sing = Regex.Replace(sing, Regex.Escape(http_img_in), url() + "file_editorfile/image/" + fd + "/" + ff + fe, RegexOptions.IgnoreCase)
 
                 End If
 
@@ -1508,10 +1518,10 @@ Public Class functionubb
             End If
             If jz <> "True" Then
                 If user_login_boolean() = False Then
-                    HttpContext.Current.Response.Write("<script>alert('对不起！此分类只对会员公开，请先注册或登陆 。');document.location.href='User_Login.aspx?urlfrom=" + HttpContext.Current.Request.Url.ToString + "';</script>")
+                    HttpContext.Current.Response.Write("<script>alert('对不起！此分类只对会员公开，请先注册或登陆 。');document.location.href='User_Login.aspx?urlfrom=" + HttpUtility.JavaScriptStringEncode(HttpContext.Current.Request.Url.ToString) + "';</script>")
                     HttpContext.Current.Response.End()
                 ElseIf HttpContext.Current.Session("user_url") <> url() Then
-                    HttpContext.Current.Response.Write("<script>alert('对不起！会员登录路径有误，请重新登录。');document.location.href='User_Login.aspx?urlfrom=" + HttpContext.Current.Request.Url.ToString + "';</script>")
+                    HttpContext.Current.Response.Write("<script>alert('对不起！会员登录路径有误，请重新登录。');document.location.href='User_Login.aspx?urlfrom=" + HttpUtility.JavaScriptStringEncode(HttpContext.Current.Request.Url.ToString) + "';</script>")
                     HttpContext.Current.Response.End()
                 Else
                     If Int(HttpContext.Current.Session("user_catgory_id")) < Int(jz) Then
@@ -1520,8 +1530,10 @@ Public Class functionubb
                     End If
                 End If
             End If
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch ex As Exception
-
+            HttpContext.Current.Response.Redirect(url() + "Server_Error.aspx")
         End Try
 
 
