@@ -41,7 +41,7 @@ Public Class parrot_admin_bbs_lei
                 End If
                 If ubb.query_string("bbs_lei_id") <> "" And IsNumeric(ubb.query_string("bbs_lei_id")) Then
                     Dim bbs As DataTable = ubb.tables("select * from wn_bbs_lei where bbs_lei_id=" & ubb.query_string("bbs_lei_id"))
-                    If Not IsPostBack Then
+                    If Not IsPostBack AndAlso bbs.Rows.Count > 0 Then
 
                         bbs_lei_name.Text = bbs.Rows(0).Item("bbs_lei_name")
                         bbs_lei_catgory.Text = bbs.Rows(0).Item("bbs_lei_catgory")
