@@ -51,7 +51,9 @@ Partial Public Class qiye_admin_admin_new
 
                     new_sou_lei.Items.Insert(i + 1, New ListItem(stringMods(0), stringMods(1)))
                 Next
-                new_sou_lei.SelectedValue = ubb.query_string("sou_flei")
+                If new_sou_lei.Items.FindByValue(ubb.query_string("sou_flei")) IsNot Nothing Then
+                    new_sou_lei.SelectedValue = ubb.query_string("sou_flei")
+                End If
                 new_sou_bt.Text = ubb.query_string("sou")
             Catch ex As Exception
                 Response.Write("<p align=""center"" style=""margin-top:20px;""><span style=""color:#e53333;font-size:18px;""><strong>文章分类列表同步错误，请移步到""文章分类管理""点击 同步分类列表，更新分类列表 </strong></span></p>")
@@ -104,6 +106,7 @@ Partial Public Class qiye_admin_admin_new
             sql_commandtext = ""
             For i = 0 To Request.Form("news_int_id").Split(","c).Length - 1
                 newsmod = ubb.tables("select new_image from wn_new where new_id=" & Val(Request.Form("news_int_id").Split(","c)(i)))
+                If newsmod.Rows.Count = 0 Then Continue For
                 If newsmod.Rows(0).Item("new_image") = "False" Then
                 Else
                     Try
@@ -119,7 +122,9 @@ Partial Public Class qiye_admin_admin_new
                 sql_commandtext &= "▓delete from wn_new_mood where mood_news_id=" & Val(Request.Form("news_int_id").Split(","c)(i))
                 sql_commandtext &= "▓delete from wn_new where new_id=" & Val(Request.Form("news_int_id").Split(","c)(i))
             Next
-            ubb.sql_execute(sql_commandtext.Remove(0, 1))
+            If sql_commandtext <> "" Then
+                ubb.sql_execute(sql_commandtext.Remove(0, 1))
+            End If
         End If
 
         Page_Load(sender, e)
