@@ -8,6 +8,10 @@ Partial Class qiye_parrot_admin_user_text
             Response.Redirect("admin_user.aspx")
         ElseIf IsPostBack = False Then
             user_dt = ubb.tables("select * from wn_user where user_id=" & Val(ubb.query_string("id")))
+            If user_dt.Rows.Count = 0 Then
+                Response.Redirect("admin_user.aspx")
+                Return
+            End If
             user_uid.Text = user_dt.Rows(0)("user_uid")
             user_mimats.Text = user_dt.Rows(0)("user_mimats")
             user_mimada.Text = user_dt.Rows(0)("user_mimada")
