@@ -36,7 +36,7 @@ Public Class index
             '推广ID
             Dim Msg, CheckSql, str As String
             Dim Spread_id, jifen, uid As Integer
-            Spread_id = ubb.query_string("Spread_id")
+            If Not Integer.TryParse(ubb.query_string("Spread_id"), Spread_id) Then Exit Sub
             str = DateTime.Now.ToString("yyyy-MM-dd")
             jifen = ubb.xml_tables("web_config.xml", "pz_jifen_url")
             CheckSql = "select count(*) from wn_user where user_id=" & Spread_id & ""
