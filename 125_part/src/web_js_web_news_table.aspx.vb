@@ -19,7 +19,7 @@ Partial Public Class web_js_web_news_table
         "height: 25px;"
         If ubb.query_string("news_image") = "True" Then
             class_string = class_string & _
-            "background-image: url(" & ubb.query_string("news_image_url") & ");" & _
+            "background-image: url(" & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_image_url")) & ");" & _
             "padding-left: 15px;" & _
             "background-repeat: no-repeat;" & _
             "background-position: 0px 11px;"
@@ -39,18 +39,18 @@ Partial Public Class web_js_web_news_table
         "font-family: 宋体, Arial, Helvetica, sans-serif;" & _
         "line-height: 25px;"
 
-        class_2_string = "margin: " & ubb.query_string("news_img_margtop") & "px " & ubb.query_string("news_img_margright") & "px " & ubb.query_string("news_img_margdown") & "px " & ubb.query_string("news_img_margleft") & "px;" & _
+        class_2_string = "margin: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_margtop")) & "px " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_margright")) & "px " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_margdown")) & "px " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_margleft")) & "px;" & _
         "float: left;" & _
         "width: auto;" & _
         "height: auto;" & _
         "display: inline;"
-        class_2_ol_string = "height: " & ubb.query_string("news_img_height") & "px;" & _
+        class_2_ol_string = "height: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_height")) & "px;" & _
         "overflow: hidden;" & _
-        "width: " & ubb.query_string("news_img_width") & "px;" & _
-        "border: 1px dashed #" & ubb.query_string("news_img_border") & ";"
+        "width: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_width")) & "px;" & _
+        "border: 1px dashed #" & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_border")) & ";"
         class_2_ul_string = " height: 25px;" & _
         "overflow: hidden;" & _
-        "width: " & ubb.query_string("news_img_width") & "px;" & _
+        "width: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_width")) & "px;" & _
         "line-height: 25px;" & _
         "font-size: 12px;" & _
         "font-family: 宋体, Arial, Helvetica, sans-serif;" & _
@@ -116,7 +116,7 @@ Partial Public Class web_js_web_news_table
         Dim gettxt_1, gettxt_3As As String
         Dim i2 As Integer
 
-        class_codestring = class_codestring & "<div style=""width: " & ubb.query_string("news_width") & "px;height: " & ubb.query_string("news_height") & "px;overflow: hidden;float: left;display: inline;"">"
+        class_codestring = class_codestring & "<div style=""width: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_width")) & "px;height: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_height")) & "px;overflow: hidden;float: left;display: inline;"">"
         If ubb.query_string("news_class") = "class_1" Then
             For i = 0 To news_js_tb.Rows.Count - 1
                 class_codestring = class_codestring & _
@@ -126,11 +126,11 @@ Partial Public Class web_js_web_news_table
                     If ubb.query_string("timesing") <> "" Then
                         gettxt_3As = ubb.query_string("timesing")
                     End If
-                    class_codestring = class_codestring & "<span  style=""float: right; color: #C0C0C0;font-size: 12px;text-align: center;display: inline; padding-right: 15px;"">" & ubb.tostring_time(news_js_tb.Rows(i).Item("new_shijian"), gettxt_3As) & "</span>"
+                    class_codestring = class_codestring & "<span  style=""float: right; color: #C0C0C0;font-size: 12px;text-align: center;display: inline; padding-right: 15px;"">" & HttpUtility.HtmlEncode(ubb.tostring_time(news_js_tb.Rows(i).Item("new_shijian"), gettxt_3As)) & "</span>"
                 End If
                 class_codestring = class_codestring & "<a href=""" & ubb.a_control_href(news_js_tb.Rows(i).Item("new_url"), "http://" & Me.Request.Url.Authority & ubb.url() & "news_text.aspx?new_id=" & news_js_tb.Rows(i).Item("new_id")) & """ title=""" & news_js_tb.Rows(i).Item("new_catgory") & news_js_tb.Rows(i).Item("new_bt") & """ target=""_blank"">"
                 If news_js_tb.Rows(i).Item("new_bt_color") = "#000000" Then
-                    gettxt_1 = "<font color=""" & ubb.query_string("news_color") & """>" & news_js_tb.Rows(i).Item("new_catgory") & news_js_tb.Rows(i).Item("new_bt") & "</font>"
+                    gettxt_1 = "<font color=""" & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_color")) & """>" & news_js_tb.Rows(i).Item("new_catgory") & news_js_tb.Rows(i).Item("new_bt") & "</font>"
                 Else
                     gettxt_1 = "<font color=""" & news_js_tb.Rows(i).Item("new_bt_color") & """>" & news_js_tb.Rows(i).Item("new_catgory") & news_js_tb.Rows(i).Item("new_bt") & "</font>"
                 End If
@@ -155,7 +155,7 @@ Partial Public Class web_js_web_news_table
                 class_codestring = class_codestring & _
                 "<tr>"
                 class_codestring = class_codestring & _
-                "<td height=""" & ubb.query_string("news_img_height") & """ align=""center"">"
+                "<td height=""" & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_img_height")) & """ align=""center"">"
                 If ubb.query_string("news_img_control") = "True" Then
                     class_codestring = class_codestring & "<a href=""http://" & Me.Request.Url.Authority & ubb.url() & "news_text.aspx?new_id=" & news_js_tb.Rows(i2).Item("new_id") & """ target=""_blank""><img src=""http://" & Me.Request.Url.Authority & ubb.url() & "file_newsimages/sl/" & news_js_tb.Rows(i2).Item("new_image") & """ alt=""" & news_js_tb.Rows(i2).Item("new_catgory") & news_js_tb.Rows(i2).Item("new_bt") & """ width=""" & ubb.query_string("news_img_width") - 2 & """ height=""" & ubb.query_string("news_img_height") - 2 & """ border=""0""/></a></td>"
                 Else
