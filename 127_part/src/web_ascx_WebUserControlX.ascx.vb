@@ -61,6 +61,7 @@ Public Class web_ascx_WebUserControlX
                 ' ∷.
                 For Each s As String In CType(cp_dt.Rows(0).Item("cp_annex").split("‖"), String())
                     Dim annex() As String = s.Split("∷")
+                    If annex.Length < 2 Then Continue For
                     shop_text_annex_lable.Text = shop_text_annex_lable.Text & "<div class=""web_shop_text_annex_div""><table width=""100%"" border=""0"" cellspacing=""0"" cellpadding=""0""><tr><td width=""40%""  align=""right""><strong>" & annex(0) & "：</strong></td><td>&nbsp;&nbsp;&nbsp;" & annex(1) & "</td></tr></table></div>"
                 Next
                 shop_text_annex_lable.Text = shop_text_annex_lable.Text & "</td></tr><tr><td align=""center""><hr color=""#d3dbe6"" style=""border-bottom-style:inset"" /></td></tr>"
