@@ -78,7 +78,7 @@ Public Class qiye_admin_admin_add_cp_lei
             add_cp_lei_ok.Enabled = False
             Dim table_1a As DataTable = ubb.tables("select cp_lei_bt,cp_lei_px,cp_lei_photo,cp_lei_guanggao,cp_lei_guanggao_text,cp_lei_jsnumber,cp_lei_category,cp_lei_gg_img_showmap,cp_lei_annex from wn_cp_lei where cp_lei_id=" & sql_num(ubb.query_string("leiid")))
             nav_tb = ubb.tables("select top 1 n_id,n_fid,n_px from wn_nav where n_url='shop_tables.aspx?cp_lei=" & sql_text(ubb.query_string("leiid")) & "'")
-            If IsPostBack = False Then
+            If IsPostBack = False AndAlso table_1a.Rows.Count > 0 Then
                 add_cp_lei_bt.Text = table_1a.Rows(0).Item("cp_lei_bt")
                 add_cp_lei_px.Text = table_1a.Rows(0).Item("cp_lei_px")
                 add_cp_lei_photo.Text = table_1a.Rows(0).Item("cp_lei_photo")
@@ -116,7 +116,7 @@ Public Class qiye_admin_admin_add_cp_lei
             If add_cp_lei_navcatgory.Text <> "" And add_cp_lei_navcatgory.Text <> "不作导航显示" Then
                 n_url = "shop_tables.aspx?cp_lei=" & ubb.tables("select top 1 cp_lei_id from wn_cp_lei where cp_lei_bt='" & ubb.nbb(add_cp_lei_bt.Text) & "' order by cp_lei_id desc").rows(0).item("cp_lei_id")
                 ubb.sql_execute("insert into wn_nav(n_bt,n_url,n_px,n_sm,n_fid,n_open)values('" & ubb.nbb(add_cp_lei_bt.Text) & "','" & n_url & "','" & sql_text(add_navcatgory_px.Text) & "','商品分类自动创建'," & sql_num(add_cp_lei_navcatgory.Text) & ",'_blank')")
-                add_navcatgory_px.Text = add_navcatgory_px.Text + 1
+                add_navcatgory_px.Text = Val(add_navcatgory_px.Text) + 1
             End If
         End If
         Page_Load(sender, e)
