@@ -200,6 +200,8 @@ Partial Class parrot_admin_peizhi_css
                     Me.Response.Write("<script>alert('注意：样式写入失败，文件不是有效样式文件');document.location.href='admin_peizhi_css.aspx';</script>")
                     Me.Response.End()
                 End If
+            Catch ex As System.Threading.ThreadAbortException
+                Throw
             Catch ex As Exception
                 Me.Response.Write("<script>alert('注意：样式写入失败，文件不是有效样式文件');document.location.href='admin_peizhi_css.aspx';</script>")
                 Me.Response.End()
