@@ -12,29 +12,35 @@ Partial Public Class b2b_parrot_admin_nav
             If Not IsPostBack Then
                 n_px.Text = ubb.scalar("select count(*) from wn_nav where n_fid=0")
                 n_navs.Items.Insert(1, New ListItem("文章分类导航", "wn_new_lei"))
+                Dim nav_pos As Integer = 2
                 If ubb.xml_tables("red_parrot.xml", "parrot_shop") = "True" Then
                     n_navs.Items.Insert(2, New ListItem("产品分类导航", "wn_cp_lei"))
+                    nav_pos = 3
                 End If
-                n_navs.Items.Insert(3, New ListItem("资讯管理导航", "wn_wz"))
-                n_navs.Items.Insert(4, New ListItem("其他导航管理", "other"))
+                n_navs.Items.Insert(nav_pos, New ListItem("资讯管理导航", "wn_wz"))
+                n_navs.Items.Insert(nav_pos + 1, New ListItem("其他导航管理", "other"))
             End If
             If ubb.query_string("up") = "True" Then
                 Dim re_dr As DataTable = ubb.tables("select n_px,n_fid from wn_nav where n_id=" & Val(ubb.query_string("up_id")))
+                If re_dr.Rows.Count > 0 Then
                 Dim reds_tb As DataTable = ubb.tables("select top 1 n_px,n_id from wn_nav where n_fid = " & re_dr.Rows(0)("n_fid") & " and n_px < " & re_dr.Rows(0)("n_px") & " order by n_px desc")
                 If reds_tb.Rows.Count > 0 Then
                     Dim sql_01 As String = "update wn_nav set n_px=" & reds_tb.Rows(0)("n_px") & " where n_id=" & Val(ubb.query_string("up_id"))
                     sql_01 += "▓update wn_nav set n_px=" & re_dr.Rows(0)("n_px") & " where n_id=" & reds_tb.Rows(0)("n_id")
                     ubb.sql_execute(sql_01)
                 End If
+                End If
                 Response.Redirect("admin_nav.aspx#nameid" + ubb.query_string("up_id"))
             End If
             If ubb.query_string("de") = "True" Then
                 Dim re_dr As DataTable = ubb.tables("select n_px,n_fid from wn_nav where n_id=" & Val(ubb.query_string("de_id")))
+                If re_dr.Rows.Count > 0 Then
                 Dim reds_tb As DataTable = ubb.tables("select top 1 n_px,n_id from wn_nav where n_fid = " & re_dr.Rows(0)("n_fid") & " and n_px > " & re_dr.Rows(0)("n_px") & " order by n_px asc")
                 If reds_tb.Rows.Count > 0 Then
                     Dim sql_01 As String = "update wn_nav set n_px=" & reds_tb.Rows(0)("n_px") & " where n_id=" & Val(ubb.query_string("de_id"))
                     sql_01 += "▓update wn_nav set n_px=" & re_dr.Rows(0)("n_px") & " where n_id=" & reds_tb.Rows(0)("n_id")
                     ubb.sql_execute(sql_01)
+                End If
                 End If
                 Response.Redirect("admin_nav.aspx#nameid" + ubb.query_string("de_id"))
             End If
