@@ -48,8 +48,8 @@ Partial Class parrot_admin_diyhtml
             If IsHtmlFile(html_name.Text + ".html") Then
                 File.WriteAllText(Server.MapPath("../html/" + html_name.Text + ".html"), html, System.Text.Encoding.GetEncoding("UTF-8"))
             End If
+            Response.Redirect("admin_diyhtml.aspx")
         End If
-        Response.Redirect("admin_diyhtml.aspx")
     End Sub
 
     Protected Sub html_quantity_delete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles html_quantity_delete.Click
@@ -74,7 +74,7 @@ Partial Class parrot_admin_diyhtml
             html = System.Text.RegularExpressions.Regex.Replace(html, "(runat=""server"")", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             ' Saves under the query-string url rather than html_name, which is read-only while
             ' editing.
-            If IsHtmlFile(ubb.query_string("url")) Then
+            If IsHtmlFile(ubb.query_string("url")) AndAlso Path.GetExtension(ubb.query_string("url")).ToLower = ".html" Then
                 File.WriteAllText(Server.MapPath("../html/" + ubb.query_string("url")), html, System.Text.Encoding.GetEncoding("UTF-8"))
                 diy_html_ts.Text = "保存成功！"
             End If
