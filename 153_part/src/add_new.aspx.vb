@@ -182,6 +182,8 @@ Partial Class admin_add_new
                     Else
                         news_annex_string.Text = ""
                     End If
+                Else
+                    news_annex_string.Text = ""
                 End If
             End If
             '获取附加表单
