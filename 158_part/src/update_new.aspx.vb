@@ -23,7 +23,7 @@ Partial Class qiye_admin_admin_update_new
 
         shuxing_bt = a
 
-        a = shuxing_bt.Replace("文本多行", "<textarea name=""form_text_" + id + """ id=""form_text_" + id + """ style=""WIDTH: " + w + "px; HEIGHT:" + h + "px"" class=""text_autox22_cccccc""></textarea>")
+        a = shuxing_bt.Replace("文本多行", "<textarea name=""form_text_" + id + """ id=""form_text_" + id + """ style=""WIDTH: " + w + "px; HEIGHT:" + h + "px"" class=""text_autox22_cccccc"">" + values + "</textarea>")
 
         shuxing_bt = a
 
@@ -299,7 +299,7 @@ Partial Class qiye_admin_admin_update_new
                 File.Delete(Server.MapPath("../file_newsimages/sl/" & ubb.tables(sql_new_image).Rows(0).Item("new_image")))
             Catch ex As Exception
             End Try
-            update_new_image_file = "new_image='" + fileName + "',"
+            update_new_image_file = "new_image='" + fileName.Replace("'", "''") + "',"
         End If
         If is_true = True Then
             Dim cankao_url As String
