@@ -61,7 +61,7 @@ Public Partial Class web_ascx_WebUserControlT
     End Sub
 
     Protected Sub web_form_ok_Click(ByVal sender As Object, ByVal e As EventArgs) Handles web_form_ok.Click
-        If form_tables.Rows(0)("form_from") <> "" Then
+        If form_tables.Rows.Count > 0 AndAlso form_tables.Rows(0)("form_from") <> "" Then
             Dim form_text As String = ""
             For i As Integer = 0 To form_split.Length - 1
                 ' A "|" inside an answer becomes "；" so the stored record keeps one segment per
@@ -82,6 +82,7 @@ Public Partial Class web_ascx_WebUserControlT
                 Response.Write("<script>alert('输入的验证码不正确!');history.back();</script>")
                 Response.End()
             Else
+                Session.Remove("captcha_int")
                 ' Doubling single quotes keeps the answers inside the SQL string literal.
                 ubb.sql_execute("insert into wn_form_text(form_text_uid,form_text_text)values('" & CStr(Val(ubb.query_string("id"))) & "','" & form_text.Replace("'", "''") & "')")
                 ' The email is sent only when the setting is exactly "True".
