@@ -8,12 +8,13 @@ Partial Public Class user_user_add_news
     Private lei_pag_name As String = ""
     Private lei_pag() As String
     Private new_lei_system_tb As DataTable
+    Private allowed_catgory_id As String = ""
 
     '禁用下拉菜单的选择项
     Public Sub DisAbleDropDownListItem(ByVal ddl As DropDownList, ByVal catgory As String)
         Dim item As ListItem
         For Each item In ddl.Items
-            If item.Value = "False" Or (Not catgory.Contains("," & item.Value)) Then
+            If item.Value = "False" Or (Not (catgory & ",").Contains("," & item.Value & ",")) Then
                 item.Attributes.Add("disabled", "disabled")
             End If
         Next
@@ -62,6 +63,7 @@ Partial Public Class user_user_add_news
             catgory_id = catgory_id & "," & ds.Rows(i).Item("new_lei_id")
         Next
         catgory_id = catgory_id & "," & ubb.tables("select user_grade from wn_user where user_uid='" & Server.UrlDecode(Session("user_name")) & "'").rows(0).item("user_grade") '个人分类
+        allowed_catgory_id = catgory_id
 
         If Not IsPostBack Then
             add_new_lei.Items.Insert(0, New System.Web.UI.WebControls.ListItem("请选择文章的分类", "False"))
@@ -109,7 +111,7 @@ Partial Public Class user_user_add_news
             Response.End()
             flag = False
         End If
-        If flag = True AndAlso (add_new_browse_jifen.Text = "" OrElse add_new_browse_jifen.Text < 0) Then
+        If flag = True AndAlso (add_new_browse_jifen.Text = "" OrElse Not IsNumeric(add_new_browse_jifen.Text) OrElse CDec(add_new_browse_jifen.Text) < 0) Then
             Response.Write("<script>alert('下载分数必须大于或等于0');history.back();</script>")
             Response.End()
             flag = False
@@ -163,12 +165,17 @@ Partial Public Class user_user_add_news
                 parrot = ubb.nbb(parrot.Replace(" ", "").Remove(0, 1))
             End If
             Dim new_lei_value As Long = Long.Parse(add_new_lei.Text)
+            If Not (allowed_catgory_id & ",").Contains("," & new_lei_value & ",") Then '检查是否有权向该分类投稿
+                Response.Write("<script>alert('你没有向该分类投稿的权限');history.back();</script>")
+                Response.End()
+                Exit Sub
+            End If
             Dim browse_jifen_value As String = CDec(add_new_browse_jifen.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             Dim browse_lei_value As String = add_new_browse_lei.Text.Replace("'", "''")
             Dim new_lei_tougao_sh As String = ubb.tables("select new_lei_tougao_sh from wn_new_lei where new_lei_id=" & new_lei_value).rows(0).item("new_lei_tougao_sh") '搜索所投稿的分类的审核设置
             '生成SQL新闻添加语句
-            Me.sql_commandtext = "insert into wn_new(new_Author,new_bt,new_catgory,new_flei,new_tw,new_image,new_verify,new_pl,new_nr,new_jsplay,new_jspage,new_browse_lei,new_browse,new_browse_jifen,new_keywords,new_description,new_annex)values('" & Server.UrlDecode(Session("user_name")) & "','" & ubb.nbb(add_new_bt.Text) & "','" & ubb.nbb(add_new_catgory.Text) & "','" & new_lei_value & "','" & add_new_tw.Checked & "','" & filename & "','" & new_lei_tougao_sh & "','" & add_new_pl.Checked & "','" & ubb.nbb(add_new_nr.Text) & "','" & add_new_js.Checked & "','" & add_new_jspage.Checked & "','" & browse_lei_value & "','" & ubb.nbb(add_new_browse.Text) & "'," & browse_jifen_value & ",'" & ubb.nbb(add_new_keywords.Text) & "','" & ubb.nbb(add_new_description.Text) & "','" & parrot & "')"
-            Me.sql_commandtext = Me.sql_commandtext & "▓update wn_user set user_jifen=user_jifen+" & ubb.xml_tables("web_config.xml", "pz_jifen_add_news") & " where user_uid='" & Server.UrlDecode(Server.UrlDecode(Session("user_name"))) & "'"
+            Me.sql_commandtext = "insert into wn_new(new_Author,new_bt,new_catgory,new_flei,new_tw,new_image,new_verify,new_pl,new_nr,new_jsplay,new_jspage,new_browse_lei,new_browse,new_browse_jifen,new_keywords,new_description,new_annex)values('" & Server.UrlDecode(Session("user_name")) & "','" & ubb.nbb(add_new_bt.Text) & "','" & ubb.nbb(add_new_catgory.Text) & "','" & new_lei_value & "','" & add_new_tw.Checked & "','" & filename.Replace("'", "''") & "','" & new_lei_tougao_sh & "','" & add_new_pl.Checked & "','" & ubb.nbb(add_new_nr.Text) & "','" & add_new_js.Checked & "','" & add_new_jspage.Checked & "','" & browse_lei_value & "','" & ubb.nbb(add_new_browse.Text) & "'," & browse_jifen_value & ",'" & ubb.nbb(add_new_keywords.Text) & "','" & ubb.nbb(add_new_description.Text) & "','" & parrot & "')"
+            Me.sql_commandtext = Me.sql_commandtext & "▓update wn_user set user_jifen=user_jifen+" & ubb.xml_tables("web_config.xml", "pz_jifen_add_news") & " where user_uid='" & Server.UrlDecode(Session("user_name")) & "'"
             ubb.sql_execute(sql_commandtext)
             Response.Write("<script>alert('你已经成功添加一篇文章');document.location.href='user_add_news.aspx';</script>")
             Response.End()
