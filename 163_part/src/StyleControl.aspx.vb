@@ -50,7 +50,14 @@ Partial Public Class parrot_admin_StyleControl
         Dim RndStr As String
         RndStr = Rnd.Next(10000, 99999)
         sing = Replace(sing, "[!-Sys-|", "<iframe src=" & Chr(34) & "user_system/")
-        sing = Replace(sing, "|-Sys-!]", Chr(34) & " width=" & Chr(34) & "100%" & Chr(34) & " scrolling=" & Chr(34) & "No" & Chr(34) & " frameborder=" & Chr(34) & "0" & Chr(34) & " id=" & Chr(34) & "diy_system_" & RndStr & Chr(34) & " style=" & Chr(34) & "margin-top: 5px;" & Chr(34) & "></iframe><script src=" & Chr(34) & "web_js/web_iframe_autoheight.js" & Chr(34) & "></script><script>function runResizeTask(iframename){doReSize(" & Chr(34) & "diy_system_" & RndStr & Chr(34) & ");setTimeout(" & Chr(34) & "runResizeTask()" & Chr(34) & ",1000);}runResizeTask();</script>")
+        Dim SysNo As Integer = 0
+        Dim SysIndex As Integer = sing.IndexOf("|-Sys-!]", StringComparison.Ordinal)
+        Do While SysIndex >= 0
+            SysNo += 1
+            Dim SysId As String = RndStr & "_" & SysNo
+            sing = sing.Substring(0, SysIndex) & Chr(34) & " width=" & Chr(34) & "100%" & Chr(34) & " scrolling=" & Chr(34) & "No" & Chr(34) & " frameborder=" & Chr(34) & "0" & Chr(34) & " id=" & Chr(34) & "diy_system_" & SysId & Chr(34) & " style=" & Chr(34) & "margin-top: 5px;" & Chr(34) & "></iframe><script src=" & Chr(34) & "web_js/web_iframe_autoheight.js" & Chr(34) & "></script><script>function runResizeTask_" & SysId & "(iframename){doReSize(" & Chr(34) & "diy_system_" & SysId & Chr(34) & ");setTimeout(" & Chr(34) & "runResizeTask_" & SysId & "()" & Chr(34) & ",1000);}runResizeTask_" & SysId & "();</script>" & sing.Substring(SysIndex + 8)
+            SysIndex = sing.IndexOf("|-Sys-!]", SysIndex, StringComparison.Ordinal)
+        Loop
 
         sing = System.Text.RegularExpressions.Regex.Replace(sing, "(runat=" & Chr(34) & "server" & Chr(34) & ")", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         Dim CodeStart As New Regex("(\[\!--FormServer--\])", RegexOptions.IgnoreCase)
@@ -80,7 +87,7 @@ Partial Public Class parrot_admin_StyleControl
         End If
         sing = System.Text.RegularExpressions.Regex.Replace(sing, "(\[\!--shoptrolley--\])", "<%Server.Execute(" & Chr(34) & "web_aspx/web_shoptrolley.aspx" & Chr(34) & ")%>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
-        sing = System.Text.RegularExpressions.Regex.Replace(sing, "(\[\!--UserLogin--\])", "<iframe marginheight=" & Chr(34) & "0" & Chr(34) & " src=" & Chr(34) & "web_aspx/web_user_login.aspx?urlfrom=<%=Request.Url.ToString%>" & Chr(34) & " frameborder=" & Chr(34) & "0" & Chr(34) & " width=" & Chr(34) & "980" & Chr(34) & " height=" & Chr(34) & "29" & Chr(34) & " marginwidth=" & Chr(34) & "0" & Chr(34) & " scrolling=" & Chr(34) & "no" & Chr(34) & "></iframe>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        sing = System.Text.RegularExpressions.Regex.Replace(sing, "(\[\!--UserLogin--\])", "<iframe marginheight=" & Chr(34) & "0" & Chr(34) & " src=" & Chr(34) & "web_aspx/web_user_login.aspx?urlfrom=<%=System.Web.HttpUtility.UrlEncode(Request.Url.ToString)%>" & Chr(34) & " frameborder=" & Chr(34) & "0" & Chr(34) & " width=" & Chr(34) & "980" & Chr(34) & " height=" & Chr(34) & "29" & Chr(34) & " marginwidth=" & Chr(34) & "0" & Chr(34) & " scrolling=" & Chr(34) & "no" & Chr(34) & "></iframe>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         sing = System.Text.RegularExpressions.Regex.Replace(sing, "(\[\!--check--\])", "<iframe src=" & Chr(34) & "web_aspx/web_diaocha.aspx" & Chr(34) & " width=" & Chr(34) & "230px" & Chr(34) & " scrolling=" & Chr(34) & "No" & Chr(34) & " frameborder=" & Chr(34) & "0" & Chr(34) & " id=" & Chr(34) & "check_iframe" & Chr(34) & "></iframe><script src=" & Chr(34) & "web_js/web_iframe_autoheight.js" & Chr(34) & "></script><script>function runResizeTask(iframename){doReSize(" & Chr(34) & "check_iframe" & Chr(34) & ");setTimeout(" & Chr(34) & "runResizeTask()" & Chr(34) & ",1000);}runResizeTask();</script>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         sing = System.Text.RegularExpressions.Regex.Replace(sing, "(\[\!--ShopRandom--\])", "<iframe src=" & Chr(34) & "web_aspx/web_shop_randomtable.aspx" & Chr(34) & " width=" & Chr(34) & "230px" & Chr(34) & " height=" & Chr(34) & "422px" & Chr(34) & " scrolling=" & Chr(34) & "No" & Chr(34) & " frameborder=" & Chr(34) & "0" & Chr(34) & "></iframe>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
