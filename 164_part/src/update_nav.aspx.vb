@@ -52,7 +52,7 @@ Partial Class b2b_parrot_admin_update_nav
                 up_nav_ts.Text = "隶属不能设成自己"
             Else
                 Dim sql As String
-                If n_fid.Text = "-1" Then
+                If n_fid.Text = "-1" Or n_fid.Text = "" Then
                     sql = ""
                 Else
                     sql = ",n_fid='" & Replace(n_fid.Text, "'", "''") & "'"
