@@ -192,6 +192,7 @@ Partial Public Class web_js_web_diyclass
                     news_string = ubb.fnbb(news_string)
                     news_string = news_string.Replace(vbCr, " ")
                     news_string = news_string.Replace(vbLf, " ")
+                    news_string = news_string.Replace(Chr(92), Chr(92) & Chr(92))
                     news_string = news_string.Replace(Chr(34), Chr(92) & Chr(34))
                     news_string = news_string.Replace(Chr(39), Chr(92) & Chr(39))
                     news_string = "document.write(""" & news_string & """);"
