@@ -35,7 +35,7 @@ Public Class user_user_up_news
     Public up_news_text_tb As DataTable
     Sub DisAbleDropDownListItem(ByVal ddl As DropDownList, ByVal catgory As String)
         For Each itm As ListItem In ddl.Items
-            If itm.Value = "False" Or Not catgory.Contains("," & itm.Value) Then
+            If itm.Value = "False" Or Not (catgory & ",").Contains("," & itm.Value & ",") Then
                 itm.Attributes.Add("disabled", "disabled")
             End If
         Next
@@ -189,8 +189,13 @@ Public Class user_user_up_news
             Response.End()
             a = False
         End If
-        If (a = True) AndAlso (up_new_browse_jifen.Text = "" Or CDbl(up_new_browse_jifen.Text) < 0) Then
+        If (a = True) AndAlso (up_new_browse_jifen.Text = "" OrElse Not IsNumeric(up_new_browse_jifen.Text) OrElse CDbl(up_new_browse_jifen.Text) < 0) Then
             Response.Write("<script>alert('下载分数必须大于或等于0！');history.back();</script>")
+            Response.End()
+            a = False
+        End If
+        If (a = True) AndAlso (up_new_lei.SelectedItem Is Nothing OrElse (up_new_lei.SelectedItem.Attributes("disabled") = "disabled" AndAlso up_new_lei.SelectedValue <> CStr(up_news_text_tb.Rows(0).Item("new_flei")))) Then
+            Response.Write("<script>alert('所选分类不可用，请重新选择！');history.back();</script>")
             Response.End()
             a = False
         End If
@@ -259,7 +264,7 @@ Public Class user_user_up_news
 
             End Try
 
-            image_2 = "new_image='" & myfilename & "',"
+            image_2 = "new_image='" & Replace(myfilename, "'", "''") & "',"
 
         End If
 
