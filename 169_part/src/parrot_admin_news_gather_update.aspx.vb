@@ -213,7 +213,9 @@ Partial Class parrot_admin_news_gather_update
                 ' Every "|"-separated piece is a pattern replaced with the same custom text.
                 gather_string = up_gather_replacestring.Text.Split("|")
                 For a As Integer = 0 To gather_string.Length - 1
-                    text = Regex.Replace(text, gather_string(a), up_gather_replacesdiytring.Text, RegexOptions.IgnoreCase)
+                    If gather_string(a) <> "" Then
+                        text = Regex.Replace(text, gather_string(a), up_gather_replacesdiytring.Text, RegexOptions.IgnoreCase)
+                    End If
                 Next
                 ' The values of the checked items are patterns, and their matches are deleted.
                 For a As Integer = 0 To up_gather_replacehtml.Items.Count - 1
