@@ -165,7 +165,7 @@ Public Class qiye_admin_admin_update_cp
                 Try
                     Dim cp_form_id As String
                     cp_form_id = ubb.tables("select cp_lei_annex from wn_cp_lei where cp_lei_id=" & cp_form).Rows(0).Item("cp_lei_annex")
-                    If cp_form_id <> "" Or cp_form_id <> "False" Then
+                    If cp_form_id <> "" And cp_form_id <> "False" Then
                         If ubb.scalar("select count(*) from wn_form where form_id =" & cp_form_id) > 0 Then
                             shop_annex_string.Text = ubb.tables("select form_from from wn_form where form_id=" & cp_form_id).rows(0).item("form_from")
                         Else
@@ -309,7 +309,7 @@ Public Class qiye_admin_admin_update_cp
         If up_cp_zlei.Text <> "-1" And ubb.xml_tables("red_parrot.xml", "parrot_form") = "True" Then
             Dim cp_form_id As String
             cp_form_id = ubb.tables("select cp_lei_annex from wn_cp_lei where cp_lei_id=" & up_cp_zlei.Text).Rows(0).Item("cp_lei_annex")
-            If cp_form_id <> "" Or cp_form_id <> "False" Then
+            If cp_form_id <> "" And cp_form_id <> "False" Then
                 If ubb.scalar("select count(*) from wn_form where form_id =" & cp_form_id) > 0 Then
                     shop_annex_string.Text = ubb.tables("select form_from from wn_form where form_id=" & cp_form_id).rows(0).item("form_from")
                 Else
