@@ -58,9 +58,8 @@ Partial Class qiye_admin_admin_new_lei
                         ' unless another row with the same title was added in between.
                         new_navfileurl = "news_tables.aspx?new_lei=" & ubb.tables("select top 1 new_lei_id from wn_new_lei where new_lei_bt='" & ubb.nbb(add_new_zlei_bt.Text) & "' order by new_lei_id desc").rows(0).item("new_lei_id")
                         ubb.sql_execute("insert into wn_nav(n_bt,n_url,n_px,n_sm,n_fid,n_open)values('" & ubb.nbb(add_new_zlei_bt.Text) & "','" & sql_text(new_navfileurl) & "','" & sql_text(add_navpx.Text) & "','商品分类自动创建'," & sql_number(add_navcatgory.Text) & ",'_blank')")
-                        ' Raises the default sort order for the next entry. The text must be
-                        ' numeric, or the implicit conversion throws.
-                        add_navpx.Text += 1
+                        ' Raises the default sort order for the next entry; text that is not a number counts as 0.
+                        add_navpx.Text = Val(add_navpx.Text) + 1
                     End If
                 End If
                 ' Prepares the next default sort order; this value already passed sql_number in
@@ -258,7 +257,7 @@ Partial Class qiye_admin_admin_new_lei
                 ' "title,12,". The old title comes from up_textbox_sing_tb, which Page_Load read
                 ' before this handler ran, so it still holds the stored value. If the file holds
                 ' no exact match, nothing is replaced and the file is written back unchanged.
-                news_catgoryfileall = news_catgoryfileall.Replace("" & ubb.fnbb(up_textbox_sing_tb.Rows(0).item("new_lei_bt")) & "," & ubb.query_string("zleiid") & ",", "" & ubb.nbb(up_new_zlei_bt.Text) & "," & ubb.query_string("zleiid") & ",")
+                news_catgoryfileall = news_catgoryfileall.Replace("" & up_textbox_sing_tb.Rows(0).item("new_lei_bt") & "," & ubb.query_string("zleiid") & ",", "" & ubb.nbb(up_new_zlei_bt.Text) & "," & ubb.query_string("zleiid") & ",")
                 ' The file is rewritten before any SQL of this save is executed.
                 System.IO.File.WriteAllText(Server.MapPath("../web_xml/news_catgory.xml"), news_catgoryfileall, System.Text.Encoding.GetEncoding("UTF-8"))
                 Dim new_url As String
