@@ -15,9 +15,12 @@ Partial Public Class web_ascx_WebUserControlE
             Dim wz_id As Long
             ' A non-numeric wz_id leaves wz_id at 0.
             Long.TryParse(ubb.query_string("wz_id"), wz_id)
-            Dim wz_category As String = CStr(ubb.tables("select wz_category from wn_wz where wz_id=" + wz_id.ToString()).rows(0).item("wz_category"))
-            ' Doubling quotes keeps the category inside the SQL literal.
-            wz_category_sql = " and wz_category='" + Replace(wz_category, "'", "''") + "'"
+            Dim wz_category_tb As DataTable = ubb.tables("select wz_category from wn_wz where wz_id=" + wz_id.ToString())
+            If wz_category_tb.Rows.Count > 0 Then
+                Dim wz_category As String = CStr(wz_category_tb.Rows(0).Item("wz_category"))
+                ' Doubling quotes keeps the category inside the SQL literal.
+                wz_category_sql = " and wz_category='" + Replace(wz_category, "'", "''") + "'"
+            End If
         End If
 
         web_wz_nav_tb = ubb.tables("select wz_id,wz_bt,wz_url from wn_wz where wz_index='True' " + wz_category_sql + " order by wz_orderby asc")
