@@ -120,7 +120,7 @@ Public Class qiye_admin_admin_add_cp_lei
             End If
         End If
         Page_Load(sender, e)
-        add_cp_lei_px.Text = add_cp_lei_px.Text + 1
+        add_cp_lei_px.Text = Val(add_cp_lei_px.Text) + 1
     End Sub
 
     Protected Sub up_cp_lei_ok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles up_cp_lei_ok.Click

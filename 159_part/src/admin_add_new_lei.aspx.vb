@@ -231,7 +231,7 @@ Public Class qiye_admin_admin_add_lei
                         Dim news_tables_Url As String = "news_tables.aspx?new_lei="
                         news_tables_Url = news_tables_Url & ubb.tables("select top 1 new_lei_id from wn_new_lei where new_lei_bt='" & ubb.nbb(add_new_lei_bt.Text) & "' order by new_lei_id desc").rows(0).item("new_lei_id")
                         ubb.sql_execute("insert into wn_nav(n_bt,n_url,n_px,n_sm,n_fid,n_open)values('" & ubb.nbb(add_new_lei_bt.Text) & "','" & news_tables_Url & "','" & sql_number(add_navpx.Text) & "','文章分类自动创建'," & sql_number(add_navcatgory.Text) & ",'_blank')")
-                        add_navpx.Text += 1
+                        add_navpx.Text = Val(add_navpx.Text) + 1
                     End If
                 End If
                 add_new_lei_px.Text += 1

@@ -23,7 +23,7 @@ Partial Class qiye_admin_admin_cp_pp_lei
 
         ubb.sql_execute("insert into wn_cp_pp_lei(cp_pp_lei_bt,cp_pp_lei_fid,cp_pp_lei_px)values('" & ubb.nbb(add_cp_pp_zlei_bt.Text) & "','" & Val(add_cp_pp_flei_id.Text) & "'," & Val(add_cp_pp_zlei_px.Text) & ")")
         add_cp_pp_zlei_ts.Text = "恭喜！您已经成功添加一个新品牌类别"
-        add_cp_pp_zlei_px.Text += 1
+        add_cp_pp_zlei_px.Text = Val(add_cp_pp_zlei_px.Text) + 1
 
     End Sub
 
