@@ -26,6 +26,7 @@ Public Class web_ascx_WebUserControlZ
                     If tb_lei.Rows.Count > 0 Then
                         If tb_lei.Rows(0)("user_lei_id") > tb.Rows(0)("user_lei") Then
                             ubb.sql_execute("update wn_user set user_lei='" & tb_lei.Rows(0)("user_lei_id") & "' where user_id=" & tb.Rows(0)("user_id"))
+                            tb.Rows(0)("user_lei") = tb_lei.Rows(0)("user_lei_id")
                         End If
                     End If
                 End If

@@ -40,6 +40,7 @@ Public Class web_aspx_web_user_login
                         If user_jb.Rows(0)("user_lei_id") > user_tb.Rows(0)("user_lei") Then
 
                             ubb.sql_execute("update wn_user set user_lei='" & user_jb.Rows(0)("user_lei_id") & "' where user_id=" & user_tb.Rows(0)("user_id"))
+                            user_tb.Rows(0)("user_lei") = user_jb.Rows(0)("user_lei_id")
 
                         End If
 
