@@ -21,7 +21,7 @@
         <tr><th width="5%" height="25">选择</th><th>用户名</th><th>姓名</th><th width="6%">性别</th><th width="8%">类别</th><th width="8%">积分</th><th width="8%">红币</th><th width="6%">推广</th><th width="6%">物品</th><th width="14%">最后登录</th><th width="16%">操作</th></tr>
         <asp:Repeater ID="data_user" runat="server"><ItemTemplate>
         <tr><td align="center" height="25"><input type="checkbox" name="userspl_int_id" value="<%# Eval("user_id") %>" /></td>
-            <td><a href="admin_user_text.aspx?id=<%# Eval("user_id") %>"><%# Eval("user_uid") %></a></td><td><%# Eval("user_name") %></td><td align="center"><%# Eval("user_sec") %></td>
+            <td><a href="admin_user_text.aspx?id=<%# Eval("user_id") %>"><%# Server.HtmlEncode(Eval("user_uid") & "") %></a></td><td><%# Server.HtmlEncode(Eval("user_name") & "") %></td><td align="center"><%# Eval("user_sec") %></td>
             <td align="center"><img src="user_leiimg/<%# Eval("user_lei") %>.gif" alt="<%# Eval("user_lei") %>" /></td><td align="center"><%# Eval("user_jifen") %></td>
             <td align="center"><a href="admin_userredb_wascontrol.aspx?user_id=<%# Eval("user_id") %>"><%# Eval("user_redB") %></a></td>
             <td align="center"><asp:Label ID="user_spread_int" runat="server"></asp:Label></td>
