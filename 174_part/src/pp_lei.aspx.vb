@@ -50,6 +50,7 @@ Partial Class qiye_admin_admin_cp_pp_lei
                 up_cp_pp_flei.DataBind()
                 up_cp_pp_flei.Items.Insert(0, New ListItem("不更改此分类请不必选择", "-1"))
 
+                If ubb.scalar("select count(*) from wn_cp_pp_lei where cp_pp_lei_id=" & Val(ubb.query_string("zleiid"))) = 0 Then Response.Redirect("admin_cp_pp_lei.aspx")
                 up_cp_pp_zlei_bt.Text = ubb.fnbb(ubb.tables("select cp_pp_lei_bt from wn_cp_pp_lei where cp_pp_lei_id=" & Val(ubb.query_string("zleiid"))).rows(0).item("cp_pp_lei_bt"))
                 up_cp_pp_zlei_px.Text = ubb.tables("select cp_pp_lei_px from wn_cp_pp_lei where cp_pp_lei_id=" & Val(ubb.query_string("zleiid"))).rows(0).item("cp_pp_lei_px")
             End If
