@@ -24,15 +24,15 @@ Public Class parrot_admin_cp_pl
       tiaojian = "and pl_verify ='未审'"
     End If
     Dim dt As DataTable = ubb.tables(ubb.sql_page(pagesize, strsearch, "wn_cp_pl", "pl_id", ubb.query_string("page_ye"), tiaojian, paixu, 1))
-    For i As Integer = 0 To dt.Rows.Count - 1
+    For i As Integer = dt.Rows.Count - 1 To 0 Step -1
       Dim dr As DataRow = dt.Rows(i)
-      ' Comments whose product no longer exists are deleted here, but they stay in this page's
-      ' table and are still shown once.
+      ' Comments whose product no longer exists are deleted here and taken out of this page's table.
       If ubb.scalar("select count(*) from wn_cp where cp_id=" & dr("pl_uid")) > 0 Then
         ' The comment text column is replaced by the product name for display.
         dr("pl_nr") = ubb.tables("select cp_name from wn_cp where cp_id=" & dr("pl_uid")).rows(0).item("cp_name")
       Else
         ubb.sql_execute("delete from wn_cp_pl where pl_id=" & dr("pl_id"))
+        dt.Rows.RemoveAt(i)
       End If
     Next i
     admin_cp_pl.DataSource = dt
