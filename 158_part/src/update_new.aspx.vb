@@ -374,6 +374,8 @@ Partial Class qiye_admin_admin_update_new
                 End If
 
 
+            Else
+                news_annex_string.Text = ""
             End If
         End If
 

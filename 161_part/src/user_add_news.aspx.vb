@@ -229,6 +229,8 @@ Partial Public Class user_user_add_news
                 Else
                     news_annex_string.Text = ""
                 End If
+            Else
+                news_annex_string.Text = ""
             End If
 
             If new_lei_id.Rows(0).Item("new_lei_catgory") <> "" Then '如果找到二级分类，则显示

@@ -324,6 +324,8 @@ Public Class user_user_up_news
                     news_annex_string.Text = ""
                 End If
 
+            Else
+                news_annex_string.Text = ""
             End If
         End If
         If update_new_lei_tb.Rows(0).Item("new_lei_catgory") <> "" Then

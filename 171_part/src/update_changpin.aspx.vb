@@ -283,6 +283,8 @@ Public Class qiye_admin_admin_update_cp
                 Else
                     shop_annex_string.Text = ""
                 End If
+            Else
+                shop_annex_string.Text = ""
             End If
 
         End If
