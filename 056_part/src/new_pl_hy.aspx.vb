@@ -28,7 +28,7 @@ Partial Class parrot_user_new_pl_hy
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.hk", "外链网址被屏蔽") '外链
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.biz", "外链网址被屏蔽") '外链
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.me", "外链网址被屏蔽") '外链
-        pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.aisa", "外链网址被屏蔽") '外链
+        pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.asia", "外链网址被屏蔽") '外链
         pl_hy_nr = Regex.Replace(pl_hy_nr, "http\:\/\/([\s\S]*?)\.tv", "外链网址被屏蔽") '外链
         Dim pl_nr As String = "<br /><table width=""100%"" border=""0"" cellspacing=""20"" cellpadding=""0"">" & _
         "<tr><td class=""string_14""><span class=""string_12_999999"">网友&nbsp;" & hy_nc & "&nbsp;于&nbsp;" & Now() & _

@@ -44,7 +44,7 @@ Partial Class web_ascx_WebUserControlL
             ly_str = Regex.Replace(ly_str, "http\:\/\/([\s\S]*?)\.hk", "外链网址被屏蔽", RegexOptions.IgnoreCase)
             ly_str = Regex.Replace(ly_str, "http\:\/\/([\s\S]*?)\.biz", "外链网址被屏蔽", RegexOptions.IgnoreCase)
             ly_str = Regex.Replace(ly_str, "http\:\/\/([\s\S]*?)\.me", "外链网址被屏蔽", RegexOptions.IgnoreCase)
-            ly_str = Regex.Replace(ly_str, "http\:\/\/([\s\S]*?)\.aisa", "外链网址被屏蔽", RegexOptions.IgnoreCase)
+            ly_str = Regex.Replace(ly_str, "http\:\/\/([\s\S]*?)\.asia", "外链网址被屏蔽", RegexOptions.IgnoreCase)
             ly_str = Regex.Replace(ly_str, "http\:\/\/([\s\S]*?)\.tv", "外链网址被屏蔽", RegexOptions.IgnoreCase)
 
 
