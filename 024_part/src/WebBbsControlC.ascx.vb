@@ -176,6 +176,7 @@ look_up:
         ElseIf bbs_captcha.Text <> Session("captcha_int") Then
             bbs_reply_ts.Text = "输入的验证码不正确,请修正后重试"
         Else
+            Session.Remove("captcha_int")
             If ubb.query_string("update_reply_id") = "" Then
                 sql_commandtext = "insert into wn_bbs_reply(bbs_reply_lei_id,bbs_reply_text_id,bbs_reply_user_uid,bbs_reply_text)values(" + text_lei_id + "," + sql_num(ubb.query_string("text_id")) + ",'" + sql_str(Server.UrlDecode(Session("user_name"))) + "','" & ubb.nbb(bbs_reply_nr.Text) & "')"
                 sql_commandtext += "▓update wn_user set user_jifen=user_jifen+" + ubb.xml_tables("web_config.xml", "pz_jifen_add_bbsreply") + " where user_uid='" + sql_str(Server.UrlDecode(Session("user_name"))) + "'"

@@ -44,6 +44,7 @@ Partial Class parrot_user_new_pl_hy
         ElseIf pl_hy_captcha.Text <> Session("captcha_int") Then
             pl_hy_ts.Text = "输入的验证码不正确!"
         Else
+            Session.Remove("captcha_int")
             Dim pl_id As Long
             ' A missing or non-numeric pl_id becomes 0.
             If Not Long.TryParse(CStr(ubb.query_string("pl_id")), pl_id) Then

@@ -58,6 +58,7 @@ Partial Class web_ascx_WebBbsControlD
         ElseIf bbs_captcha.Text <> Session("captcha_int") Then
             bbs_text_ts.Text = "输入的验证码不正确,请修正后重试"
         Else
+            Session.Remove("captcha_int")
             If ubb.query_string("update_text_id") = "" Then
                 Dim cur_time As Object
                 Dim bbs_allow As String = "True"

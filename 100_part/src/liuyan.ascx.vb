@@ -28,6 +28,7 @@ Partial Class web_ascx_WebUserControlL
 
 
         Else
+            Session.Remove("captcha_int")
 
             Dim ly_str As String
             ly_str = ubb.nbb(ly_nr.Text)

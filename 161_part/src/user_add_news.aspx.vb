@@ -154,6 +154,7 @@ Partial Public Class user_user_add_news
             functionubb.MakeThumbnail(oldwebPhotopath, newBigwebPhotopath, Pz_newpx, Pz_newheightpx, Pz_newfs)
         End If
         If flag = True Then '符合上传的要求，则上传文章内容到数据库
+            Session.Remove("captcha_int")
             If add_new_tw.Checked = False Then filename = "False" '如果图片未选中，则文章的相应数据库图片字段设为 False（布尔类型）   
             Dim parrot As String = "" '文章附件
 
