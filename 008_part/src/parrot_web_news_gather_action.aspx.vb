@@ -104,7 +104,9 @@ Partial Class parrot_web_news_gather_action
 					Dim nrold_array() As String
 					nrold_array = gather_table.Rows(0)("new_caiji_newnrold").Split("|")
 					For j1 = 0 To nrold_array.Length - 1
-						NrPageSource = Regex.Replace(NrPageSource, nrold_array(j1), gather_table.Rows(0)("new_caiji_newnrnew"), RegexOptions.IgnoreCase)
+						If nrold_array(j1) <> "" Then
+							NrPageSource = Regex.Replace(NrPageSource, nrold_array(j1), gather_table.Rows(0)("new_caiji_newnrnew"), RegexOptions.IgnoreCase)
+						End If
 					Next
 
 

@@ -182,7 +182,9 @@ Public Class parrot_admin_news_gather_add
                 Dim replacestring() As String = add_gather_replacestring.Text.Split(New Char() {"|"c})
                 Dim i As Integer
                 For i = 0 To replacestring.Length - 1
-                    text_text = Regex.Replace(text_text, replacestring(i), add_gather_replacesdiytring.Text, RegexOptions.IgnoreCase)   '自定义处理
+                    If replacestring(i) <> "" Then
+                        text_text = Regex.Replace(text_text, replacestring(i), add_gather_replacesdiytring.Text, RegexOptions.IgnoreCase)   '自定义处理
+                    End If
                 Next
                 Dim n As Integer
                 For n = 0 To add_gather_replacehtml.Items.Count - 1
