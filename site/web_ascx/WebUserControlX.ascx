@@ -12,5 +12,5 @@ If names.ContainsKey(item) Then %>
 Next %>
 <asp:Label ID="shop_text_annex_lable" runat="server"></asp:Label>
 </table></td></tr>
-<tr><td valign="bottom"><%=pz_cp_dt.Rows(0)("pz_cn")%><br /><%=ubb.fnbb(pz_cp_dt.Rows(0)("pz_zhifu"))%></td></tr>
+<tr><td valign="bottom"><%=ubb.fnbb(pz_cp_dt.Rows(0)("pz_cn"))%><br /><%=ubb.fnbb(pz_cp_dt.Rows(0)("pz_zhifu"))%></td></tr>
 </table>
