@@ -1053,10 +1053,10 @@ Public Class functionubb
     Public Function web_page(ByVal corrent As Integer, ByVal page_count As Integer) As String
 
         Dim nowpage As String
-        If query_string("page_ye") = "" Then
+        If Val(query_string("page_ye")) < 1 Then
             nowpage = 1
         Else
-            nowpage = query_string("page_ye")
+            nowpage = Int(Val(query_string("page_ye")))
         End If
         Dim parameter As String
         Dim web_url As String
@@ -1376,10 +1376,10 @@ Public Class functionubb
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function sql_page(ByVal count As String, ByVal item As String, ByVal form As String, ByVal column As String, ByVal page As String, ByVal where As String, ByVal order As String, ByVal catgory As String) As String
-        If page = "" Then
+        If Val(page) < 1 Then
             page = 1
         Else
-            page = page
+            page = Int(Val(page))
         End If
         If page = 1 Then
             sql_page = "select top " + count + " " + item + " from " + form + " where " + column + ">0 " + where + " " + order & ""
