@@ -111,6 +111,12 @@ Public Class AdminTests
         Assert.NotEqual("", link)
         Assert.Contains("商品单价：</td><td>￥12.5", v.Get(link))
         Assert.DoesNotContain("在线订单", v.Get(link.Replace("jg=12.5", "jg=1")))
+        v.Get("parrot/admin_ddadd.aspx")
+        html = WebUtility.HtmlDecode(v.Post("parrot/admin_ddadd.aspx", New Dictionary(Of String, String) From {{"dd_name", "Tom's"}, {"dd_spmunber", "A101"}, {"dd_howmoney", "5"}, {"dd_spsl", "1"}, {"dd_yf", "0"}, {"dd_zffs", "alipay"}, {"Button1", "生成链接代码"}}))
+        link = Regex.Match(html, "Shop_Goods\.aspx\?name=Tom%27s&[^""]*").Value
+        v.Get(link)
+        Dim ok = v.Field("add_dd_ok")
+        Assert.Contains("订单提交成功", v.Post(link, New Dictionary(Of String, String) From {{v.Field("dd_xm"), "张三"}, {v.Field("dd_dh"), "13800000000"}, {v.Field("dd_dz"), "地址"}, {ok & ".x", "1"}, {ok & ".y", "1"}}))
     End Sub
 
     ' Friend link editor (no licence check): name and address are changed.

@@ -48,6 +48,8 @@ Public Class MemberTests
         Assert.Equal("女", CStr(site.Rows("select user_sec from wn_user where user_uid='" & uid & "'")(0)("user_sec")))
         Register(b, uid)
         Assert.Contains("用户名已经被占用", b.Html)
+        Register(b, uid.Insert(3, " "))
+        Assert.Contains("用户名已经被占用", b.Html)
         b.Get("UserRegister.aspx")
         Send(b, "UserRegister.aspx", New Dictionary(Of String, String) From {{"user_uid", uid & "x"}, {"user_mima", "pass12345"}, {"user_mima2", "pass12345"}, {"user_captcha", b.Captcha()}}, "add_user_ok")
         Assert.Contains("有必要项未填", b.Html)
@@ -72,6 +74,8 @@ Public Class MemberTests
         Assert.Contains("密码修改成功", Send(m.B, "user/user_up_password.aspx", New Dictionary(Of String, String) From {{"user_mima", "pass12345"}, {"user_newmima", "newpass99"}, {"user_newmima2", "newpass99"}, {"up_mima_ok", "修改密码"}}))
         Assert.Equal("newpass99", CStr(site.Rows("select user_mima from wn_user where user_uid='" & m.Uid & "'")(0)("user_mima")))
         Assert.Contains("欢迎您", site.Login(m.Uid, "newpass99").Get("user/index.aspx"))
+        Send(m.B, "user/user_up_password.aspx", New Dictionary(Of String, String) From {{"user_mima", "newpass99"}, {"user_newmima", "new pass 99"}, {"user_newmima2", "new pass 99"}, {"up_mima_ok", "修改密码"}})
+        Assert.Contains("欢迎您", site.Login(m.Uid, "new pass 99").Get("user/index.aspx"))
     End Sub
 
     <Fact>

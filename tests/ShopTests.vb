@@ -39,6 +39,8 @@ Public Class ShopTests
         Assert.Contains("￥299", html)
         Assert.Contains("机械键盘的详细介绍", html)
         Assert.Contains("Shop_Goods.aspx?cp_id=2", html)
+        site.Rows("insert into wn_cp (cp_name,cp_hh,cp_flei,cp_pp_flei,cp_jg,cp_yf,cp_bz,cp_nr,cp_shop_url,cp_verify) values ('外链商品','EXT','99','1',1,0,'x','x','message.aspx','下架')")
+        Assert.Contains("ly_nr", site.Visitor().Get("shop_text.aspx?cp_id=" & site.Rows("select max(cp_id) as id from wn_cp")(0)("id").ToString()))
     End Sub
 
     ' The cart lists its products with their sum; ＋ and 删除 act on their own product only (11 and 1: 9.9 and 59).
