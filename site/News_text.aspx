@@ -16,7 +16,7 @@
 <body>
 <form id="form1" runat="server">
 <div class="w"><a href="index.aspx"><img src="<%=ubb.xml_tables("web_config.xml", "pz_logo")%>" alt="<%=ubb.xml_tables("web_config.xml", "pz_name")%>" /></a></div>
-<div class="w"><iframe marginheight="0" src="web_aspx/web_user_login.aspx?urlfrom=<%=Request.Url.ToString%>" frameborder="0" width="980" height="29" marginwidth="0" scrolling="no"></iframe></div>
+<div class="w"><iframe marginheight="0" src="web_aspx/web_user_login.aspx?urlfrom=<%=System.Web.HttpUtility.UrlEncode(Request.Url.ToString)%>" frameborder="0" width="980" height="29" marginwidth="0" scrolling="no"></iframe></div>
 <asp:PlaceHolder ID="Navigation1" runat="server"></asp:PlaceHolder>
 <asp:PlaceHolder ID="Search3" runat="server"></asp:PlaceHolder>
 <div class="w string_12">当前位置：<a href="index.aspx">首页</a> > <%=ubb.search_sing%></div>
