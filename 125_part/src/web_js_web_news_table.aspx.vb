@@ -113,7 +113,7 @@ Partial Public Class web_js_web_news_table
             class_jsstring = class_jsstring & "</SCRIPT>"
         End If
         Dim i As Integer
-        Dim gettxt_1, gettxt_3As As String
+        Dim gettxt_1, time_format As String
         Dim i2 As Integer
 
         class_codestring = class_codestring & "<div style=""width: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_width")) & "px;height: " & HttpUtility.HtmlAttributeEncode(ubb.query_string("news_height")) & "px;overflow: hidden;float: left;display: inline;"">"
@@ -122,11 +122,11 @@ Partial Public Class web_js_web_news_table
                 class_codestring = class_codestring & _
                 "<div style=""" & class_string & """>"
                 If ubb.query_string("news_shijian") = "True" Then
-                    gettxt_3As = "yyyy-MM-dd HH:mm"
+                    time_format = "yyyy-MM-dd HH:mm"
                     If ubb.query_string("timesing") <> "" Then
-                        gettxt_3As = ubb.query_string("timesing")
+                        time_format = ubb.query_string("timesing")
                     End If
-                    class_codestring = class_codestring & "<span  style=""float: right; color: #C0C0C0;font-size: 12px;text-align: center;display: inline; padding-right: 15px;"">" & HttpUtility.HtmlEncode(ubb.tostring_time(news_js_tb.Rows(i).Item("new_shijian"), gettxt_3As)) & "</span>"
+                    class_codestring = class_codestring & "<span  style=""float: right; color: #C0C0C0;font-size: 12px;text-align: center;display: inline; padding-right: 15px;"">" & HttpUtility.HtmlEncode(ubb.tostring_time(news_js_tb.Rows(i).Item("new_shijian"), time_format)) & "</span>"
                 End If
                 class_codestring = class_codestring & "<a href=""" & ubb.a_control_href(news_js_tb.Rows(i).Item("new_url"), "http://" & Me.Request.Url.Authority & ubb.url() & "news_text.aspx?new_id=" & news_js_tb.Rows(i).Item("new_id")) & """ title=""" & news_js_tb.Rows(i).Item("new_catgory") & news_js_tb.Rows(i).Item("new_bt") & """ target=""_blank"">"
                 If news_js_tb.Rows(i).Item("new_bt_color") = "#000000" Then
