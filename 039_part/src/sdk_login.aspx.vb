@@ -32,15 +32,6 @@ Public Class SDKQQ_SDK_login
         If spread_tb.Rows.Count = 0 Then Return ""
         Return CStr(spread_tb.Rows(0).Item("user_uid"))
     End Function
-    Private Function local_url(ByVal url As String) As Boolean
-        If url <> url.Trim() OrElse Text.RegularExpressions.Regex.IsMatch(url, "[\x00-\x1f]") Then Return False
-        If url.StartsWith("//") OrElse url.StartsWith("/\") OrElse url.StartsWith("\") Then Return False
-        If url.StartsWith("/") Then Return True
-        Dim u As Uri = Nothing
-        If Not Uri.TryCreate(url, UriKind.RelativeOrAbsolute, u) Then Return False
-        If Not u.IsAbsoluteUri Then Return True
-        Return (u.Scheme = Uri.UriSchemeHttp OrElse u.Scheme = Uri.UriSchemeHttps) AndAlso String.Equals(u.Host, Request.Url.Host, StringComparison.OrdinalIgnoreCase)
-    End Function
     Public Function user_uidnonber(ByVal user_uid As String) As String
         If ubb.scalar("select count(*) from wn_user where user_uid='" & user_uid & "'") > 0 Then
             user_uid = Random_int.Next(10000000, 99999999).ToString
@@ -178,7 +169,7 @@ Public Class SDKQQ_SDK_login
                     Dim urlfrom As String
                     urlfrom = "http://" & Request.Url.Authority & ubb.url & "usercontrolpanel.aspx"
 
-                    If ubb.query_string("urlfrom") <> "" AndAlso local_url(ubb.query_string("urlfrom")) Then
+                    If ubb.query_string("urlfrom") <> "" AndAlso ubb.local_url(ubb.query_string("urlfrom")) Then
                         urlfrom = ubb.query_string("urlfrom")
                     End If
                     Response.Redirect(urlfrom)

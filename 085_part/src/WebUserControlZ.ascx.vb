@@ -47,7 +47,7 @@ Public Class web_ascx_WebUserControlZ
                 Session("user_catgory_name") = Server.UrlEncode(lei.Rows(0)("user_lei_name"))
                 Session("user_url") = ubb.url()
                 ubb.sql_execute("update wn_user set user_jifen=user_jifen+" & ubb.xml_tables("web_config.xml", "pz_jifeng_user_login") & ",user_login_time='" & Now & "' where user_id=" & tb.Rows(0)("user_id"))
-                If ubb.query_string("urlfrom") <> "" AndAlso is_local_url(Request.QueryString("urlfrom")) Then
+                If ubb.query_string("urlfrom") <> "" AndAlso ubb.local_url(Request.QueryString("urlfrom")) Then
                     Response.Redirect(Request.QueryString("urlfrom"))
                 Else
                     If ubb.query_string("cp_id") <> "" Then
@@ -63,16 +63,5 @@ Public Class web_ascx_WebUserControlZ
         End If
     End Sub
 
-    Private Function is_local_url(ByVal url As String) As Boolean
-        If url Is Nothing Then Return False
-        Dim s As String = url.Trim()
-        If s.StartsWith("//") Or s.StartsWith("/\") Or s.StartsWith("\") Then Return False
-        If s.StartsWith("/") AndAlso Not Text.RegularExpressions.Regex.IsMatch(s, "[\x00-\x1f]") Then Return True
-        Dim u As Uri = Nothing
-        If Uri.TryCreate(s, UriKind.Absolute, u) Then
-            Return (u.Scheme = Uri.UriSchemeHttp Or u.Scheme = Uri.UriSchemeHttps) AndAlso String.Equals(u.Host, Request.Url.Host, StringComparison.OrdinalIgnoreCase)
-        End If
-        Return True
-    End Function
 
 End Class

@@ -608,6 +608,18 @@ Public Class functionubb
         query_string = sqlsing_replace(HttpContext.Current.Request.QueryString(sing))
     End Function
     ''' <summary>
+    ''' 创建函数：判断跳转地址是否在本站（站内路径，或本站主机的http/https地址）
+    ''' </summary>
+    Public Function local_url(ByVal address As String) As Boolean
+        If address <> address.Trim() OrElse Regex.IsMatch(address, "[\x00-\x1f]") Then Return False
+        If address.StartsWith("//") OrElse address.StartsWith("/\") OrElse address.StartsWith("\") Then Return False
+        If address.StartsWith("/") Then Return True
+        Dim u As Uri = Nothing
+        If Not Uri.TryCreate(address, UriKind.RelativeOrAbsolute, u) Then Return False
+        If Not u.IsAbsoluteUri Then Return True
+        Return (u.Scheme = Uri.UriSchemeHttp OrElse u.Scheme = Uri.UriSchemeHttps) AndAlso String.Equals(u.Host, HttpContext.Current.Request.Url.Host, StringComparison.OrdinalIgnoreCase)
+    End Function
+    ''' <summary>
     ''' 创建函数：数字编号转化为SQL数值
     ''' </summary>
     ''' <param name="sing"></param>
