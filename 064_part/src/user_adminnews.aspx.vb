@@ -12,15 +12,11 @@ Partial Class user_user_adminnews
 
     Sub DisAbleDropDownListItem(ByVal ddl As DropDownList, ByVal catgory_id As String)
         For Each li As ListItem In ddl.Items
-            If li.Value <> "" AndAlso (catgory_id & ",").Contains("," & li.Value & ",") = False Then
+            If li.Value <> "" AndAlso ubb.list_contains(catgory_id, li.Value) = False Then
                 li.Attributes.Add("disabled", "disabled")
             End If
         Next
     End Sub
-
-    Private Function catgory_allowed(ByVal new_flei As String) As Boolean
-        Return (admin_catgory & ",").Contains("," & new_flei & ",")
-    End Function
 
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -50,7 +46,7 @@ Partial Class user_user_adminnews
                 Next
             Next
             admin_catgory = str
-            If str = "" OrElse (ubb.query_string("sou_flei") <> "" AndAlso (str & ",").Contains("," & ubb.query_string("sou_flei") & ",") = False) Then
+            If str = "" OrElse (ubb.query_string("sou_flei") <> "" AndAlso ubb.list_contains(str, ubb.query_string("sou_flei")) = False) Then
                 Response.Write("<script>alert('注意：请不要越权使用本系统');document.location.href='user_news.aspx';</script>")
                 Response.End()
             End If
@@ -116,7 +112,7 @@ Partial Class user_user_adminnews
                 Dim sql_new_image As New DataTable
                 sql_new_image = ubb.tables("select new_image,new_flei from wn_new where new_id=" & Request.Form("adminnews_int_id").Split(",")(i))
                 If sql_new_image.Rows.Count = 0 Then Continue For
-                If Not catgory_allowed(sql_new_image.Rows(0).Item("new_flei").ToString()) Then Continue For
+                If Not ubb.list_contains(admin_catgory, sql_new_image.Rows(0).Item("new_flei").ToString()) Then Continue For
                 If sql_new_image.Rows(0).Item("new_image") <> "False" Then
                     System.IO.File.Delete(Server.MapPath("../file_newsimages/" & sql_new_image.Rows(0).Item("new_image")))
                     System.IO.File.Delete(Server.MapPath("../file_newsimages/sl/" & sql_new_image.Rows(0).Item("new_image")))
@@ -138,7 +134,7 @@ Partial Class user_user_adminnews
                 Dim adminnews_id As Long
                 If Not Long.TryParse(Request.Form("adminnews_int_id").Split(",")(i), adminnews_id) Then Continue For
                 Dim verify_flei As DataTable = ubb.tables("select new_flei from wn_new where new_id=" & adminnews_id)
-                If verify_flei.Rows.Count = 0 OrElse Not catgory_allowed(verify_flei.Rows(0).Item("new_flei").ToString()) Then Continue For
+                If verify_flei.Rows.Count = 0 OrElse Not ubb.list_contains(admin_catgory, verify_flei.Rows(0).Item("new_flei").ToString()) Then Continue For
                 sql_commandtext = sql_commandtext & "▓update wn_new set new_verify='已审' where new_id=" & Request.Form("adminnews_int_id").Split(",")(i)
             Next
             If sql_commandtext <> "" Then ubb.sql_execute(CStr(sql_commandtext.Remove(0, 1)))
@@ -153,7 +149,7 @@ Partial Class user_user_adminnews
                 Dim adminnews_id As Long
                 If Not Long.TryParse(Request.Form("adminnews_int_id").Split(",")(i), adminnews_id) Then Continue For
                 Dim verify_flei As DataTable = ubb.tables("select new_flei from wn_new where new_id=" & adminnews_id)
-                If verify_flei.Rows.Count = 0 OrElse Not catgory_allowed(verify_flei.Rows(0).Item("new_flei").ToString()) Then Continue For
+                If verify_flei.Rows.Count = 0 OrElse Not ubb.list_contains(admin_catgory, verify_flei.Rows(0).Item("new_flei").ToString()) Then Continue For
                 sql_commandtext = sql_commandtext & "▓update wn_new set new_verify='未审' where new_id=" & Request.Form("adminnews_int_id").Split(",")(i)
             Next
             If sql_commandtext <> "" Then ubb.sql_execute(CStr(sql_commandtext.Remove(0, 1)))

@@ -620,6 +620,12 @@ Public Class functionubb
         Return (u.Scheme = Uri.UriSchemeHttp OrElse u.Scheme = Uri.UriSchemeHttps) AndAlso String.Equals(u.Host, HttpContext.Current.Request.Url.Host, StringComparison.OrdinalIgnoreCase)
     End Function
     ''' <summary>
+    ''' 创建函数：判断编号是否在",1,2,3"形式的编号列表中
+    ''' </summary>
+    Public Function list_contains(ByVal list As String, ByVal id As String) As Boolean
+        Return (list & ",").Contains("," & id & ",")
+    End Function
+    ''' <summary>
     ''' 创建函数：数字编号转化为SQL数值
     ''' </summary>
     ''' <param name="sing"></param>

@@ -14,7 +14,7 @@ Partial Public Class user_user_add_news
     Public Sub DisAbleDropDownListItem(ByVal ddl As DropDownList, ByVal catgory As String)
         Dim item As ListItem
         For Each item In ddl.Items
-            If item.Value = "False" Or (Not (catgory & ",").Contains("," & item.Value & ",")) Then
+            If item.Value = "False" Or (Not ubb.list_contains(catgory, item.Value)) Then
                 item.Attributes.Add("disabled", "disabled")
             End If
         Next
@@ -166,7 +166,7 @@ Partial Public Class user_user_add_news
                 parrot = ubb.nbb(parrot.Replace(" ", "").Remove(0, 1))
             End If
             Dim new_lei_value As Long = Long.Parse(add_new_lei.Text)
-            If Not (allowed_catgory_id & ",").Contains("," & new_lei_value & ",") Then '检查是否有权向该分类投稿
+            If Not ubb.list_contains(allowed_catgory_id, new_lei_value) Then '检查是否有权向该分类投稿
                 Response.Write("<script>alert('你没有向该分类投稿的权限');history.back();</script>")
                 Response.End()
                 Exit Sub

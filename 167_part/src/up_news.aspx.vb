@@ -35,7 +35,7 @@ Public Class user_user_up_news
     Public up_news_text_tb As DataTable
     Sub DisAbleDropDownListItem(ByVal ddl As DropDownList, ByVal catgory As String)
         For Each itm As ListItem In ddl.Items
-            If itm.Value = "False" Or Not (catgory & ",").Contains("," & itm.Value & ",") Then
+            If itm.Value = "False" Or Not ubb.list_contains(catgory, itm.Value) Then
                 itm.Attributes.Add("disabled", "disabled")
             End If
         Next
