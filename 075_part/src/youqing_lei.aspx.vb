@@ -40,7 +40,7 @@ Partial Public Class parrot_admin_youqing_lei
         If ubb.query_string("yq_lei_id") <> "" Then
             If Not Page.IsPostBack Then
                 Dim lei_dt As DataTable = ubb.tables("select yq_lei_name from wn_yq_lei where yq_lei_id=" & query_id("yq_lei_id"))
-                If lei_dt IsNot Nothing AndAlso lei_dt.Rows.Count > 0 Then
+                If lei_dt.Rows.Count > 0 Then
                     yq_lei_name.Text = lei_dt.Rows(0).Item("yq_lei_name")
                 End If
             End If
