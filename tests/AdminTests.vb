@@ -12,7 +12,7 @@ Public Class AdminTests
     Public Sub AdminPagesAnswerWithTheLicenceRefusal()
         For Each page In IO.Directory.GetFiles(IO.Path.Combine(site.Dir, "parrot"), "*.aspx")
             Dim name = IO.Path.GetFileName(page)
-            If {"index.aspx", "uploadcms.aspx", "user_new_pl_hy.aspx", "admin_Customer_auto.aspx", "admin_Customerserver_add.aspx", "admin_nav.aspx", "admin_news_gather_replace.aspx", "web_news_gather_action.aspx", "admin_email_add.aspx", "admin_changpin.aspx", "admin_ddadd.aspx", "admin_update_youqing.aspx"}.Contains(name) Then Continue For ' their code has no licence check
+            If {"index.aspx", "uploadcms.aspx", "user_new_pl_hy.aspx", "admin_Customerserver_add.aspx", "admin_nav.aspx", "admin_news_gather_replace.aspx", "web_news_gather_action.aspx", "admin_changpin.aspx", "admin_ddadd.aspx"}.Contains(name) Then Continue For ' their code has no licence check
             Assert.True(site.Visitor().Get("parrot/" & name).Contains("程序被非法修改"), name)
         Next
     End Sub
@@ -24,15 +24,6 @@ Public Class AdminTests
         v.Get("parrot/index.aspx")
         Assert.Contains("用户名或密码错误", v.Post("parrot/index.aspx", New Dictionary(Of String, String) From {{"admin_name", "admin"}, {"admin_mima", "wrong"}, {"login_ok", "登 录"}}))
         Assert.Contains("程序被非法修改", v.Post("parrot/index.aspx", New Dictionary(Of String, String) From {{"admin_name", "admin"}, {"admin_mima", "admin"}, {"login_ok", "登 录"}}))
-    End Sub
-
-    ' Chat auto-replies (no licence check in its code): a keyword and its reply are stored and listed.
-    <Fact>
-    Public Sub ChatAutoReplyIsAddedAndListed()
-        Dim v = site.Visitor(), key = "kw" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        v.Get("parrot/admin_Customer_auto.aspx")
-        Assert.Contains(key, v.Post("parrot/admin_Customer_auto.aspx", New Dictionary(Of String, String) From {{"add_auto_key", key}, {"add_auto_txt", "自动回复"}, {"add_auto_ok", "添加记录"}}))
-        Assert.Equal("自动回复", CStr(site.Rows("select auto_txt from wn_Customer_auto where auto_key='" & key & "'").Single()("auto_txt")))
     End Sub
 
     ' The operator's chat reply (no licence check in its code) is stored as an 在线客服 message in the visitor's conversation.
@@ -78,17 +69,6 @@ Public Class AdminTests
         Assert.Equal("<p>正文</p>", CStr(site.Rows("select new_nr from wn_new where new_bt='" & key & "标题'").Single()("new_nr")))
     End Sub
 
-    ' Admin letter to all members (no licence check): each member gets an unread copy, with the tags replaced, and the outbox a read one.
-    <Fact>
-    Public Sub AdminLetterReachesEveryMember()
-        Dim v = site.Visitor(), title = "t" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        v.Get("parrot/admin_email_add.aspx")
-        Assert.Contains("信件发送成功", v.Post("parrot/admin_email_add.aspx", New Dictionary(Of String, String) From {{"add_email_user_lei", "Ever"}, {"add_email_post", "站内信件"}, {"add_email_bt", title}, {"add_email_nr", "你好[!--用户名--]"}, {"add_email_ok", "发送"}}))
-        Dim rows = site.Rows("select email_nr, email_verify from wn_email where email_bt='" & title & "' and email_your_name='test' order by email_name")
-        Assert.Equal({"未读", "已读"}, rows.Select(Function(r) CStr(r("email_verify"))).ToArray())
-        Assert.Equal("你好test", CStr(rows(0)("email_nr")))
-    End Sub
-
     ' Product list (no licence check): a ticked product is taken off the shelf.
     <Fact>
     Public Sub ProductListTakesTheTickedProductOffTheShelf()
@@ -117,16 +97,5 @@ Public Class AdminTests
         v.Get(link)
         Dim ok = v.Field("add_dd_ok")
         Assert.Contains("订单提交成功", v.Post(link, New Dictionary(Of String, String) From {{v.Field("dd_xm"), "张三"}, {v.Field("dd_dh"), "13800000000"}, {v.Field("dd_dz"), "地址"}, {ok & ".x", "1"}, {ok & ".y", "1"}}))
-    End Sub
-
-    ' Friend link editor (no licence check): name and address are changed.
-    <Fact>
-    Public Sub FriendLinkIsEdited()
-        Dim name = "y" & Guid.NewGuid().ToString("N").Substring(0, 8), v = site.Visitor()
-        site.Rows("insert into wn_yq(yq_name,yq_dz,yq_lei) values('" & name & "','http://old.example/','1')")
-        Dim url = "parrot/admin_update_youqing.aspx?update_id=" & site.Rows("select yq_id from wn_yq where yq_name='" & name & "'").Single()("yq_id").ToString()
-        Assert.Contains(name, v.Get(url))
-        Assert.Contains("修改成功", v.Post(url, New Dictionary(Of String, String) From {{"up_name", name & "x"}, {"up_dz", "http://new.example/"}, {"up_lei", "1"}, {"up_ok", "保存修改"}}))
-        Assert.Equal("http://new.example/", CStr(site.Rows("select yq_dz from wn_yq where yq_name='" & name & "x'").Single()("yq_dz")))
     End Sub
 End Class

@@ -93,6 +93,7 @@ Partial Class parrot_admin_email_add
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ubb.cms_anquan()
         If IsPostBack = False Then
             add_email_user_lei.DataSource = ubb.tables("select user_lei_name,user_lei_id from wn_user_lei")
             add_email_user_lei.DataTextField = "user_lei_name"

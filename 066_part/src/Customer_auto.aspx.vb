@@ -15,6 +15,7 @@ Partial Class parrot_admin_Customer_auto
         Page_Load(sender, e)
     End Sub
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ubb.cms_anquan()
         If ubb.query_string("up_auto") = "True" Then
             If Not Page.IsPostBack Then
                 Dim dt As DataTable = ubb.tables("select auto_key,auto_txt from wn_customer_auto where auto_id=" & CLng(Val(ubb.query_string("auto_id"))))

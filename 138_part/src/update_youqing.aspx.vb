@@ -8,6 +8,7 @@ Partial Public Class parrot_admin_update_youqing
     Inherits System.Web.UI.Page
     Public ubb As New functionubb
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ubb.cms_anquan()
         If IsPostBack = False Then
             Dim dt_yqlei As New DataTable
             Dim dt_up As New DataTable
