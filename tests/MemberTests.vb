@@ -154,8 +154,27 @@ Public Class MemberTests
         Assert.Contains(subject, m.B.Get("user/user_email.aspx?box=out"))
         Dim t = site.Login("test", "test123")
         Dim id = Regex.Match(t.Get("user/user_email.aspx"), "user_email_text.aspx\?id=(\d+)"">" & subject).Groups(1).Value
+        Assert.DoesNotContain("信件正文", m.B.Get("user/user_email_text.aspx?id=" & id)) ' the sender reads only the outbox copy
+        Assert.DoesNotContain("信件正文", site.Visitor().Get("user/user_email_text.aspx?id=" & id))
+        Assert.Equal("未读", CStr(site.Rows("select email_verify from wn_email where email_id=" & id)(0)("email_verify")))
         Assert.Contains("信件正文", t.Get("user/user_email_text.aspx?id=" & id))
         Assert.Equal("已读", CStr(site.Rows("select email_verify from wn_email where email_id=" & id)(0)("email_verify")))
+    End Sub
+
+    ' A moderator (user_admingrade) deletes an article of their category: its author loses the article's points.
+    <Fact>
+    Public Sub ModeratorDeletesAnArticleAndItsAuthorLosesThePoints()
+        Dim m = NewMember(), title = "版主" & m.Uid
+        site.Rows("update wn_user set user_admingrade='2' where user_uid='" & m.Uid & "'")
+        site.Rows("insert into wn_new(new_flei,new_bt,new_Author,new_nr,new_verify) values('2','" & title & "','test','x','未审')")
+        Dim id = site.Rows("select new_id from wn_new where new_bt='" & title & "'")(0)("new_id").ToString()
+        Dim points = Function(uid As String) CLng(site.Rows("select user_jifen from wn_user where user_uid='" & uid & "'")(0)("user_jifen"))
+        Dim test = points("test"), moderator = points(m.Uid)
+        Assert.Contains(title, m.B.Get("user/user_adminnews.aspx"))
+        m.B.Post("user/user_adminnews.aspx", New Dictionary(Of String, String) From {{"adminnews_int_id", id}, {"new_quantity_delete", "删除选中"}})
+        Assert.Empty(site.Rows("select new_id from wn_new where new_id=" & id))
+        Assert.Equal(test - 5, points("test"))
+        Assert.Equal(moderator, points(m.Uid))
     End Sub
 
     <Fact>

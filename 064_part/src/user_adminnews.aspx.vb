@@ -110,7 +110,7 @@ Partial Class user_user_adminnews
                 Dim adminnews_id As Long
                 If Not Long.TryParse(Request.Form("adminnews_int_id").Split(",")(i), adminnews_id) Then Continue For
                 Dim sql_new_image As New DataTable
-                sql_new_image = ubb.tables("select new_image,new_flei from wn_new where new_id=" & Request.Form("adminnews_int_id").Split(",")(i))
+                sql_new_image = ubb.tables("select new_image,new_flei,new_Author from wn_new where new_id=" & Request.Form("adminnews_int_id").Split(",")(i))
                 If sql_new_image.Rows.Count = 0 Then Continue For
                 If Not ubb.list_contains(admin_catgory, sql_new_image.Rows(0).Item("new_flei").ToString()) Then Continue For
                 If sql_new_image.Rows(0).Item("new_image") <> "False" Then
@@ -119,7 +119,7 @@ Partial Class user_user_adminnews
                 End If
                 sql_commandtext = sql_commandtext & "▓delete from wn_new where new_id=" & Request.Form("adminnews_int_id").Split(",")(i)
                 sql_commandtext = sql_commandtext & "▓delete from wn_new_pl where pl_uid=" & Request.Form("adminnews_int_id").Split(",")(i)
-                sql_commandtext = sql_commandtext & "▓update wn_user set user_jifen=user_jifen-" & ubb.xml_tables("web_config.xml", "pz_jifen_add_news") & " where user_uid='" & Replace(Server.UrlDecode(Session("user_name")), "'", "''") & "'"
+                sql_commandtext = sql_commandtext & "▓update wn_user set user_jifen=user_jifen-" & ubb.xml_tables("web_config.xml", "pz_jifen_add_news") & " where user_uid='" & Replace(sql_new_image.Rows(0).Item("new_Author"), "'", "''") & "'"
             Next
             If sql_commandtext <> "" Then ubb.sql_execute(CStr(sql_commandtext.Remove(0, 1)))
         End If
