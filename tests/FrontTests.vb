@@ -28,6 +28,22 @@ Public Class FrontTests
         Assert.Contains("新闻中心第01期", List("news_tables.aspx?new_lei=1&page_ye=2"))
     End Sub
 
+    ' The latest-articles box: a subcategory's page lists its top category's articles; no page lists an unverified one.
+    <Fact>
+    Public Sub LatestBoxKeepsToTheTopCategoryAndToVerifiedArticles()
+        Dim key = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim box = Function(url As String) Regex.Match(site.Visitor().Get(url), "最新文章([\s\S]*?)</ul>").Groups(1).Value
+        site.Rows("insert into wn_new_lei(new_lei_fid,new_lei_pag,new_lei_bt) values(0,'/0','顶" & key & "')")
+        Dim top = site.Rows("select new_lei_id from wn_new_lei where new_lei_bt='顶" & key & "'")(0)("new_lei_id").ToString()
+        site.Rows("insert into wn_new_lei(new_lei_fid,new_lei_pag,new_lei_bt) values(" & top & ",'/0/" & top & "','子" & key & "')")
+        site.Rows("insert into wn_new(new_flei,new_bt,new_nr,new_verify,new_shijian) values('" & top & "','已审" & key & "','x','已审','2000-01-01')")
+        site.Rows("insert into wn_new(new_flei,new_bt,new_nr,new_verify) values('" & top & "','未审" & key & "','x','未审')")
+        Dim sub_box = box("news_tables.aspx?new_lei=" & site.Rows("select new_lei_id from wn_new_lei where new_lei_bt='子" & key & "'")(0)("new_lei_id").ToString())
+        Assert.Contains("已审" & key, sub_box)
+        Assert.DoesNotContain("新闻中心第", sub_box)
+        Assert.DoesNotContain("未审" & key, box("news_tables.aspx?web_dh_sou_lei=news_tables&sou=" & Uri.EscapeDataString("第07期")))
+    End Sub
+
     <Fact>
     Public Sub SearchFindsAnArticleByATitleWord()
         Dim found = List("news_tables.aspx?web_dh_sou_lei=news_tables&sou=" & Uri.EscapeDataString("第07期"))
