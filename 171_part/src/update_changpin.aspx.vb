@@ -119,7 +119,7 @@ Public Class qiye_admin_admin_update_cp
             up_cp_pp_lei.Items.Insert(0, New ListItem("请选择品牌分类", "-1"))
             up_cp_pp_lei.Items(0).Attributes.Add("disabled", "disabled")
 
-            up_cp_pp_lei.Text = up_cp_dt.Rows(0)("cp_pp_flei")
+            If up_cp_dt.Rows(0)("cp_pp_flei") <> "False" Then up_cp_pp_lei.Text = up_cp_dt.Rows(0)("cp_pp_flei")
             Dim dttable_011 As New DataTable()
             dttable_011 = ubb.tables("select cp_pp_lei_bt,cp_pp_lei_id from wn_cp_pp_lei where cp_pp_lei_fid=" & up_cp_pp_lei.Text)
             If dttable_011.Rows.Count > 0 Then
@@ -188,7 +188,7 @@ Public Class qiye_admin_admin_update_cp
         Else
             Dim up_shoppp_fl As String
             If up_cp_pp_lei.Text = "-1" Then
-                up_shoppp_fl = ",cp_pp_flei='Falase',cp_pp_zlei='Falase'"
+                up_shoppp_fl = ",cp_pp_flei='False',cp_pp_zlei='False'"
             Else
                 up_shoppp_fl = ",cp_pp_flei='" & up_cp_pp_lei.Text & "',cp_pp_zlei='" & up_cp_pp_zlei.Text & "'"
             End If
